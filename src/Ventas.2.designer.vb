@@ -1,0 +1,49 @@
+Partial Class Ventas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnSuprimir As CButtonLib.CButton
+    Friend WithEvents btn3 As CButtonLib.CButton
+    Friend WithEvents btn2 As CButtonLib.CButton
+    Friend WithEvents btn1 As CButtonLib.CButton
+    Friend WithEvents btn6 As CButtonLib.CButton
+    Friend WithEvents btn5 As CButtonLib.CButton
+    Friend WithEvents btn4 As CButtonLib.CButton
+    Friend WithEvents btn9 As CButtonLib.CButton
+    Friend WithEvents btn8 As CButtonLib.CButton
+    Friend WithEvents btnVendedores As CButtonLib.CButton
+    Friend WithEvents btnClientes As CButtonLib.CButton
+    Friend WithEvents lblCliente As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents btnCobrar As CButtonLib.CButton
+    Friend WithEvents btnENTER As CButtonLib.CButton
+    Friend WithEvents btnRetroceso As CButtonLib.CButton
+    Friend WithEvents btnArticulos As CButtonLib.CButton
+    Friend WithEvents btnDevolucion As CButtonLib.CButton
+    Friend WithEvents lblVendedor As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents btnVales As CButtonLib.CButton
+    Friend WithEvents btnPendientesPago As CButtonLib.CButton
+    Friend WithEvents btnDto As CButtonLib.CButton
+    Friend WithEvents btnDevolucionTicket As CButtonLib.CButton
+    Friend WithEvents btnPantallas As CButtonLib.CButton
+    Friend WithEvents btnAlquileres As CButtonLib.CButton
+    Friend WithEvents btnTickets As CButtonLib.CButton
+    Friend WithEvents ShapeContainer1 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents RectangleShape1 As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Friend WithEvents btnBorrarLinea As CButtonLib.CButton
+    Friend WithEvents lblCodVendedor As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents lblCodCliente As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents PanelCobro As Syncfusion.Windows.Forms.Tools.GradientPanel
+    Friend WithEvents CurrencyTextBox_07 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents CurrencyTextBox_04 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents CurrencyTextBox_03 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents CurrencyTextBox_02 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents btnTicketNormal As CButtonLib.CButton
+    Friend WithEvents AutoLabel8 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents AutoLabel7 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents CurrencyTextBox_05 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents AutoLabel6 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents AutoLabel5 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents AutoLabel3 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents btnTicketAmbos As CButtonLib.CButton
+    Friend WithEvents btnTicketRegalo As CButtonLib.CButton
+    Friend WithEvents btnAnularCobro As CButtonLib.CButton
+End Class

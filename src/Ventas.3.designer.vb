@@ -1,0 +1,56 @@
+Partial Class Ventas
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnValesBuscar As CButtonLib.CButton
+    Friend WithEvents GradientPanel2 As Syncfusion.Windows.Forms.Tools.GradientPanel
+    Friend WithEvents TextBoxExt_02 As Syncfusion.Windows.Forms.Tools.TextBoxExt
+    Friend WithEvents AutoLabel9 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents AutoLabel13 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents CurrencyTextBox_10 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents AutoLabel12 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents AutoLabel11 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents CurrencyTextBox_09 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents AutoLabel10 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents CurrencyTextBox_08 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents CButton29 As CButtonLib.CButton
+    Friend WithEvents AutoLabel14 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents CurrencyTextBox_06 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents btnNoTicket As CButtonLib.CButton
+    Friend WithEvents IndiceCategorias As Syncfusion.Windows.Forms.Tools.IntegerTextBox
+    Friend WithEvents IndiceArticulos As Syncfusion.Windows.Forms.Tools.IntegerTextBox
+    Friend WithEvents lblCategoria As System.Windows.Forms.Label
+    Friend WithEvents Foto_articulo As System.Windows.Forms.PictureBox
+    Friend WithEvents lblStockRemoto As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents PanelAtributos As Syncfusion.Windows.Forms.Tools.GradientPanel
+    Friend WithEvents btnSeleccionarAtributos As CButtonLib.CButton
+    Friend WithEvents btnCerrarPanelAtributos As CButtonLib.CButton
+    Friend WithEvents lblIdProducto As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents ListaAtributos As System.Windows.Forms.ListView
+    Friend WithEvents id_combi As System.Windows.Forms.ColumnHeader
+    Friend WithEvents Combinacion As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ean13 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents PanelDto As Syncfusion.Windows.Forms.Tools.GradientPanel
+    Friend WithEvents btnDtoA1 As CButtonLib.CButton
+    Friend WithEvents btnDtoTodos As CButtonLib.CButton
+    Friend WithEvents btnDtoForzar As CButtonLib.CButton
+    Friend WithEvents AutoLabel15 As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents btnCerrarDto As CButtonLib.CButton
+    Friend WithEvents CurrencyTextBox_11 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+    Friend WithEvents lblPuntos As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents btnUsarPuntos As CButtonLib.CButton
+    Friend WithEvents lblPuntosGratis As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents TextBoxExt_03 As Syncfusion.Windows.Forms.Tools.TextBoxExt
+    Friend WithEvents btnV3 As CButtonLib.CButton
+    Friend WithEvents btnV2 As CButtonLib.CButton
+    Friend WithEvents btnV1 As CButtonLib.CButton
+    Friend WithEvents lblnVale As Syncfusion.Windows.Forms.Tools.AutoLabel
+    Friend WithEvents PanelPantallas As Syncfusion.Windows.Forms.Tools.GradientPanel
+    Friend WithEvents lvPantallas As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents btnCargarPantalla As CButtonLib.CButton
+    Friend WithEvents btnCerrarPanelPantallas As CButtonLib.CButton
+    Friend WithEvents btnGuardarPantalla As CButtonLib.CButton
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents PanelUnidades As Syncfusion.Windows.Forms.Tools.GradientPanel
+    Friend WithEvents CurrencyTextBox_12 As Syncfusion.Windows.Forms.Tools.CurrencyTextBox
+End Class
