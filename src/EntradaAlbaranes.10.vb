@@ -6,15 +6,6 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Partial Public Class EntradaAlbaranes
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Doubles backslashes and single quotes so the text can sit inside a single-quoted MySQL
-    ''' literal. Nothing is returned unchanged and concatenates as empty text.
-    ''' </summary>
-    Private Function EscaparTextoSQL(ByVal texto As String) As String
-        If texto Is Nothing Then Return texto
-        Return Replace(Replace(texto, "\", "\\"), "'", "''")
-    End Function
-
     Sub Guardar_ArticulosMiranda(ByVal rutaFile As String)
         Dim IdCategoria As Integer
         Dim fila_inicial As Integer

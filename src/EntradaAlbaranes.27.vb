@@ -7,13 +7,6 @@ Imports Microsoft.Office.Interop.Excel
 Partial Public Class EntradaAlbaranes
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function EscaparTextoSQL(ByVal valor As String) As String
-        ' Backslashes are doubled as well as quotes because MySQL treats a backslash as an escape
-        ' inside string literals by default. Without this, a name ending in \ would escape the
-        ' closing quote.
-        Return Replace(Replace(valor, "\", "\\"), "'", "''")
-    End Function
-
 #Region "Excel1"
     Public Sub Guardar_ArticulosExcelProveedores(rutaFile As String)
         Dim xlsApp As Microsoft.Office.Interop.Excel.Application

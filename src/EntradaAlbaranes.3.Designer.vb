@@ -29,9 +29,9 @@ Partial Class EntradaAlbaranes
     Friend WithEvents ImportacionesExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ImportaciónExcelToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ImportaciónExcelconProveedoresToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ImportaciónExcelTrainerShopToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportaciónExcelWelneLiaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ImportaciónExcelPrestashopToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ImportaciónExcelVapinToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImportaciónExcelVeldevikToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ImportaciónProductosMelybeaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents VaciarLíneasEnBlancoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ImportaciónAddictedToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

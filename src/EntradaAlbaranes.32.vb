@@ -17,10 +17,10 @@ Partial Public Class EntradaAlbaranes
         Dim mLibro As Excel.Workbook
 
         Try
-            ' Excel is created from its class id and kept hidden, so it must be quit in Finally.
+            ' Excel is created and kept hidden, so it must be quit in Finally.
             Dim guidFile As System.Guid = New Guid("00024500-0000-0000-C000-000000000046")
             ' The workbook is opened in this hidden instance, and only its first sheet is read.
-            Excel = CType(Activator.CreateInstance(System.Type.GetTypeFromCLSID(guidFile)), Excel.Application)
+            Excel = New Excel.Application
             Excel.Visible = False
             mLibro = Excel.Workbooks.Open(rutaFile)
             ' Referencia a la primera pestaña
@@ -69,8 +69,8 @@ Partial Public Class EntradaAlbaranes
                 Categoria = CStr(UltimoID)
                 StrNombre = PuntoPartida.Cells(Fila, 2).value
                 ' Both single and double quotes in names are replaced with an acute accent.
-                StrNombre = Replace(StrNombre, Chr$(39), "´")
-                StrNombre = Replace(StrNombre, Chr$(34), "´")
+                StrNombre = Replace(StrNombre, Chr(39), "´")
+                StrNombre = Replace(StrNombre, Chr(34), "´")
 
 
                 StrEan13 = PuntoPartida.Cells(Fila, 9).value
@@ -211,8 +211,8 @@ Partial Public Class EntradaAlbaranes
             StrColor = Trim(Mid(Linea, 16, 1))
             StrNombreColor = Trim(Mid(Linea, 17, 30))
             StrNombre = Trim(Mid(Linea, 47, 30))
-            StrNombre = Replace(StrNombre, Chr$(39), "´")
-            StrNombre = Replace(StrNombre, Chr$(34), "´")
+            StrNombre = Replace(StrNombre, Chr(39), "´")
+            StrNombre = Replace(StrNombre, Chr(34), "´")
             StrCantidad = Mid(Linea, 77, 5)
             ' Each pass drops the first character of the line, so every later field moves left
             ' with it. The loop ends only when columns 77 to 81 read "  000". A line without that

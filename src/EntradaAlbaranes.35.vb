@@ -210,7 +210,7 @@ Partial Public Class EntradaAlbaranes
 		FlagImportacion = "EXCELPS"
 	End Sub
 	
-	Private Sub ImportaciónExcelVapinToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportaciónExcelVapinToolStripMenuItem.Click
+	Private Sub ImportaciónExcelVapinToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportaciónExcelVeldevikToolStripMenuItem.Click
 		PictureLogos.ImageLocation = Application.StartupPath & "\logos\excel-sin.jpg"
 		btnImportar.Visible = True
 		btnPrecios.Enabled = False
@@ -244,7 +244,7 @@ Partial Public Class EntradaAlbaranes
 		FlagImportacion = "VACIAR LINEAS"
 	End Sub
 	
-	Private Sub ImportaciónExcelTrainerShopToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportaciónExcelTrainerShopToolStripMenuItem.Click
+	Private Sub ImportaciónExcelTrainerShopToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ImportaciónExcelWelneLiaToolStripMenuItem.Click
 		
 		PictureLogos.ImageLocation = Application.StartupPath & "\logos\excel-sin.jpg"
 		btnImportar.Visible = True

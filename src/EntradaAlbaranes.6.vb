@@ -5,14 +5,6 @@ Partial Public Class EntradaAlbaranes
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Doubles backslashes and single quotes so the value can sit inside a single-quoted MySQL
-    ''' literal. For example, O'Neil\ becomes O''Neil\\.
-    ''' </summary>
-    Private Shared Function TextoSql(ByVal valor As String) As String
-        Return Replace(Replace(valor, "\", "\\"), "'", "''")
-    End Function
-
-    ''' <summary>
     ''' Three passes over the delivery note. First it makes sure the Color, Talla and Sabor groups
     ''' exist and holds the note's values for them. Then it adds stock to, or creates, one product
     ''' per line for the selected shop.

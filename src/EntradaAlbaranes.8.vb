@@ -25,7 +25,7 @@ Partial Public Class EntradaAlbaranes
     ''' <summary>
     ''' Imports the file in lblRutaProductos into the staging table according to FlagImportacion.
     ''' When ckIntroducirEnTienda is checked, it then creates the staged products in the selected
-    ''' store. Branches that end in Exit Sub (Trainer Shop, PVP update, supplier update, EAN13
+    ''' store. Branches that end in Exit Sub (WelneLia, PVP update, supplier update, EAN13
     ''' update) never reach that creation step, whatever the checkbox says.
     ''' </summary>
     Private Sub btnImportar_Click(sender As Object, e As EventArgs) Handles btnImportar.Click
@@ -563,7 +563,7 @@ Partial Public Class EntradaAlbaranes
                 Vaciar_Lineas_En_Blanco(lblRutaProductos.Text)
 
             Case "EXCELTRAINERSHOP"
-                If MessageBox.Show("¿Está seguro que desea importar un albarán EXCEL de Trainer Shop?", "Excel de Trainer Shop", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                If MessageBox.Show("¿Está seguro que desea importar un albarán EXCEL de WelneLia?", "Excel de WelneLia", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                     Exit Sub
                 End If
                 lblProgreso.Visible = True
@@ -572,13 +572,13 @@ Partial Public Class EntradaAlbaranes
 
                 dbCommand.CommandText = "DELETE FROM tpv_mayoral_productos"
                 dbCommand.ExecuteNonQuery()
-                Guardar_ArticulosExcelDeTrainerShop(lblRutaProductos.Text)
+                Guardar_ArticulosExcelDeWelneLia(lblRutaProductos.Text)
                 lblProgreso.Text = "Todas las operaciones han sido realizadas con éxito"
                 Application.DoEvents()
-                ' Trainer Shop uses its own creation routine right after loading and then exits.
+                ' WelneLia uses its own creation routine right after loading and then exits.
                 ' The generic Crear_Productos and the checkbox are bypassed, and btnAplicar keeps
                 ' its current state.
-                Crear_Productos_TrainerShop()
+                Crear_Productos_WelneLia()
 
                 Exit Sub
             Case "EXCELACTUALIZARPVP"

@@ -1,4 +1,3 @@
-Imports Syncfusion
 Imports System.IO
 Imports System.Data.OleDb
 Imports System.Data.Odbc

@@ -11,7 +11,7 @@ Partial Module Mod_Excel
 
         Try
 
-            x_Excel = Activator.CreateInstance(Type.GetTypeFromCLSID(New System.Guid("00024500-0000-0000-C000-000000000046")))
+            x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
             x_Hoja = x_Libro.Worksheets(1)
@@ -113,7 +113,7 @@ Partial Module Mod_Excel
 
         Try
 
-            x_Excel = Activator.CreateInstance(Type.GetTypeFromCLSID(New System.Guid("00024500-0000-0000-C000-000000000046")))
+            x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
             x_Hoja = x_Libro.Worksheets(1)

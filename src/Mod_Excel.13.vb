@@ -13,7 +13,7 @@ Partial Module Mod_Excel
         Try
             Dim tipoDeExcel As Type
             tipoDeExcel = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
-            x_Excel = Activator.CreateInstance(tipoDeExcel)
+            x_Excel = New excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
             'Recupero la hoja activa
@@ -107,7 +107,7 @@ Partial Module Mod_Excel
         Try
             Dim tipoDeExcel As Type
             tipoDeExcel = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
-            x_Excel = Activator.CreateInstance(tipoDeExcel)
+            x_Excel = New excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
             x_Hoja = x_Libro.Worksheets(1) 'Recupero la hoja activa

@@ -80,7 +80,7 @@ vberr:
 
         ' Creamos instancia de Excel
         Objeto_excel = Type.GetTypeFromCLSID(CLSID_Excel)
-        x_Excel = Activator.CreateInstance(Objeto_excel)
+        x_Excel = New Microsoft.Office.Interop.Excel.Application
         ' The window is visible but minimized while the sheet is filled.
         x_Excel.Visible = True
         x_Excel.WindowState = Microsoft.Office.Interop.Excel.XlWindowState.xlMinimized

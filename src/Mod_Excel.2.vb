@@ -18,9 +18,7 @@ Partial Module Mod_Excel
         Try
 
             Dim MyGuid As New Guid("00024500-0000-0000-C000-000000000046")
-            ' Activator returns Object. The assignment to the interop type relies on Option Strict
-            ' Off, as the untyped row variables also do.
-            x_Excel = Activator.CreateInstance(Type.GetTypeFromCLSID(MyGuid))
+            x_Excel = New Excel.Application
 
             'Para hacerlo visible
             x_Excel.Visible = True
@@ -216,7 +214,7 @@ Partial Module Mod_Excel
         Try
 
             Dim MyGuid As New Guid("00024500-0000-0000-C000-000000000046")
-            x_Excel = Activator.CreateInstance(Type.GetTypeFromCLSID(MyGuid))
+            x_Excel = New Excel.Application
 
             'Para hacerlo visible
             x_Excel.Visible = True

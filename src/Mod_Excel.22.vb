@@ -106,7 +106,7 @@ L0:
             dbCommand.ExecuteNonQuery()
 
             cTipo = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
-            [cObj] = Activator.CreateInstance(cTipo)
+            [cObj] = New Excel.Application
             x_Excel = CType([cObj], Excel.Application)
             x_Excel.Visible = True
 

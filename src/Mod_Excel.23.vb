@@ -11,7 +11,7 @@ Partial Module Mod_Excel
             ' Creamos el libro y abrimos el libro
             Dim id As New Guid("00024500-0000-0000-C000-000000000046")
             Dim tipo_de_Aplicacion = Type.GetTypeFromCLSID(id)
-            x_Excel = CType(Activator.CreateInstance(tipo_de_Aplicacion), Excel.Application)
+            x_Excel = New Excel.Application
             x_Excel.Visible = True
 
             x_Libro = x_Excel.Workbooks.Add

@@ -15,11 +15,11 @@ Partial Module Mod_Excel
         Dim x As Object
 
         Try
-            ' Excel is created from its class ID and cast to the interop Application type. It is
+            ' Excel is created. It is
             ' made visible so the user can watch the sheet fill.
             Dim ObjetoExcel As New Guid("00024500-0000-0000-C000-000000000046")
             Dim pApp As Type = Type.GetTypeFromCLSID(ObjetoExcel)
-            x_Excel = CType(Activator.CreateInstance(pApp), Excel.Application)
+            x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
             x_Hoja = x_Libro.Worksheets(1)

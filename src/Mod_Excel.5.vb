@@ -127,7 +127,7 @@ Module Mod_Excel
                     x_Hoja.Cells(nFila, 2) = item("hora")
                     ' Customer and product names are looked up once per row, not read from the
                     ' query.
-                    x_Hoja.Cells(nFila, 3) = NOMBRE_CLIENTE(item("idcli"))
+                    x_Hoja.Cells(nFila, 3) = NOMBRE_CLIENTE(item("idcli"), "")
                     x_Hoja.Cells(nFila, 4) = NOMBRE_PRODUCTO(item("idprod"))
                     x_Hoja.Cells(nFila, 5) = item("puntos")
                     x_Hoja.Cells(nFila, 6) = item("vendedor")

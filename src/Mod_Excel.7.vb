@@ -9,7 +9,7 @@ Partial Module Mod_Excel
     Public Sub Exportar_EstadisticaPorHora(ByVal TiendaActiva As String, ByVal fIni As Date, ByVal fFin As Date)
         Try
             Dim t As Type = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
-            x_Excel = Activator.CreateInstance(t)
+            x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
             x_Hoja = x_Libro.Worksheets(1)
@@ -113,7 +113,7 @@ Partial Module Mod_Excel
     Public Sub Exportar_EstadisticaPorCliente(ByVal TiendaActiva As String, ByVal fIni As Date, ByVal fFin As Date)
         Try
             Dim t As Type = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
-            x_Excel = Activator.CreateInstance(t)
+            x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
             x_Hoja = x_Libro.Worksheets(1)
@@ -149,7 +149,7 @@ Partial Module Mod_Excel
 
                 For Each elCliente In losDatos.Tables(0).Rows
                     totalCliente = 0
-                    nombre = NOMBRE_CLIENTE(elCliente("Cliente"))
+                    nombre = NOMBRE_CLIENTE(elCliente("Cliente"), "")
                     ' A customer with a blank name is listed as "Venta mostrador".
                     If Trim(nombre) = "" Then nombre = "Venta mostrador"
                     x_Hoja.Range(nFila.ToString & ":" & nFila.ToString).Interior.Color = Color.LightGray

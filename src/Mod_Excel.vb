@@ -2,8 +2,6 @@ Partial Module Mod_Excel
 
     Dim nColumna As Integer
 
-    Private Declare Auto Function SetProcessWorkingSetSize Lib "kernel32.dll" (ByVal procHandle As IntPtr, ByVal min As Integer, ByVal max As Integer) As Boolean
-
 #Region "Exportar_Tickets"
     Public Sub Exportar_Tickets(ByVal Lv As ListView)
         Try

@@ -63,6 +63,7 @@ Partial Class Productos
     Friend WithEvents btnBorrarAtr As Syncfusion.Windows.Forms.ButtonAdv
     Friend WithEvents lblnCombi As System.Windows.Forms.Label
     Friend WithEvents lblCantidadAttr As System.Windows.Forms.Label
+    Friend WithEvents lblEan13 As System.Windows.Forms.Label
     Friend WithEvents lblID As System.Windows.Forms.Label
     Friend WithEvents TextBoxExt_14 As Syncfusion.Windows.Forms.Tools.TextBoxExt
     Friend WithEvents Label20 As System.Windows.Forms.Label

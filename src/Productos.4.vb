@@ -106,14 +106,14 @@ Partial Public Class Productos
                     Exit Sub
                 End If
 
-                ' The form must be shown with an EntradaStock owner, because the chosen code is
+                ' The form must be shown with an EntradaAlbaranes owner, because the chosen code is
                 ' written into that form's field.
-                CType(Me.Owner, EntradaStock).TextBoxExt_02.Text = BARCODE
-                CType(Me.Owner, EntradaStock).Carga_Articulo()
+                CType(Me.Owner, EntradaAlbaranes).TextBoxExt_02.Text = BARCODE
+                CType(Me.Owner, EntradaAlbaranes).Carga_Articulo()
             Else
                 ' A product without attributes is sent by its own code.
-                CType(Me.Owner, EntradaStock).TextBoxExt_02.Text = TextBoxExt_00.Text
-                CType(Me.Owner, EntradaStock).Carga_Articulo()
+                CType(Me.Owner, EntradaAlbaranes).TextBoxExt_02.Text = TextBoxExt_00.Text
+                CType(Me.Owner, EntradaAlbaranes).Carga_Articulo()
             End If
 
             Me.Close()

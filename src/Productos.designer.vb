@@ -69,6 +69,7 @@ Partial Class Productos
         Me.Atributos = New Syncfusion.Windows.Forms.Tools.TabPageAdv()
         Me.lblCantidadAttr = New System.Windows.Forms.Label()
         Me.lblnCombi = New System.Windows.Forms.Label()
+        Me.lblEan13 = New System.Windows.Forms.Label()
         Me.PanelGenerador = New Syncfusion.Windows.Forms.Tools.GradientPanel()
         Me.btnCerrarPanelCombinaciones = New Syncfusion.Windows.Forms.ButtonAdv()
         Me.btnGenerarCombinaciones = New Syncfusion.Windows.Forms.ButtonAdv()
@@ -990,6 +991,7 @@ Partial Class Productos
         '
         Me.Atributos.Controls.Add(Me.lblCantidadAttr)
         Me.Atributos.Controls.Add(Me.lblnCombi)
+        Me.Atributos.Controls.Add(Me.lblEan13)
         Me.Atributos.Controls.Add(Me.PanelGenerador)
         Me.Atributos.Controls.Add(Me.btnBorrarAtr)
         Me.Atributos.Controls.Add(Me.btnActualizar)
@@ -1033,6 +1035,13 @@ Partial Class Productos
         Me.lblnCombi.TabIndex = 296
         Me.lblnCombi.TextAlign = System.Drawing.ContentAlignment.TopCenter
         Me.lblnCombi.Visible = False
+        '
+        'lblEan13
+        '
+        Me.lblEan13.Location = New System.Drawing.Point(593, 19)
+        Me.lblEan13.Name = "lblEan13"
+        Me.lblEan13.Size = New System.Drawing.Size(128, 13)
+        Me.lblEan13.Visible = False
         '
         'PanelGenerador
         '

@@ -99,6 +99,10 @@ MalVarias_Fotos_PS:
         End If
     End Sub
 
+    Private Sub lblDetener_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDetener.Click
+        flagDETENER = True
+    End Sub
+
     Private Sub btnGlobalroot_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGlobalroot.Click
         On Error GoTo Malgl
         Dim MyPath As String

@@ -4,13 +4,13 @@ Partial Public Class Sincronizar
     ''' <summary>
     ''' Brings the schema up to date on every start and can be rerun safely. Each column step first
     ''' asks INFORMATION_SCHEMA.COLUMNS whether the column exists, and issues ALTER TABLE only when
-    ''' that query returns no rows. The CREATE statements further down use IF NOT EXISTS. The column
-    ''' checks here come before that CREATE block, so they expect their tables to exist already.
+    ''' that query returns no rows. Comprobar_Tablas, further down, calls it after its CREATE TABLE
+    ''' IF NOT EXISTS statements, so the tables exist already, on a new database too.
     ''' Nothing is wrapped in Try or in a transaction, and MySQL commits each ALTER and CREATE on
     ''' its own. If one statement throws, the changes made before it stay, everything after it is
     ''' skipped, and Timer1 is never enabled.
     ''' </summary>
-    Private Sub Comprobar_Tablas()
+    Private Sub Modificar_Tablas()
         '- COMPROBAMOS TABLA DE PRODUCTOS
         '- DATOS NUEVOS
         lblDetalle.Text = "MODIFICANDO TABLA DE productos ..."
@@ -486,7 +486,14 @@ Partial Public Class Sincronizar
         dbCommand.CommandText = "ALTER TABLE tpv_pendientes MODIFY cod_barras VARCHAR(50)"
         dbCommand.ExecuteNonQuery()
         t_productos = Nothing
+    End Sub
 
+    ''' <summary>
+    ''' CONTROL 3, menu "Comprobar tablas": creates the tables that do not exist yet, then brings
+    ''' their columns up to date (Modificar_Tablas). Crear_Tablas runs it on a new database.
+    ''' </summary>
+    Private Sub Comprobar_Tablas()
+        Dim t_productos As DataSet
 
         '- CREAMOS LAS TABLAS QUE NO EXISTAN
         '- TABLA DE ALBARANES
@@ -640,6 +647,13 @@ Partial Public Class Sincronizar
         dbCommand.CommandText = "CREATE TABLE IF NOT EXISTS tpv_formaspago (Clave CHAR(3) NOT NULL DEFAULT '',Descripcion VARCHAR(150) NULL DEFAULT '',Plazo1 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo2 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo3 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo4 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo5 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo6 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo7 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo8 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo9 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo10 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo11 DECIMAL(6,2) NULL DEFAULT 0.00,Plazo12 DECIMAL(6,2) NULL DEFAULT 0.00,Dias1 INT(3) NULL DEFAULT 0,Dias2 INT(3) NULL DEFAULT 0,Dias3 INT(3) NULL DEFAULT 0,Dias4 INT(3) NULL DEFAULT 0,Dias5 INT(3) NULL DEFAULT 0,Dias6 INT(3) NULL DEFAULT 0,Dias7 INT(3) NULL DEFAULT 0,Dias8 INT(3) NULL DEFAULT 0,Dias9 INT(3) NULL DEFAULT 0,Dias10 INT(3) NULL DEFAULT 0,Dias11 INT(3) NULL DEFAULT 0,Dias12 INT(3) NULL DEFAULT 0,PRIMARY KEY (Clave))COLLATE=utf8_general_ci ENGINE = InnoDB ROW_FORMAT = COMPACT;"
         dbCommand.ExecuteNonQuery()
         Application.DoEvents()
+
+        '- TABLA DE GESTIÓN (licencia, Comprobar_Seguridad y frmRegistrar)
+        lblDetalle.Text = "CREANDO TABLA DE gestión ..."
+        Application.DoEvents()
+        '- creamos la tabla
+        dbCommand.CommandText = "CREATE TABLE IF NOT EXISTS tpv_gestion (dato1 DOUBLE NOT NULL DEFAULT 0,dato2 DOUBLE NOT NULL DEFAULT 0,dato3 DOUBLE NOT NULL DEFAULT 0)ENGINE = InnoDB;"
+        dbCommand.ExecuteNonQuery()
 
         '- TABLA DE INVENTARIO
         lblDetalle.Text = "CREANDO TABLA DE inventarios ..."
@@ -883,6 +897,8 @@ Partial Public Class Sincronizar
         dbCommand.ExecuteNonQuery()
         Application.DoEvents()
 
+        Modificar_Tablas()
+
         lblDetalle.Text = "COMPROBACIÓN DE TABLAS FINALIZADA"
         Application.DoEvents()
         ' FlagReloj is set before Timer1 is enabled, so the first tick already sees the new state.
@@ -893,6 +909,22 @@ Partial Public Class Sincronizar
         Timer1.Enabled = True
 
 
+    End Sub
+
+    ''' <summary>
+    ''' CONTROL 2: prepares a new database (at start when tpv_tiendas is missing, or from the menu
+    ''' "Crear tablas"). Creates and updates the tables as Comprobar_Tablas does; when tpv_usuarios
+    ''' is empty it adds the first administrator with id 1, as the table's counter starts at 2.
+    ''' </summary>
+    Private Sub Crear_Tablas()
+        Comprobar_Tablas()
+        dbCommand.CommandText = "INSERT INTO tpv_usuarios (id,nombre,password,tipo) SELECT 1,?,?,0 FROM DUAL WHERE NOT EXISTS (SELECT id FROM tpv_usuarios)"
+        dbCommand.Parameters.Clear()
+        dbCommand.Parameters.AddWithValue("nombre", "Administrador")
+        dbCommand.Parameters.AddWithValue("password", "admin")
+        dbCommand.ExecuteNonQuery()
+        dbCommand.Parameters.Clear()
+        lblDetalle.Text = "CREACIÓN DE TABLAS FINALIZADA"
     End Sub
 
 End Class

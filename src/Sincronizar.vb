@@ -52,6 +52,7 @@ Partial Public Class Sincronizar
         Me.components = New System.ComponentModel.Container()
         Me.PanelSync = New Syncfusion.Windows.Forms.Tools.GradientPanel()
         Me.btnBelvebex = New Syncfusion.Windows.Forms.ButtonAdv()
+        Me.btnGlobalroot = New Syncfusion.Windows.Forms.ButtonAdv()
         Me.lblCerrar = New System.Windows.Forms.Label()
         Me.panelProveedores = New System.Windows.Forms.Panel()
         Me.cbTemporada = New Syncfusion.Windows.Forms.Tools.ComboBoxAdv()
@@ -81,6 +82,7 @@ Partial Public Class Sincronizar
         Me.PanelSync.BackgroundColor = New Syncfusion.Drawing.BrushInfo(Syncfusion.Drawing.GradientStyle.Vertical, System.Drawing.SystemColors.GradientActiveCaption, System.Drawing.SystemColors.Window)
         Me.PanelSync.Border3DStyle = System.Windows.Forms.Border3DStyle.Adjust
         Me.PanelSync.Controls.Add(Me.btnBelvebex)
+        Me.PanelSync.Controls.Add(Me.btnGlobalroot)
         Me.PanelSync.Controls.Add(Me.lblCerrar)
         Me.PanelSync.Controls.Add(Me.panelProveedores)
         Me.PanelSync.Controls.Add(Me.PanelTiendas)
@@ -105,6 +107,18 @@ Partial Public Class Sincronizar
         Me.btnBelvebex.Text = "Belvebex"
         Me.btnBelvebex.UseVisualStyle = True
         Me.btnBelvebex.Visible = False
+        '
+        'btnGlobalroot
+        '
+        Me.btnGlobalroot.Appearance = Syncfusion.Windows.Forms.ButtonAppearance.Office2007
+        Me.btnGlobalroot.ForeColor = System.Drawing.Color.Navy
+        Me.btnGlobalroot.Location = New System.Drawing.Point(377, 310)
+        Me.btnGlobalroot.Name = "btnGlobalroot"
+        Me.btnGlobalroot.Size = New System.Drawing.Size(150, 21)
+        Me.btnGlobalroot.TabIndex = 369
+        Me.btnGlobalroot.Text = "Restablecer carpetas"
+        Me.btnGlobalroot.UseVisualStyle = True
+        Me.btnGlobalroot.Visible = False
         '
         'lblCerrar
         '
@@ -290,6 +304,7 @@ Partial Public Class Sincronizar
     Friend WithEvents lblCerrar As System.Windows.Forms.Label
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents btnBelvebex As Syncfusion.Windows.Forms.ButtonAdv
+    Friend WithEvents btnGlobalroot As Syncfusion.Windows.Forms.ButtonAdv
 
     Private Sub Sincronizar_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

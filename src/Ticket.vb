@@ -640,3 +640,49 @@ Public Class OrdenarDetalles
 
 
 End Class
+
+''' <summary>
+''' Un elemento del ticket se guarda como "cantidad#nombre#precio" y se lee por posición.
+''' </summary>
+Public Class OrdenarElementos
+
+    Public delimitador() As Char = CType("#", Char())
+
+    Public Function ObtenerCantidadDeElementos(ByVal orderItem As String) As String
+        Return orderItem.Split(delimitador)(0)
+    End Function
+
+    Public Function ObtenerNombreElemento(ByVal orderItem As String) As String
+        Return orderItem.Split(delimitador)(1)
+    End Function
+
+    Public Function ObtenerPrecioElemento(ByVal orderItem As String) As String
+        Return orderItem.Split(delimitador)(2)
+    End Function
+
+    Public Function GenerarElemento(ByVal cantidad As String, ByVal elemento As String, ByVal precio As String) As String
+        Return cantidad & delimitador(0) & elemento & delimitador(0) & precio
+    End Function
+
+End Class
+
+''' <summary>
+''' Un total del ticket se guarda como "nombre#importe" y se lee por posición.
+''' </summary>
+Public Class OrdernarTotal
+
+    Public delimitador() As Char = CType("#", Char())
+
+    Public Function ObtenerTotalNombre(ByVal orderItem As String) As String
+        Return orderItem.Split(delimitador)(0)
+    End Function
+
+    Public Function ObtenerTotalCantidad(ByVal orderItem As String) As String
+        Return orderItem.Split(delimitador)(1)
+    End Function
+
+    Public Function GenerarTotal(ByVal Nombre As String, ByVal Precio As String) As String
+        Return Nombre & delimitador(0) & Precio
+    End Function
+
+End Class

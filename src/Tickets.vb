@@ -22,6 +22,7 @@ Public Class Tickets
     ''' return buttons. It is cleared afterwards.
     ''' </summary>
     Friend FlagCargarAuto As String = ""
+    Dim cCeC As String = "", cCeS As String = ""  'Para STOCK_DISPONIBLE: sin Prestashop y en la tienda actual
 
     Private Sub Tickets_Load(sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

@@ -340,7 +340,7 @@ Partial Public Class Ventas
                 End If
 
                 'grabar los datos de la tarjeta regalo 
-                If Left(Me.GridControl1.Item(i, 2).Text, 8) = "T.Regalo" Then
+                If Strings.Left(Me.GridControl1.Item(i, 2).Text, 8) = "T.Regalo" Then
                     ' The gift card code is the description text after "T.Regalo ".
                     Dim nValor As String = Replace(Me.GridControl1.Item(i, 2).Text, "T.Regalo ", "")
                     dbCommand.CommandText = "UPDATE tpv_tarjetas_regalo FIELDS SET " & _

@@ -135,6 +135,11 @@ Partial Public Class Ventas
 
     Private Sub btnCobroVale_ClickButtonArea(ByVal Sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btnCobroVale.ClickButtonArea
     End Sub
+
+    Private Sub btnVentaTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVentaTest.Click
+        'La próxima venta que se cobre es de prueba: Finalizar_Venta imprime su ticket, lo borra y devuelve el número
+        FlagVentaTest = True
+    End Sub
 #End Region
 
 #Region "OTROS"

@@ -18,7 +18,6 @@ Partial Public Class frmCaratula
     Private WithEvents f25 As Traspaso_Stock
     Private WithEvents f26 As Sincronizar
     Private WithEvents f27 As Inventario
-    Private WithEvents f29 As ImportarDatos
     Private WithEvents f30 As Pedidos
     Private WithEvents f31 As Sincronizar
     Private WithEvents f32 As ImportarDatos
@@ -60,24 +59,14 @@ Partial Public Class frmCaratula
 
     Private WithEvents f58 As sms
 
-    Private WithEvents f60 As Sincronizar
 
-    Private WithEvents f62 As Sincronizar
 
-    Private WithEvents f63 As Sincronizar
 
-    Private WithEvents f64 As Sincronizar
-    Private WithEvents f65 As Sincronizar
 
-    Private WithEvents f67 As Sincronizar
 
-    Private WithEvents f68 As Sincronizar
 
-    Private WithEvents f69 As Sincronizar
 
-    Private WithEvents f70 As Sincronizar
 
-    Private WithEvents f71 As Sincronizar
 
 
 End Class

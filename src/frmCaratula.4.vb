@@ -1,11 +1,6 @@
 Partial Class frmCaratula
     Inherits System.Windows.Forms.Form
 
-    Private WithEvents f73 As Sincronizar
-    Private WithEvents f74 As Sincronizar
-    Private WithEvents f75 As Sincronizar
-    Private WithEvents f77 As Sincronizar
-    Private WithEvents f78 As Sincronizar
 
 
     Private WithEvents f79 As PrevisionEconomica
@@ -15,7 +10,6 @@ Partial Class frmCaratula
     Private WithEvents f83 As Marcas
     Private WithEvents f84 As ProductosMarcas
 
-    Private WithEvents f86 As Sincronizar
 
     ''' <summary>
     ''' Runs when any tracked child window closes. Setting the matching field to Nothing also

@@ -1,0 +1,16 @@
+' Stand-in for the Syncfusion Windows Forms library (not available here): ButtonAdv, an ordinary WinForms
+' Button that also accepts the look settings (Appearance, UseVisualStyle, colour scheme, button type) the
+' designers give it; they only change its look in the original, so here they are kept and not drawn.
+
+Namespace Syncfusion.Windows.Forms
+
+    Public Class ButtonAdv
+        Inherits Button
+
+        Public Property Appearance As ButtonAppearance = ButtonAppearance.Standard
+        Public Property UseVisualStyle As Boolean
+        Public Property Office2007ColorScheme As Office2007Theme = Office2007Theme.Blue
+        Public Property ButtonType As Tools.ButtonTypes = Tools.ButtonTypes.Normal
+    End Class
+
+End Namespace

@@ -1,0 +1,151 @@
+' Apoyo de las pruebas: ejecuta cada prueba en un hilo de interfaz propio, contesta los
+' diálogos modales del programa y deja la base de datos local limpia.
+Imports System.Diagnostics
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Apoyo
+
+    ''' <summary>Respuestas pendientes: un DialogResult para un MessageBox o una acción para un formulario modal.</summary>
+    Private ReadOnly respuestas As New Queue(Of Object)
+    ''' <summary>Textos de los MessageBox que el programa ha mostrado durante la prueba.</summary>
+    Public ReadOnly Mensajes As New List(Of String)
+    Private ReadOnly atendidos As New HashSet(Of Form)
+
+    ''' <summary>Encola respuestas en el orden en que el programa abrirá sus diálogos.</summary>
+    Public Sub Responder(ParamArray r() As Object)
+        SyncLock respuestas
+            For Each x In r
+                respuestas.Enqueue(x)
+            Next
+        End SyncLock
+    End Sub
+
+    ''' <summary>Ejecuta la acción en un hilo STA nuevo con un temporizador que atiende los diálogos.</summary>
+    Public Sub EnInterfaz(accion As Action)
+        Dim fallo As Exception = Nothing
+        Mensajes.Clear()
+        Dim hilo As New Thread(Sub()
+                                   Dim t As New Windows.Forms.Timer With {.Interval = 150}
+                                   AddHandler t.Tick, AddressOf Atender
+                                   t.Start()
+                                   Try
+                                       accion()
+                                   Catch ex As Exception
+                                       fallo = ex
+                                   Finally
+                                       t.Stop()
+                                       For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                                           f.Dispose()
+                                       Next
+                                   End Try
+                               End Sub)
+        hilo.SetApartmentState(ApartmentState.STA)
+        hilo.Start()
+        If Not hilo.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("La prueba no terminó")
+        SyncLock respuestas
+            respuestas.Clear()
+        End SyncLock
+        If fallo IsNot Nothing Then Throw New Exception(fallo.Message, fallo)
+    End Sub
+
+    Private Sub Atender(sender As Object, e As EventArgs)
+        Dim modal = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        If modal Is Nothing Then Return
+        Dim r As Object = Nothing
+        If modal.GetType().Name = "MessageBoxForm" Then
+            Dim texto = CStr(modal.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(modal))
+            If Not atendidos.Add(modal) Then Return
+            Mensajes.Add(texto)
+            SyncLock respuestas
+                If respuestas.Count > 0 AndAlso TypeOf respuestas.Peek() Is DialogResult Then r = respuestas.Dequeue()
+            End SyncLock
+            If r Is Nothing Then r = DialogResult.OK
+            Dim boton = modal.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = CType(r, DialogResult))
+            If boton Is Nothing Then boton = modal.Controls.OfType(Of Button)().First()
+            boton.PerformClick()
+        Else
+            SyncLock respuestas
+                If respuestas.Count > 0 AndAlso TypeOf respuestas.Peek() Is Action(Of Form) Then r = respuestas.Dequeue()
+            End SyncLock
+            If r IsNot Nothing Then CType(r, Action(Of Form))(modal)
+        End If
+    End Sub
+
+    Private plantilla As String
+    ''' <summary>Base de datos de las pruebas: la del programa, u otra si LORROREX_BD la nombra.</summary>
+    Public ReadOnly BD As String = If(Environment.GetEnvironmentVariable("LORROREX_BD"), "lorrorexdat")
+
+    ''' <summary>
+    ''' Conecta como lo hace Sub Main cuando se acepta la conexión local, con la tienda y la caja
+    ''' de TPVDorbeNex.ini, sobre una base de datos limpia: la primera vez el programa crea sus
+    ''' tablas (Sincronizar, CONTROL 2) y se guarda una copia que las siguientes pruebas cargan.
+    ''' </summary>
+    Public Sub BaseLimpia()
+        If plantilla Is Nothing Then
+            Consola("bash", RaizProyecto() & "/.ci/db.sh --vaciar")
+            Conectar()
+            EnInterfaz(Sub()
+                           Dim f As New LorroRex.Sincronizar
+                           f.CONTROL = 2
+                           f.ShowDialog()
+                       End Sub)
+            plantilla = IO.Path.GetTempFileName()
+            IO.File.WriteAllText(plantilla, Consola("mysqldump", "-uroot " & BD))
+        Else
+            Consola("mysql", "-uroot -e ""DROP DATABASE " & BD & "; CREATE DATABASE " & BD & """")
+            Consola("mysql", "-uroot " & BD, IO.File.ReadAllText(plantilla))
+        End If
+        Conectar()
+        EnInterfaz(Sub() LorroRex.Leer_Parametros_Iniciales())
+    End Sub
+
+    ''' <summary>Carpeta raíz del proyecto (las pruebas corren en tests/bin/Release/net48).</summary>
+    Public Function RaizProyecto() As String
+        Return IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../.."))
+    End Function
+
+    Public Sub Conectar()
+        LorroRex.nTienda = "TIENDA1"
+        LorroRex.nCaja = "1"
+        LorroRex.PrefijoBDAPS = "ps"
+        LorroRex.MarcaTienda = "LR"
+        LorroRex.BaseDeDatos = BD
+        LorroRex.IPBDA = "127.0.0.1"
+        LorroRex.PuertoBDA = "3306"
+        LorroRex.UsuarioBDA = "ulorrorex"
+        LorroRex.PasswordBDA = "PASSWORD_PLACEHOLDER"
+        LorroRex.DominioTienda = ""
+        LorroRex.IDMarca = "DRASADEX"
+        LorroRex.dbConnection = LorroRex.defConexion()
+        LorroRex.dbCommand = LorroRex.dbConnection.CreateCommand
+    End Sub
+
+    ''' <summary>Ejecuta un programa, con la entrada dada, y devuelve su salida; falla si termina con error.</summary>
+    Public Function Consola(programa As String, argumentos As String, Optional entrada As String = Nothing) As String
+        Dim inicio As New ProcessStartInfo(programa, argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True,
+            .RedirectStandardError = True, .RedirectStandardInput = entrada IsNot Nothing}
+        Using p = Process.Start(inicio)
+            If entrada IsNot Nothing Then
+                p.StandardInput.Write(entrada)
+                p.StandardInput.Close()
+            End If
+            Dim salida = p.StandardOutput.ReadToEnd()
+            Dim errores = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New Exception(programa & ": " & errores)
+            Return salida
+        End Using
+    End Function
+
+    ''' <summary>Primer valor de una consulta a la base de datos local.</summary>
+    Public Function Valor(sql As String) As Object
+        Using c As New MySql.Data.MySqlClient.MySqlConnection("Server=127.0.0.1;Port=3306;Database=" & BD & ";Uid=ulorrorex;Pwd=PASSWORD_PLACEHOLDER;SslMode=None")
+            c.Open()
+            Return New MySql.Data.MySqlClient.MySqlCommand(sql, c).ExecuteScalar()
+        End Using
+    End Function
+
+End Module

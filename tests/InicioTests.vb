@@ -1,0 +1,31 @@
+' Arranque: lectura de TPVDorbeNex.ini, licencia rechazada, conexión local y creación de tablas.
+Public Class InicioTests
+
+    <Fact>
+    Public Sub LaLicenciaSinServidorDeControlSeRechaza()
+        Dim aceptada As Boolean = True
+        LorroRex.IPServidor = "127.0.0.1"
+        EnInterfaz(Sub() aceptada = LorroRex.Comprobar_Licencia("", False, False))
+        Assert.False(aceptada)
+        Assert.False(String.IsNullOrEmpty(LorroRex.NumLicencia))
+        Assert.Contains(Mensajes, Function(m) m.Contains("alritor_ucontro"))
+    End Sub
+
+    <Fact>
+    Public Sub CrearTablasSirveEnBaseNuevaYEnLaExistente()
+        Consola("bash", RaizProyecto() & "/.ci/db.sh --vaciar")
+        Conectar()
+        For vez = 1 To 2
+            EnInterfaz(Sub()
+                           Dim f As New LorroRex.Sincronizar
+                           f.CONTROL = 2
+                           f.ShowDialog()
+                       End Sub)
+            Assert.Empty(Mensajes)
+        Next
+        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_usuarios")))
+        Assert.Equal("admin", Valor("SELECT password FROM tpv_usuarios WHERE id=1 AND nombre='Administrador' AND tipo=0"))
+        Assert.NotNull(Valor("SELECT 1 FROM information_schema.tables WHERE table_schema='" & BD & "' AND table_name='tpv_gestion'"))
+    End Sub
+
+End Class
