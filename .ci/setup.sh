@@ -1,8 +1,9 @@
 #!/usr/bin/env bash
-# Instala lo que el programa necesita en Debian y arranca MariaDB con la base de datos local.
+# Instala lo que el programa necesita en Debian, arranca MariaDB con la base de datos local y
+# deja una impresora PDF.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-paquetes="mono-complete xvfb xauth mariadb-server mariadb-client odbc-mariadb unixodbc cups cups-pdf cups-bsd"
+paquetes="mono-complete xvfb xauth mariadb-server mariadb-client odbc-mariadb unixodbc cups printer-driver-cups-pdf cups-bsd"
 faltan=""
 for p in $paquetes; do dpkg -s "$p" >/dev/null 2>&1 || faltan="$faltan $p"; done
 if [ -n "$faltan" ]; then
@@ -10,3 +11,8 @@ if [ -n "$faltan" ]; then
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $faltan >/dev/null
 fi
 bash .ci/db.sh
+# Impresora: CUPS con cups-pdf (los PDF quedan en ~/PDF), predeterminada.
+pgrep -x cupsd >/dev/null || cupsd
+for _ in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
+lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null
+lpadmin -d PDF

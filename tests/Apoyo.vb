@@ -44,7 +44,7 @@ Public Module Apoyo
                                End Sub)
         hilo.SetApartmentState(ApartmentState.STA)
         hilo.Start()
-        If Not hilo.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("La prueba no terminó")
+        If Not hilo.Join(TimeSpan.FromMinutes(1)) Then Throw New TimeoutException("La prueba no terminó")
         SyncLock respuestas
             respuestas.Clear()
         End SyncLock
@@ -65,12 +65,14 @@ Public Module Apoyo
             If r Is Nothing Then r = DialogResult.OK
             Dim boton = modal.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = CType(r, DialogResult))
             If boton Is Nothing Then boton = modal.Controls.OfType(Of Button)().First()
-            boton.PerformClick()
+            modal.BeginInvoke(New Action(AddressOf boton.PerformClick))
         Else
             SyncLock respuestas
                 If respuestas.Count > 0 AndAlso TypeOf respuestas.Peek() Is Action(Of Form) Then r = respuestas.Dequeue()
             End SyncLock
-            If r IsNot Nothing Then CType(r, Action(Of Form))(modal)
+            ' Fuera del Tick: el temporizador no vuelve a saltar mientras atiende uno, y la acción
+            ' puede abrir otros diálogos.
+            If r IsNot Nothing Then modal.BeginInvoke(CType(r, Action(Of Form)), modal)
         End If
     End Sub
 
@@ -147,5 +149,21 @@ Public Module Apoyo
             Return New MySql.Data.MySqlClient.MySqlCommand(sql, c).ExecuteScalar()
         End Using
     End Function
+
+    ''' <summary>Abre el menú principal como tras el arranque, entrando con el usuario dado en el Login que muestra.</summary>
+    Public Function Caratula(Optional usuario As String = "Administrador", Optional clave As String = "admin") As LorroRex.frmCaratula
+        Responder(CType(Sub(f) Entrar(f, usuario, clave), Action(Of Form)))
+        Dim c As New LorroRex.frmCaratula
+        c.Show()
+        Return c
+    End Function
+
+    ''' <summary>Elige el usuario en el Login, escribe la contraseña y pulsa Aceptar.</summary>
+    Public Sub Entrar(f As Form, usuario As String, clave As String)
+        Dim l = CType(f, LorroRex.Login)
+        l.cbUsuarios.SelectedIndex = l.cbUsuarios.Items.IndexOf(usuario)
+        l.PasswordTextBox.Text = clave
+        l.OK.PerformClick()
+    End Sub
 
 End Module

@@ -28,4 +28,27 @@ Public Class InicioTests
         Assert.NotNull(Valor("SELECT 1 FROM information_schema.tables WHERE table_schema='" & BD & "' AND table_name='tpv_gestion'"))
     End Sub
 
+    <Fact>
+    Public Sub ElLoginPideUsuarioYContraseñaYAbreElMenuDeSuPerfil()
+        BaseLimpia()
+        Dim menus As Boolean
+        EnInterfaz(Sub()
+                       Responder(CType(Sub(f)
+                                           Dim l = CType(f, LorroRex.Login)
+                                           l.cbUsuarios.SelectedIndex = -1
+                                           l.cbUsuarios.Text = ""
+                                           l.OK.PerformClick()
+                                           Entrar(f, "Administrador", "mala")
+                                           Entrar(f, "Administrador", "admin")
+                                       End Sub, Action(Of Form)))
+                       Dim c As New LorroRex.frmCaratula
+                       c.Show()
+                       menus = c.ProveedoresToolStripMenuItem.Enabled AndAlso c.EstadísticasToolStripMenuItem.Visible
+                   End Sub)
+        Assert.Equal({"Seleccione un usuario", "Contraseña de acceso incorrecta"}, Mensajes.ToArray())
+        Assert.Equal(1, LorroRex.IdUsuario)
+        Assert.Equal(0, LorroRex.TipoUsuario)
+        Assert.True(menus)
+    End Sub
+
 End Class
