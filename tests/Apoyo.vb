@@ -13,6 +13,8 @@ Public Module Apoyo
     ''' <summary>Textos de los MessageBox que el programa ha mostrado durante la prueba.</summary>
     Public ReadOnly Mensajes As New List(Of String)
     Private ReadOnly atendidos As New HashSet(Of Form)
+    ''' <summary>Cuando no queda ningún diálogo, termina el bucle de mensajes del hilo (Application.Run de Sub Main).</summary>
+    Public SalirDelBucle As Boolean
 
     ''' <summary>Encola respuestas en el orden en que el programa abrirá sus diálogos.</summary>
     Public Sub Responder(ParamArray r() As Object)
@@ -27,6 +29,7 @@ Public Module Apoyo
     Public Sub EnInterfaz(accion As Action)
         Dim fallo As Exception = Nothing
         Mensajes.Clear()
+        SalirDelBucle = False
         Dim hilo As New Thread(Sub()
                                    Dim t As New Windows.Forms.Timer With {.Interval = 150}
                                    AddHandler t.Tick, AddressOf Atender
@@ -53,7 +56,10 @@ Public Module Apoyo
 
     Private Sub Atender(sender As Object, e As EventArgs)
         Dim modal = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-        If modal Is Nothing Then Return
+        If modal Is Nothing Then
+            If SalirDelBucle Then Application.ExitThread()
+            Return
+        End If
         Dim r As Object = Nothing
         If modal.GetType().Name = "MessageBoxForm" Then
             Dim texto = CStr(modal.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(modal))

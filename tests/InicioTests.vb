@@ -2,6 +2,30 @@
 Public Class InicioTests
 
     <Fact>
+    Public Sub ElArranqueLeeElIniYConLaLicenciaRechazadaUsaLaConexionLocal()
+        BaseLimpia()
+        LorroRex.nTienda = Nothing
+        Dim menuVisible As Boolean
+        Responder(DialogResult.Yes,
+                  CType(Sub(f) Entrar(f, "Administrador", "admin"), Action(Of Form)),
+                  CType(Sub(f)
+                            menuVisible = CType(f, LorroRex.frmCaratula).EstadísticasToolStripMenuItem.Visible
+                            SalirDelBucle = True
+                            f.Hide()
+                        End Sub, Action(Of Form)))
+        EnInterfaz(AddressOf LorroRex.Mod_Inicial.Main)
+        Assert.Equal("TIENDA1", LorroRex.nTienda)
+        Assert.Equal("1", LorroRex.nCaja)
+        Assert.True(LorroRex.ConexionLocalActiva)
+        Assert.Equal("127.0.0.1", LorroRex.IPServidor)
+        Assert.Equal("ps", LorroRex.PrefijoBDAPS)
+        Assert.Equal("LR", LorroRex.MarcaTienda)
+        Assert.Contains(Mensajes, Function(m) m.Contains("¿Desea utilizar TEMPORALMENTE la conexión local?"))
+        Assert.Equal("lorrorexdat", LorroRex.BaseDeDatos)
+        Assert.True(menuVisible)
+    End Sub
+
+    <Fact>
     Public Sub LaLicenciaSinServidorDeControlSeRechaza()
         Dim aceptada As Boolean = True
         LorroRex.IPServidor = "127.0.0.1"

@@ -12,6 +12,13 @@ Namespace Syncfusion.Windows.Forms.Tools
 
     Public Class MonthCalendarAdv
         Inherits Control
+        Implements ISupportInitialize
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
 
         Public Property AllowMultipleSelection As Boolean
         Public Property Culture As CultureInfo = CultureInfo.CurrentCulture
