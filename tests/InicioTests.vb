@@ -36,19 +36,22 @@ Public Class InicioTests
     End Sub
 
     <Fact>
-    Public Sub CrearTablasSirveEnBaseNuevaYEnLaExistente()
+    Public Sub LasTablasSeCreanAlArrancarYLosMenusLasVuelvenACrearYComprobar()
         Consola("bash", RaizProyecto() & "/.ci/db.sh --vaciar")
         Conectar()
-        For vez = 1 To 2
-            EnInterfaz(Sub()
-                           Dim f As New LorroRex.Sincronizar
-                           f.CONTROL = 2
-                           f.ShowDialog()
-                       End Sub)
-            Assert.Empty(Mensajes)
-        Next
-        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_usuarios")))
+        Responder(DialogResult.Yes)
+        EnInterfaz(AddressOf LorroRex.Leer_Parametros_Iniciales)
+        Assert.Contains(Mensajes, Function(m) m.Contains("¿Desea crearlas?"))
         Assert.Equal("admin", Valor("SELECT password FROM tpv_usuarios WHERE id=1 AND nombre='Administrador' AND tipo=0"))
+        EnInterfaz(Sub()
+                       Dim c = Caratula()
+                       Responder(DialogResult.Yes)
+                       c.CrearTablasToolStripMenuItem.PerformClick()
+                       Valor("DROP TABLE tpv_gestion")
+                       c.ComprobarTablasToolStripMenuItem.PerformClick()
+                   End Sub)
+        Assert.Equal({"¿Está seguro que desea crear las tablas?"}, Mensajes.ToArray())
+        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_usuarios")))
         Assert.NotNull(Valor("SELECT 1 FROM information_schema.tables WHERE table_schema='" & BD & "' AND table_name='tpv_gestion'"))
     End Sub
 
