@@ -3,7 +3,7 @@
 # deja una impresora PDF.
 set -euo pipefail
 cd "$(dirname "$0")/.."
-paquetes="mono-complete xvfb xauth mariadb-server mariadb-client odbc-mariadb unixodbc cups printer-driver-cups-pdf cups-bsd"
+paquetes="mono-complete xvfb xauth mariadb-server mariadb-client odbc-mariadb unixodbc cups printer-driver-cups-pdf cups-bsd poppler-utils"
 faltan=""
 for p in $paquetes; do dpkg -s "$p" >/dev/null 2>&1 || faltan="$faltan $p"; done
 if [ -n "$faltan" ]; then
@@ -16,3 +16,6 @@ pgrep -x cupsd >/dev/null || cupsd
 for _ in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
 lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd -E 2>/dev/null
 lpadmin -d PDF
+# Puerto de la impresora en el registro (Mono lo guarda en carpetas), que el cajón portamonedas consulta.
+d="/etc/mono/registry/LocalMachine/software/microsoft/windows nt/currentversion/print/printers/pdf"
+mkdir -p "$d" && printf '<values>\n<value name="port"\ntype="string">cups-pdf:/</value>\n</values>\n' > "$d/values.xml"

@@ -329,7 +329,7 @@ Public Class Buscador_G
                 objTicket = Nothing
                 ' The parameters are cleared in Finally because dbCommand is shared, and leftover
                 ' parameters would carry over into its next use.
-                sqlCadena = "UPDATE tpv_tickets_lineas FIELDS SET Cliente = @Cliente WHERE BarrasTicket= @BarrasTicket"
+                sqlCadena = "UPDATE tpv_tickets_lineas FIELDS SET Cliente = ? WHERE BarrasTicket= ?"
                 dbCommand.CommandText = sqlCadena
                 dbCommand.Parameters.Clear()
                 Dim pCliente As System.Data.IDbDataParameter = dbCommand.CreateParameter()

@@ -127,7 +127,7 @@ MyError:
         ' Error 53 (file not found) means the product has no photo and shows no message. Any other
         ' error is shown. Both cases fall back to sin_imagen.jpg.
         If Err.Number <> 53 Then MsgBox(Err.Description & " " & Err.Number)
-        Me.Foto_articulo.Image = System.Drawing.Image.FromFile(Application.StartupPath & "\sin_imagen.jpg")
+        Me.Foto_articulo.Image = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "sin_imagen.jpg"))
 
     End Sub
 

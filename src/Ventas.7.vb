@@ -173,7 +173,7 @@ ErrorHandler:
 
         ' sin_imagen.jpg must exist in the startup folder. Otherwise FromFile throws before any
         ' line is added.
-        Foto_articulo.Image = Image.FromFile(Application.StartupPath & "\sin_imagen.jpg")
+        Foto_articulo.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "sin_imagen.jpg"))
 
         Descripcion = InputBox("Introduzca descripción:", "Producto 0", "Producto 0")
         If Trim(Descripcion) = "" Then Exit Sub

@@ -45,7 +45,7 @@ Partial Public Class Ventas
         If MessageBox.Show(lblCliente.Text + " dispone de " + CStr(lPuntos) + " puntos. ¿Desea cambiar puntos por Euros?", "Cambiar puntos por Euros", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
 
         ' The discount line has no article, so the placeholder photo is shown.
-        Foto_articulo.Image = Image.FromFile(Application.StartupPath & "\sin_imagen.jpg")
+        Foto_articulo.Image = Image.FromFile(IO.Path.Combine(Application.StartupPath, "sin_imagen.jpg"))
         PuntosEuros = InputBox("Introduzca puntos a usar (use un número entero)", "Puntos", CStr(lPuntos))
         If Not IsNumeric(PuntosEuros) Then Exit Sub
         ' CInt rounds decimals to the nearest even integer, so "2.5" becomes 2 and "3.5" becomes

@@ -410,6 +410,7 @@ Public Class clsClientes
             If vValor Is Nothing Then vValor = ""
             Parametro.Value = vValor
             Comando.Parameters.Add(Parametro)
+            Comando.CommandText = System.Text.RegularExpressions.Regex.Replace(Comando.CommandText, vNombre & "\b", "?")
             Using Lector As IDataReader = Comando.ExecuteReader()
                 Tabla.Load(Lector)
             End Using
@@ -425,6 +426,7 @@ Public Class clsClientes
         If vValor Is Nothing Then vValor = ""
         Parametro.Value = vValor
         dbCommand.Parameters.Add(Parametro)
+        dbCommand.CommandText = System.Text.RegularExpressions.Regex.Replace(dbCommand.CommandText, vNombre & "\b", "?")
     End Sub
 
     Private Sub Agregar_Parametros_Cliente()

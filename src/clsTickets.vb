@@ -326,7 +326,7 @@ Public Class clsTickets
 
                 ' Stock is adjusted per line, using the line's article barcode and the current
                 ' store.
-                ACTUALIZAR_STOCK(row("CodigoBarras"), -nCantidad, False, nTienda)
+                ACTUALIZAR_STOCK(row("CodigoBarras"), -row("Cantidad"), False, nTienda)
                 miLineaCancelada = Nothing
             Next
         End If

@@ -69,7 +69,7 @@ Public Module Apoyo
                 If respuestas.Count > 0 AndAlso TypeOf respuestas.Peek() Is DialogResult Then r = respuestas.Dequeue()
             End SyncLock
             If r Is Nothing Then r = DialogResult.OK
-            Dim boton = modal.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = CType(r, DialogResult))
+            Dim boton = modal.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.DialogResult = CType(r, DialogResult) OrElse b.Text = CType(r, DialogResult).ToString())
             If boton Is Nothing Then boton = modal.Controls.OfType(Of Button)().First()
             modal.BeginInvoke(New Action(AddressOf boton.PerformClick))
         Else
@@ -134,10 +134,11 @@ Public Module Apoyo
     ''' <summary>Ejecuta un programa, con la entrada dada, y devuelve su salida; falla si termina con error.</summary>
     Public Function Consola(programa As String, argumentos As String, Optional entrada As String = Nothing) As String
         Dim inicio As New ProcessStartInfo(programa, argumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True,
-            .RedirectStandardError = True, .RedirectStandardInput = entrada IsNot Nothing}
+            .RedirectStandardError = True, .RedirectStandardInput = entrada IsNot Nothing, .StandardOutputEncoding = Text.Encoding.UTF8}
         Using p = Process.Start(inicio)
             If entrada IsNot Nothing Then
-                p.StandardInput.Write(entrada)
+                Dim bytes = Text.Encoding.UTF8.GetBytes(entrada)
+                p.StandardInput.BaseStream.Write(bytes, 0, bytes.Length)
                 p.StandardInput.Close()
             End If
             Dim salida = p.StandardOutput.ReadToEnd()
