@@ -6,5 +6,8 @@ cd "$(dirname "$0")"
 bash .ci/setup.sh
 dotnet build src/LorroRex.vbproj -c Release -nologo -v q -clp:ErrorsOnly
 cd src/bin/Release/net48
+# Carpeta de imágenes C:\EvvoLin\LorroRex\Imagenes: Mono escribe sus ficheros en ./C:/EvvoLin/... y busca la
+# carpeta por su nombre literal; el enlace hace que ambas sean la misma.
+mkdir -p "C:/EvvoLin/LorroRex/Imagenes" && ln -sfn "$PWD/C:/EvvoLin/LorroRex/Imagenes" 'C:\EvvoLin\LorroRex\Imagenes'
 export MONO_IOMAP=all
 if [ -n "${DISPLAY:-}" ]; then exec mono LorroRex.exe; else exec xvfb-run -a mono LorroRex.exe; fi

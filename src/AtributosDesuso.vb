@@ -132,7 +132,7 @@ salir:
             If ListView1.Items(cont).Checked Then
                 ' Borra los elementos de Combinaciones
                 dbCommand.Parameters.Clear()
-                dbCommand.CommandText = "DELETE ATR FROM tpv_productos_atributos ATR LEFT JOIN tpv_productos_combinacion C ON ATR.id_combinacion = C.id_combinacion WHERE ATR.id_combinacion= @idcombi"
+                dbCommand.CommandText = "DELETE ATR FROM tpv_productos_atributos ATR LEFT JOIN tpv_productos_combinacion C ON ATR.id_combinacion = C.id_combinacion WHERE ATR.id_combinacion= ?"
                 ' SubItems(7) is the id_combi column and SubItems(5) is ean13; the column order
                 ' built in the loaders must stay the same.
                 dbCommand.Parameters.AddWithValue("@idcombi", ListView1.Items(cont).SubItems(7).Text)
@@ -140,7 +140,7 @@ salir:
                 dbCommand.Parameters.Clear()
 
                 ' Borra de tpv_productos_tienda
-                dbCommand.CommandText = "DELETE FROM tpv_productos_tienda WHERE ean13= @ean13"
+                dbCommand.CommandText = "DELETE FROM tpv_productos_tienda WHERE ean13= ?"
                 ' This removes the stock rows for this ean13 in every store, not only the current
                 ' one.
                 dbCommand.Parameters.AddWithValue("@ean13", ListView1.Items(cont).SubItems(5).Text)

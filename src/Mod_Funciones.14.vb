@@ -329,13 +329,14 @@ Partial Module Mod_Funciones
                     esr.WriteLine("@echo off")
                     ' The "<" redirection works only under cmd, which is why the mysql call is
                     ' written into a batch file instead of being started directly. The .sql path
-                    ' is quoted so that folders with spaces stay one argument.
-                    esr.WriteLine(CurDir() & "\mysql.exe --user=" & UsuarioBDA & " --password=" & PasswordBDA & " < """ & .FileName & """")
+                    ' is quoted so that folders with spaces stay one argument. The backup names no
+                    ' database, so mysql is given the one to load it into.
+                    esr.WriteLine(CurDir() & "\mysql.exe --user=" & UsuarioBDA & " --password=" & PasswordBDA & " " & BaseDeDatos & " < """ & .FileName & """")
                     esr.Close()
                     ' WaitForExit holds the form until cmd and mysql finish, so the message and
                     ' the deletion of the batch file come after the restore. fs.Name is the full
-                    ' path of the batch file.
-                    Process.Start(fs.Name).WaitForExit()
+                    ' path of the batch file, run by cmd as Windows runs a .bat.
+                    Process.Start("cmd.exe", "/c """ & fs.Name & """").WaitForExit()
                     MsgBox("Restauración realizada satisfactoriamente!", MsgBoxStyle.Information, "Notificación del sistema")
 
                     Borra_bat = New FileInfo(fs.Name)

@@ -4,7 +4,7 @@ Public Class ProductosProveedores
     End Sub
 
     Private Sub Cargar_Productos()
-        Dim distintos As DataSet = DATOS_TABLA("SELECT tpv_productos.id AS ID, tpv_productos.nombre AS NOMBRE, tpv_categorias.nombre AS CAT, tpv_productos.referencia AS REF, tpv_proveedores.Nombre AS PROV, tpv_proveedores.Codigo AS CODPROV FROM tpv_productos LEFT JOIN tpv_categorias ON tpv_productos.categoria = tpv_categorias.id LEFT JOIN tpv_proveedores ON tpv_productos.proveedor = tpv_proveedores.Codigo ORDER BY tpv_productos.nombre")
+        Dim distintos As DataSet = DATOS_TABLA("SELECT tpv_productos.id AS ID, tpv_productos.nombre AS NOMBRE, tpv_categorias.nombre AS CAT, tpv_productos.referencia AS REF, tpv_proveedores.Nombre AS PROV, tpv_productos.proveedor AS CODPROV FROM tpv_productos LEFT JOIN tpv_categorias ON tpv_productos.categoria = tpv_categorias.id LEFT JOIN tpv_proveedores ON tpv_productos.proveedor = tpv_proveedores.Codigo ORDER BY tpv_productos.nombre")
         Dim itmX As ListViewItem
         Dim x As Object
 

@@ -229,8 +229,8 @@ control:
             dbCommand.Parameters.AddWithValue("fecha", "" & FechaMySQL(Fecha.Value.Date))
             dbCommand.ExecuteNonQuery()
             dbCommand.Parameters.Clear()
-            ' Stock goes up by the entered quantity. Removing the product later subtracts the same
-            ' amount.
+            ' Stock goes down by the entered quantity (ACTUALIZAR_STOCK subtracts). Removing the
+            ' product later puts the same amount back.
             ACTUALIZAR_STOCK(txtBarras.Text, Cantidad.DecimalValue, False, cbTiendas.Text)
 
             linea = New ListViewItem
