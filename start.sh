@@ -9,5 +9,5 @@ cd src/bin/Release/net48
 # Carpeta de imágenes C:\EvvoLin\LorroRex\Imagenes: Mono escribe sus ficheros en ./C:/EvvoLin/... y busca la
 # carpeta por su nombre literal; el enlace hace que ambas sean la misma.
 mkdir -p "C:/EvvoLin/LorroRex/Imagenes" && ln -sfn "$PWD/C:/EvvoLin/LorroRex/Imagenes" 'C:\EvvoLin\LorroRex\Imagenes'
-export MONO_IOMAP=all
+export MONO_IOMAP=all http_proxy=http://127.0.0.1:8089
 if [ -n "${DISPLAY:-}" ]; then exec mono LorroRex.exe; else exec xvfb-run -a mono LorroRex.exe; fi

@@ -19,3 +19,9 @@ lpadmin -d PDF
 # Puerto de la impresora en el registro (Mono lo guarda en carpetas), que el cajón portamonedas consulta.
 d="/etc/mono/registry/LocalMachine/software/microsoft/windows nt/currentversion/print/printers/pdf"
 mkdir -p "$d" && printf '<values>\n<value name="port"\ntype="string">cups-pdf:/</value>\n</values>\n' > "$d/values.xml"
+# Pasarela SMS de pruebas (stubs/PasarelaSMS): el programa llega a ella como proxy HTTP (http_proxy).
+if ! (exec 3<>/dev/tcp/127.0.0.1/8089) 2>/dev/null; then
+  dotnet build stubs/PasarelaSMS/PasarelaSMS.vbproj -c Release -nologo -v q -clp:ErrorsOnly >/dev/null
+  mkdir -p "$HOME/LorroRex/SMS"
+  setsid nohup mono stubs/PasarelaSMS/bin/Release/net48/PasarelaSMS.exe 8089 "$HOME/LorroRex/SMS/enviados.txt" >/dev/null 2>&1 < /dev/null &
+fi

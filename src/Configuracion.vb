@@ -39,6 +39,7 @@ Public Class Configuracion
         Parametro.ParameterName = sNombre
         Parametro.Value = sValor
         dbCommand.Parameters.Add(Parametro)
+        dbCommand.CommandText = System.Text.RegularExpressions.Regex.Replace(dbCommand.CommandText, sNombre & "\b", "?")
     End Sub
 
     Private Sub Leer_Datos()

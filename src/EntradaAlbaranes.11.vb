@@ -186,20 +186,20 @@ Partial Public Class EntradaAlbaranes
                 ' written into the SQL through MySqlNumero, so their format depends on that
                 ' helper.
                 Dim comando As String = "INSERT INTO tpv_albaranes " &
-                        "SET proveedor= @proveedor," &
-                        "albaran=@albaran," &
-                        "fecha=@fecha," &
-                        "tienda=@tienda," &
-                        "ean13=@ean13," &
-                        "referencia=@referencia," &
-                        "nombre=@nombre," &
+                        "SET proveedor= ?," &
+                        "albaran=?," &
+                        "fecha=?," &
+                        "tienda=?," &
+                        "ean13=?," &
+                        "referencia=?," &
+                        "nombre=?," &
                         "coste=" & MySqlNumero(coste) & "," &
                         "pvp=" & MySqlNumero(precio) & "," &
                         "tipoiva=1," &
-                        "categoria=@categoria," &
+                        "categoria=?," &
                         "cantidad=" & MySqlNumero(cantidad) & "," &
-                        "color=@color," &
-                        "talla=@talla," &
+                        "color=?," &
+                        "talla=?," &
                         "descripcion_corta= '',descripcion='',fotos=''"
 
                 ' dbCommand is shared, so its parameters are cleared before binding to keep values
@@ -372,20 +372,20 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
                 Dim comando As String = "INSERT INTO tpv_albaranes " &
-                        "SET proveedor= @proveedor," &
-                        "albaran=@albaran," &
-                        "fecha=@fecha," &
-                        "tienda=@tienda," &
-                        "ean13=@ean13," &
-                        "referencia=@referencia," &
-                        "nombre=@nombre," &
+                        "SET proveedor= ?," &
+                        "albaran=?," &
+                        "fecha=?," &
+                        "tienda=?," &
+                        "ean13=?," &
+                        "referencia=?," &
+                        "nombre=?," &
                         "coste=" & MySqlNumero(coste) & "," &
                         "pvp=" & MySqlNumero(precio) & "," &
                         "tipoiva=1," &
-                        "categoria=@categoria," &
+                        "categoria=?," &
                         "cantidad=" & MySqlNumero(cantidad) & "," &
-                        "color=@color," &
-                        "talla=@talla," &
+                        "color=?," &
+                        "talla=?," &
                         "descripcion_corta= '',descripcion='',fotos=''"
 
                 dbCommand.Parameters.Clear()

@@ -128,20 +128,20 @@ Partial Public Class EntradaAlbaranes
 
                 Dim eltxtINSERT As String = "" & _
                     "INSERT INTO tpv_albaranes SET " & _
-                    "proveedor= @proveedor," & _
-                    "albaran=@albaran," & _
-                    "fecha=@fecha," & _
-                    "tienda=@tienda," & _
-                    "ean13=@ean13," & _
-                    "referencia=@referencia," & _
-                    "nombre=@nombre," & _
-                    "coste=@coste," & _
-                    "pvp=@pvp," & _
+                    "proveedor= ?," & _
+                    "albaran=?," & _
+                    "fecha=?," & _
+                    "tienda=?," & _
+                    "ean13=?," & _
+                    "referencia=?," & _
+                    "nombre=?," & _
+                    "coste=?," & _
+                    "pvp=?," & _
                     "tipoiva=1," & _
-                    "categoria=@categoria," & _
-                    "cantidad=@cantidad," & _
-                    "color=@color," & _
-                    "talla=@talla," & _
+                    "categoria=?," & _
+                    "cantidad=?," & _
+                    "color=?," & _
+                    "talla=?," & _
                     "descripcion_corta= ''," & _
                     "descripcion=''," & _
                     "fotos=''"
@@ -314,20 +314,20 @@ fin:
 
                 Dim eltxtINSERT As String = "" & _
                     "INSERT INTO tpv_albaranes SET " & _
-                    "proveedor= @proveedor," & _
-                    "albaran=@albaran," & _
-                    "fecha=@fecha," & _
-                    "tienda=@tienda," & _
-                    "ean13=@ean13," & _
-                    "referencia=@referencia," & _
-                    "nombre=@nombre," & _
-                    "coste=@coste," & _
-                    "pvp=@pvp," & _
+                    "proveedor= ?," & _
+                    "albaran=?," & _
+                    "fecha=?," & _
+                    "tienda=?," & _
+                    "ean13=?," & _
+                    "referencia=?," & _
+                    "nombre=?," & _
+                    "coste=?," & _
+                    "pvp=?," & _
                     "tipoiva=1," & _
-                    "categoria=@categoria," & _
-                    "cantidad=@cantidad," & _
-                    "color=@color," & _
-                    "talla=@talla," & _
+                    "categoria=?," & _
+                    "cantidad=?," & _
+                    "color=?," & _
+                    "talla=?," & _
                     "descripcion_corta= ''," & _
                     "descripcion=''," & _
                     "fotos=''"

@@ -198,20 +198,20 @@ Partial Public Class EntradaAlbaranes
                 ' form events run before the next row is read.
                 Application.DoEvents()
 
-                strSql = "INSERT INTO tpv_albaranes SET proveedor= @proveedor" + _
-                         ",albaran=@albaran" + _
-                         ",fecha=@fecha" + _
-                         ",tienda=@tienda" + _
-                         ",ean13=@ean13" + _
-                         ",referencia=@referencia" + _
-                         ",nombre=@nombre" + _
-                         ",coste=@coste" + _
-                         ",pvp=@pvp" + _
+                strSql = "INSERT INTO tpv_albaranes SET proveedor= ?" + _
+                         ",albaran=?" + _
+                         ",fecha=?" + _
+                         ",tienda=?" + _
+                         ",ean13=?" + _
+                         ",referencia=?" + _
+                         ",nombre=?" + _
+                         ",coste=?" + _
+                         ",pvp=?" + _
                          ",tipoiva=1" + _
-                         ",categoria=@categoria" + _
-                         ",cantidad=@cantidad" + _
-                         ",color=@color" + _
-                         ",talla=@talla" + _
+                         ",categoria=?" + _
+                         ",cantidad=?" + _
+                         ",color=?" + _
+                         ",talla=?" + _
                          ",descripcion_corta= ''" + _
                          ",descripcion=''" + _
                          ",fotos=''"
@@ -397,20 +397,20 @@ Partial Public Class EntradaAlbaranes
                     COLORES_TIFFOSI(CodigoColor, Color, 1)
 
 
-                    strSql = "INSERT INTO tpv_albaranes SET proveedor= @proveedor" + _
-                             ",albaran=@albaran" + _
-                             ",fecha=@fecha" + _
-                             ",tienda=@tienda" + _
-                             ",ean13=@ean13" + _
-                             ",referencia=@referencia" + _
-                             ",nombre=@nombre" + _
-                             ",coste=@coste" + _
-                             ",pvp=@pvp" + _
+                    strSql = "INSERT INTO tpv_albaranes SET proveedor= ?" + _
+                             ",albaran=?" + _
+                             ",fecha=?" + _
+                             ",tienda=?" + _
+                             ",ean13=?" + _
+                             ",referencia=?" + _
+                             ",nombre=?" + _
+                             ",coste=?" + _
+                             ",pvp=?" + _
                              ",tipoiva=1" + _
-                             ",categoria=@categoria" + _
-                             ",cantidad=@cantidad" + _
-                             ",color=@color" + _
-                             ",talla=@talla" + _
+                             ",categoria=?" + _
+                             ",cantidad=?" + _
+                             ",color=?" + _
+                             ",talla=?" + _
                              ",descripcion_corta= ''" + _
                              ",descripcion=''" + _
                              ",fotos=''"

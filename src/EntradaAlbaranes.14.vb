@@ -108,8 +108,8 @@ Partial Public Class EntradaAlbaranes
                 ' Lets the progress label repaint while the loop runs on the UI thread.
                 System.Windows.Forms.Application.DoEvents()
 
-                Criterio = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=" & MySqlNumero(Coste) & ",pvp=" & MySqlNumero(Pvp) & ",tipoiva=1,categoria='" & FechaL & "',cantidad=" & MySqlNumero(Cantidad) & ",color=@color" & _
-                ",talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+                Criterio = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=?,ean13=?,referencia=?,nombre=?,coste=" & MySqlNumero(Coste) & ",pvp=" & MySqlNumero(Pvp) & ",tipoiva=1,categoria='" & FechaL & "',cantidad=" & MySqlNumero(Cantidad) & ",color=?" & _
+                ",talla=?,descripcion_corta= '',descripcion='',fotos=''"
 
                 dbCommand.CommandText = Criterio
                 ' dbCommand is shared, so its parameters are cleared before and after each insert.
@@ -275,8 +275,8 @@ Partial Public Class EntradaAlbaranes
                 lblProgreso.Text = "Preparando producto ... " & Referencia & " " & Nombre
                 System.Windows.Forms.Application.DoEvents()
 
-                Criterio = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=" & MySqlNumero(Coste) & ",pvp=" & MySqlNumero(Pvp) & ",tipoiva=1,categoria='" & Serial & "',cantidad=" & MySqlNumero(Cantidad) & ",color=@color" & _
-                ",talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+                Criterio = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=?,ean13=?,referencia=?,nombre=?,coste=" & MySqlNumero(Coste) & ",pvp=" & MySqlNumero(Pvp) & ",tipoiva=1,categoria='" & Serial & "',cantidad=" & MySqlNumero(Cantidad) & ",color=?" & _
+                ",talla=?,descripcion_corta= '',descripcion='',fotos=''"
 
                 dbCommand.CommandText = Criterio
                 dbCommand.Parameters.Clear()

@@ -100,7 +100,7 @@ Partial Public Class EntradaAlbaranes
 
                 ' The VAT type is fixed at 1, and the short description, description and photos
                 ' are stored empty.
-                sql = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha=@fecha,tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=@coste,pvp=@pvp,tipoiva=" & 1 & ",categoria=@categoria,cantidad=@cantidad,color=@color,talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+                sql = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha=?,tienda=?,ean13=?,referencia=?,nombre=?,coste=?,pvp=?,tipoiva=" & 1 & ",categoria=?,cantidad=?,color=?,talla=?,descripcion_corta= '',descripcion='',fotos=''"
 
                 dbCommand.CommandText = sql
                 ' dbCommand is shared, so parameters left over from any earlier command are

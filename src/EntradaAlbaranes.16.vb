@@ -136,27 +136,27 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
                 SQL = "INSERT INTO tpv_albaranes SET " _
-                & "proveedor=@proveedor," _
-                & "albaran=@albaran," _
-                & "fecha=@fecha," _
-                & "tienda=@tienda," _
-                & "ean13=@ean13," _
-                & "referencia=@referencia," _
-                & "nombre=@nombre," _
-                & "coste=@coste," _
-                & "pvp=@pvp," _
+                & "proveedor=?," _
+                & "albaran=?," _
+                & "fecha=?," _
+                & "tienda=?," _
+                & "ean13=?," _
+                & "referencia=?," _
+                & "nombre=?," _
+                & "coste=?," _
+                & "pvp=?," _
                 & "tipoiva=1," _
-                & "categoria=@categoria," _
-                & "cantidad=@cantidad," _
-                & "color=@color," _
-                & "talla=@talla," _
-                & "titulo=@titulo," _
-                & "descripcion_corta=@descripcion_corta," _
-                & "descripcion=@descripcion," _
-                & "etiquetas=@etiquetas," _
-                & "meta_titulo=@meta_titulo," _
-                & "meta_descripcion=@meta_descripcion," _
-                & "fotos=@fotos"
+                & "categoria=?," _
+                & "cantidad=?," _
+                & "color=?," _
+                & "talla=?," _
+                & "titulo=?," _
+                & "descripcion_corta=?," _
+                & "descripcion=?," _
+                & "etiquetas=?," _
+                & "meta_titulo=?," _
+                & "meta_descripcion=?," _
+                & "fotos=?"
 
                 dbCommand.CommandText = SQL
                 ' dbCommand is shared, so parameters from earlier commands must be removed first.

@@ -117,7 +117,7 @@ Partial Public Class EntradaAlbaranes
                 COLORES_TOMMYHILFIGER(Color, descripcion_corta, 1)
                 ' VAT type is always 1, and descripcion_corta, descripcion and fotos are always
                 ' stored empty.
-                Dim Mi_SQL As String = "INSERT INTO tpv_albaranes SET proveedor=@proveedor,albaran=@albaran,fecha=@fecha,tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=@coste,pvp=@pvp,tipoiva=1,categoria=@categoria,cantidad=@cantidad,color=@color,talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+                Dim Mi_SQL As String = "INSERT INTO tpv_albaranes SET proveedor=?,albaran=?,fecha=?,tienda=?,ean13=?,referencia=?,nombre=?,coste=?,pvp=?,tipoiva=1,categoria=?,cantidad=?,color=?,talla=?,descripcion_corta= '',descripcion='',fotos=''"
 
                 ' dbCommand is shared, so its parameters are cleared before this row's are added.
                 ' This keeps earlier values from carrying over.
@@ -289,7 +289,7 @@ Partial Public Class EntradaAlbaranes
                 lblProgreso.Text = "Preparando producto ... " & Referencia & " " & descripcion_corta
                 Application.DoEvents()
 
-                Dim Mi_SQL As String = "INSERT INTO tpv_albaranes SET proveedor=@proveedor,albaran=@albaran,fecha=@fecha,tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=@coste,pvp=@pvp,tipoiva=1,categoria=@categoria,cantidad=@cantidad,color=@color,talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+                Dim Mi_SQL As String = "INSERT INTO tpv_albaranes SET proveedor=?,albaran=?,fecha=?,tienda=?,ean13=?,referencia=?,nombre=?,coste=?,pvp=?,tipoiva=1,categoria=?,cantidad=?,color=?,talla=?,descripcion_corta= '',descripcion='',fotos=''"
 
                 dbCommand.CommandText = Mi_SQL
                 dbCommand.Parameters.Clear()

@@ -106,7 +106,7 @@ Partial Public Class EntradaAlbaranes
 
                 ' Each row is saved by its own ExecuteNonQuery. If a later row fails, the rows
                 ' already saved stay in the table.
-                dbCommand.CommandText = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=" & MySqlNumero(coste_sin_iva) & ",pvp=" & MySqlNumero(pvp_sin_iva) & ",tipoiva=1,categoria='" & categoria & "',cantidad=" & MySqlNumero(id_articulo) & ",color=@color,talla=@talla,descripcion_corta= '" & "" & "',descripcion='" & "" & "',fotos=''"
+                dbCommand.CommandText = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=?,ean13=?,referencia=?,nombre=?,coste=" & MySqlNumero(coste_sin_iva) & ",pvp=" & MySqlNumero(pvp_sin_iva) & ",tipoiva=1,categoria='" & categoria & "',cantidad=" & MySqlNumero(id_articulo) & ",color=?,talla=?,descripcion_corta= '" & "" & "',descripcion='" & "" & "',fotos=''"
                 dbCommand.Parameters.Clear()
                 dbCommand.Parameters.AddWithValue("@proveedor", TextBoxExt_00.Text)
                 dbCommand.Parameters.AddWithValue("@albaran", TextBoxExt_01.Text)
@@ -258,7 +258,7 @@ Partial Public Class EntradaAlbaranes
                 lblProgreso.Text = "Preparando producto ... " & ean13 & " " & categoria_padre
                 Application.DoEvents()
 
-                dbCommand.CommandText = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=" & MySqlNumero(coste_sin_iva) & ",pvp=" & MySqlNumero(pvp_sin_iva) & ",tipoiva=1,categoria='" & categoria & "',cantidad=" & MySqlNumero(id_articulo) & ",color=@color,talla=@talla,descripcion_corta= '" & "" & "',descripcion='" & "" & "',fotos=''"
+                dbCommand.CommandText = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha='" & FechaMySQL(Fecha.Value.Date) & "',tienda=?,ean13=?,referencia=?,nombre=?,coste=" & MySqlNumero(coste_sin_iva) & ",pvp=" & MySqlNumero(pvp_sin_iva) & ",tipoiva=1,categoria='" & categoria & "',cantidad=" & MySqlNumero(id_articulo) & ",color=?,talla=?,descripcion_corta= '" & "" & "',descripcion='" & "" & "',fotos=''"
                 dbCommand.Parameters.Clear()
                 dbCommand.Parameters.AddWithValue("@proveedor", TextBoxExt_00.Text)
                 dbCommand.Parameters.AddWithValue("@albaran", TextBoxExt_01.Text)

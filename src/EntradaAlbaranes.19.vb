@@ -101,20 +101,20 @@ Partial Public Class EntradaAlbaranes
                 System.Windows.Forms.Application.DoEvents()
 
                 sql = "INSERT INTO tpv_albaranes SET " & _
-                    "proveedor= @proveedor," & _
-                    "albaran=@albaran," & _
+                    "proveedor= ?," & _
+                    "albaran=?," & _
                     "fecha='" & FechaMySQL(Fecha.Value.Date) & "'," & _
-                    "tienda=@tienda," & _
-                    "ean13=@ean13," & _
-                    "referencia=@referencia," & _
-                    "nombre=@nombre," & _
+                    "tienda=?," & _
+                    "ean13=?," & _
+                    "referencia=?," & _
+                    "nombre=?," & _
                     "coste=" & MySqlNumero(CStr(coste)) & "," & _
                     "pvp=" & MySqlNumero(CStr(pvp)) & "," & _
                     "tipoiva=" & 1 & "," & _
                     "categoria='" & categoria & "'," & _
                     "cantidad=" & MySqlNumero(CStr(cantidad)) & "," & _
-                    "color=@color," & _
-                    "talla=@talla," & _
+                    "color=?," & _
+                    "talla=?," & _
                     "descripcion_corta= ''," & _
                     "descripcion=''," & _
                     "fotos=''"
@@ -284,20 +284,20 @@ Partial Public Class EntradaAlbaranes
                 If cantidad = 0 Then GoTo SalirCiclo
 
                 sql = "INSERT INTO tpv_albaranes SET " & _
-                    "proveedor= @proveedor," & _
-                    "albaran=@albaran," & _
+                    "proveedor= ?," & _
+                    "albaran=?," & _
                     "fecha='" & FechaMySQL(Fecha.Value.Date) & "'," & _
-                    "tienda=@tienda," & _
-                    "ean13=@ean13," & _
-                    "referencia=@referencia," & _
-                    "nombre=@nombre," & _
+                    "tienda=?," & _
+                    "ean13=?," & _
+                    "referencia=?," & _
+                    "nombre=?," & _
                     "coste=" & MySqlNumero(CStr(coste)) & "," & _
                     "pvp=" & MySqlNumero(CStr(pvp)) & "," & _
                     "tipoiva=" & 1 & "," & _
                     "categoria='" & categoria & "'," & _
                     "cantidad=" & MySqlNumero(CStr(cantidad)) & "," & _
-                    "color=@color," & _
-                    "talla=@talla," & _
+                    "color=?," & _
+                    "talla=?," & _
                     "descripcion_corta= ''," & _
                     "descripcion=''," & _
                     "fotos=''"

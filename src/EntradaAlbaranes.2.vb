@@ -195,7 +195,7 @@ Partial Public Class EntradaAlbaranes
         COMPROBAR_CONEXION()
 
         'TEXTO PARA INSERTAR EN LA BBDD
-        sql = "INSERT INTO tpv_albaranes SET proveedor=@proveedor,albaran=@albaran,fecha=@fecha,tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=@coste,pvp=@pvp,tipoiva=@tipoiva,categoria=@categoria,cantidad=@cantidad,color=@color,talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+        sql = "INSERT INTO tpv_albaranes SET proveedor=?,albaran=?,fecha=?,tienda=?,ean13=?,referencia=?,nombre=?,coste=?,pvp=?,tipoiva=?,categoria=?,cantidad=?,color=?,talla=?,descripcion_corta= '',descripcion='',fotos=''"
         dbCommand.CommandText = sql
         ' dbCommand is shared, so parameters left by an earlier command must be removed before
         ' these are added.

@@ -88,19 +88,19 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
                 Dim sql As String = "INSERT INTO tpv_albaranes " &
-                                    "SET proveedor= @proveedor," &
-                                    "albaran=@albaran," &
+                                    "SET proveedor= ?," &
+                                    "albaran=?," &
                                     "fecha='" & FechaMySQL(Fecha.Value.Date) & "'," &
-                                    "tienda=@tienda," &
-                                    "ean13=@ean13," &
-                                    "referencia=@referencia," &
-                                    "nombre=@nombre," &
+                                    "tienda=?," &
+                                    "ean13=?," &
+                                    "referencia=?," &
+                                    "nombre=?," &
                                     "coste=" & MySqlNumero(pvc) & "," &
                                     "pvp=" & MySqlNumero(puc) & "," &
                                     "tipoiva=1,categoria='" & cat & "'," &
                                     "cantidad=" & MySqlNumero(unidades) & "," &
-                                    "color=@color," &
-                                    "talla=@talla," &
+                                    "color=?," &
+                                    "talla=?," &
                                     "descripcion_corta= ''," &
                                     "descripcion=''," &
                                     "fotos=''"
@@ -299,13 +299,13 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
                 sql2 = "INSERT INTO tpv_albaranes " &
-                        "SET proveedor= @proveedor," &
-                        "albaran=@albaran," &
+                        "SET proveedor= ?," &
+                        "albaran=?," &
                         "fecha='" & FechaMySQL(Fecha.Value.Date) & "'," &
-                        "tienda=@tienda," &
-                        "ean13=@ean13," &
-                        "referencia=@referencia," &
-                        "nombre=@nombre," &
+                        "tienda=?," &
+                        "ean13=?," &
+                        "referencia=?," &
+                        "nombre=?," &
                         "coste=" & MySqlNumero(pvc) & "," &
                         "pvp=" & MySqlNumero(puc) & "," &
                         "tipoiva=1,categoria='" & cat & "'," &

@@ -130,20 +130,20 @@ Partial Public Class EntradaAlbaranes
 
                 ' Date and numbers are written into the SQL text through the helpers. Every text
                 ' field goes in as a parameter.
-                Sql = "INSERT INTO tpv_albaranes SET " & "proveedor= @proveedor," & _
-                                            "albaran=@albaran," & _
+                Sql = "INSERT INTO tpv_albaranes SET " & "proveedor= ?," & _
+                                            "albaran=?," & _
                                                                                 "fecha='" & FechaMySQL(Fecha.Value.Date) & "'," & _
-                                                                                "tienda=@tienda," & _
-                                                                                "ean13=@ean13," & _
-                                                                                "referencia=@referencia," & _
-                                "nombre=@nombre," & _
+                                                                                "tienda=?," & _
+                                                                                "ean13=?," & _
+                                                                                "referencia=?," & _
+                                "nombre=?," & _
                                 "coste=" & MySqlNumero(Coste) & "," & _
                                 "pvp=" & MySqlNumero(Pvp) & "," & _
                                     "tipoiva=1,categoria='" & Categoria & "'," & _
                                 "cantidad=" & MySqlNumero(Cantidad) & ","
 
-                Sql = Sql & "color=@color," & _
-                            "talla=@talla,descripcion_corta= ''" & ",descripcion=''" & ",fotos=''"
+                Sql = Sql & "color=?," & _
+                            "talla=?,descripcion_corta= ''" & ",descripcion=''" & ",fotos=''"
                 dbCommand.CommandText = Sql
                 ' dbCommand is shared, so its parameters are cleared before and after each row.
                 ' This stops earlier values from carrying over.
@@ -319,20 +319,20 @@ Partial Public Class EntradaAlbaranes
                 lblProgreso.Text = "Preparando producto ... " & ReferenciaPadre & " " & Descrip
                 Application.DoEvents()
 
-                Sql = "INSERT INTO tpv_albaranes SET " & "proveedor= @proveedor," & _
-                                            "albaran=@albaran," & _
+                Sql = "INSERT INTO tpv_albaranes SET " & "proveedor= ?," & _
+                                            "albaran=?," & _
                                                                                 "fecha='" & FechaMySQL(Fecha.Value.Date) & "'," & _
-                                                                                "tienda=@tienda," & _
-                                                                                "ean13=@ean13," & _
-                                                                                "referencia=@referencia," & _
-                                "nombre=@nombre," & _
+                                                                                "tienda=?," & _
+                                                                                "ean13=?," & _
+                                                                                "referencia=?," & _
+                                "nombre=?," & _
                                 "coste=" & MySqlNumero(Coste) & "," & _
                                 "pvp=" & MySqlNumero(Pvp) & "," & _
                                     "tipoiva=1,categoria='" & Categoria & "'," & _
                                 "cantidad=" & MySqlNumero(Cantidad) & ","
 
-                Sql = Sql & "color=@color," & _
-                            "talla=@talla,descripcion_corta= ''" & ",descripcion=''" & ",fotos=''"
+                Sql = Sql & "color=?," & _
+                            "talla=?,descripcion_corta= ''" & ",descripcion=''" & ",fotos=''"
                 dbCommand.CommandText = Sql
                 dbCommand.Parameters.Clear()
                 dbCommand.Parameters.AddWithValue("@proveedor", TextBoxExt_00.Text & "")

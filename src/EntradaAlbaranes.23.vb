@@ -121,7 +121,7 @@ Partial Public Class EntradaAlbaranes
                 lblProgreso.Text = "Preparando producto ... " & nvaref & " " & nvanombre
                 ' This lets the labels repaint while the loop holds the UI thread.
                 Application.DoEvents()
-                SQL = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha=@fecha,tienda=@tienda,ean13=@ean13,referencia=@referencia,nombre=@nombre,coste=@coste,pvp=@pvp,tipoiva=1,categoria=@categoria,cantidad=@cantidad,color=@color,talla=@talla,descripcion_corta= '',descripcion='',fotos='',marca=@marca"
+                SQL = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha=?,tienda=?,ean13=?,referencia=?,nombre=?,coste=?,pvp=?,tipoiva=1,categoria=?,cantidad=?,color=?,talla=?,descripcion_corta= '',descripcion='',fotos='',marca=?"
 
                 dbCommand.CommandText = SQL
                 ' dbCommand is shared, so parameters from the previous row must be cleared before

@@ -91,19 +91,19 @@ Partial Public Class EntradaAlbaranes
                 ' Lets the label repaint while the loop runs.
                 Application.DoEvents()
 
-                losCampos = "INSERT INTO tpv_albaranes SET proveedor= @proveedor" & _
-                ",albaran=@albaran" & _
+                losCampos = "INSERT INTO tpv_albaranes SET proveedor= ?" & _
+                ",albaran=?" & _
                 ",fecha='" & _
-                FechaMySQL(Fecha.Value.Date) & "',tienda=@tienda" & _
-                ",ean13=@ean13" & _
-                ",referencia=@referencia" & _
-                ",nombre=@nombre" & _
+                FechaMySQL(Fecha.Value.Date) & "',tienda=?" & _
+                ",ean13=?" & _
+                ",referencia=?" & _
+                ",nombre=?" & _
                 ",coste=" & _
                 MySqlNumero(coste) & ",pvp=" & _
                 MySqlNumero(pvp) & ",tipoiva=1" & ",categoria='" & _
                 categoria & "',cantidad=" & _
-                MySqlNumero(Cantidad) & ",color=@color" & _
-                ",talla=@talla" & _
+                MySqlNumero(Cantidad) & ",color=?" & _
+                ",talla=?" & _
                 ",descripcion_corta= '',descripcion='',fotos=''"
                 '----------------
                 dbCommand.CommandText = losCampos

@@ -326,6 +326,7 @@ Partial Public Class EntradaAlbaranes
 
                 dbCommand.CommandText = sql
                 dbCommand.ExecuteNonQuery()
+                ListView1.Items.Add(New ListViewItem(New String() {gicProveedor, TextBoxExt_01.Text, Fecha.Value.Date, cbTiendas.Text, ean13, referencia, Nombre, Format(coste, Formato3), Format(pvp, Formato3), 1, NOMBRE_CATEGORIA(CestaFoto), cantidad, color, talla}))
 
 
                 laFila += 1

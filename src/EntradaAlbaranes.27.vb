@@ -217,6 +217,7 @@ Partial Public Class EntradaAlbaranes
                 dbCommand.CommandText = Sql
 
                 dbCommand.ExecuteNonQuery()
+                ListView1.Items.Add(New ListViewItem(New String() {Proveedor, TextBoxExt_01.Text, Fecha.Value.Date, cbTiendas.Text, EAN13, Referencia, Nombre, Format(Coste, Formato3), Format(PVP, Formato3), 1, NOMBRE_CATEGORIA(Categoria), Cantidad, "", ""}))
 
                 Fila = Fila + 1
 

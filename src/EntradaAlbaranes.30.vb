@@ -113,9 +113,9 @@ Partial Public Class EntradaAlbaranes
                     ' Lets the label repaint and the form respond while the loop runs.
                     Application.DoEvents()
 
-                    MSG = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha=@fecha,tienda=@tienda,ean13=@ean13,referencia=@referencia" & _
-                    ",nombre=@nombre,coste=@coste" & _
-                    ",pvp=@pvp,tipoiva=1,categoria=@categoria,cantidad=@cantidad,color=@color,talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+                    MSG = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha=?,tienda=?,ean13=?,referencia=?" & _
+                    ",nombre=?,coste=?" & _
+                    ",pvp=?,tipoiva=1,categoria=?,cantidad=?,color=?,talla=?,descripcion_corta= '',descripcion='',fotos=''"
                     dbCommand.CommandText = MSG
                     ' dbCommand is shared, so parameters left from earlier use are cleared before
                     ' these are added.
@@ -284,9 +284,9 @@ Partial Public Class EntradaAlbaranes
                     lblProgreso.Text = "Preparando producto ... " & referencia & " " & nombre
                     Application.DoEvents()
 
-                    MSG = "INSERT INTO tpv_albaranes SET proveedor= @proveedor,albaran=@albaran,fecha=@fecha,tienda=@tienda,ean13=@ean13,referencia=@referencia" & _
-                    ",nombre=@nombre,coste=@coste" & _
-                    ",pvp=@pvp,tipoiva=1,categoria=@categoria,cantidad=@cantidad,color=@color,talla=@talla,descripcion_corta= '',descripcion='',fotos=''"
+                    MSG = "INSERT INTO tpv_albaranes SET proveedor= ?,albaran=?,fecha=?,tienda=?,ean13=?,referencia=?" & _
+                    ",nombre=?,coste=?" & _
+                    ",pvp=?,tipoiva=1,categoria=?,cantidad=?,color=?,talla=?,descripcion_corta= '',descripcion='',fotos=''"
                     dbCommand.CommandText = MSG
                     dbCommand.Parameters.Clear()
                     dbCommand.Parameters.AddWithValue("@proveedor", TextBoxExt_00.Text)

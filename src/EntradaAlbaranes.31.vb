@@ -156,23 +156,23 @@ Partial Public Class EntradaAlbaranes
 
                 ' Date, cost, price, quantity and category are concatenated into the SQL. Every
                 ' text field goes through parameters. The VAT type is always 1.
-                sql = "INSERT INTO tpv_albaranes SET proveedor= @proveedor," &
-                    "albaran=@albaran," &
+                sql = "INSERT INTO tpv_albaranes SET proveedor= ?," &
+                    "albaran=?," &
                     "fecha='" & FechaMySQL(Fecha.Value.Date) & "'," &
-                    "tienda=@tienda," &
-                    "ean13=@ean13,referencia=@referencia,nombre=@nombre," &
+                    "tienda=?," &
+                    "ean13=?,referencia=?,nombre=?," &
                     "coste=" & MySqlNumero(coste) & "," &
                     "pvp=" & MySqlNumero(pvp) & "," &
                     "tipoiva=" & 1 & ",categoria='" & id_cat & "'," &
                     "cantidad=" & MySqlNumero(numero) & "," &
-                    "color=@color,talla=@talla," &
-                    "titulo=@titulo," &
-                    "descripcion_corta=@descripcion_corta," &
-                    "descripcion=@descripcion," &
-                    "etiquetas=@etiquetas," &
-                    "meta_titulo=@meta_titulo," &
-                    "meta_descripcion=@meta_descripcion," &
-                    "fotos=@fotos"
+                    "color=?,talla=?," &
+                    "titulo=?," &
+                    "descripcion_corta=?," &
+                    "descripcion=?," &
+                    "etiquetas=?," &
+                    "meta_titulo=?," &
+                    "meta_descripcion=?," &
+                    "fotos=?"
 
                 dbCommand.CommandText = sql
                 ' dbCommand is shared across rows, so values from the previous row must be cleared

@@ -740,7 +740,7 @@ CrearProducto:
 
                 End If
                 '-- Verificamos si se debe introducir el producto en la tienda
-                If ckIntroducirEnTienda.Checked = True Then
+                If FlagCrearEnTienda Then
                     dbCommand.CommandText = "INSERT INTO tpv_productos_tienda SET id=" & mProductoID & ",ean13='" & SqlTexto(ean13) & "',nombre='" & SqlTexto(Nombre) & "',cantidad=" & MySqlNumero(CStr(cantidad)) & ",categoria=" & categoria & ",tienda='" & SqlTexto(Me.cbTiendas.Text) & "'"
                     dbCommand.ExecuteNonQuery()
                 End If

@@ -599,8 +599,8 @@ Partial Public Class EntradaAlbaranes
                 Actualizar_Precios()
                 Exit Sub
 
-            ' Supplier update: tpv_proveedores is emptied and reloaded from the file, and the
-            ' handler exits before any product creation.
+            ' Supplier update: tpv_proveedores is emptied when the user says so and filled from
+            ' the file, and the handler exits before any product creation.
             Case "EXCELACTUALIZARPROVEEDORES"
                 If MessageBox.Show("¿Está seguro que desea importar un albarán EXCEL para actualizar los proveedores?", "Excel actualización", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
                     Exit Sub
@@ -610,12 +610,12 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
                 If MessageBox.Show("¿Desea borrar TODOS los proveedores antes de importar?" & vbNewLine & vbNewLine & "CUIDADO, lea atentamente la pregunta", "ATENCIÓN", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then
-                    dbCommand.CommandText = "DELETE FROM tpv_mayoral_productos"
+                    dbCommand.CommandText = "DELETE FROM tpv_proveedores"
                     dbCommand.ExecuteNonQuery()
                 End If
 
 
-                dbCommand.CommandText = "DELETE FROM tpv_proveedores"
+                dbCommand.CommandText = "DELETE FROM tpv_mayoral_productos"
                 dbCommand.ExecuteNonQuery()
                 Guardar_ArticulosExcelProveedores(lblRutaProductos.Text)
                 lblProgreso.Text = "Todas las operaciones han sido realizadas con éxito"

@@ -39,7 +39,7 @@ Public Class Gestion_Tiendas
         End If
         COMPROBAR_CONEXION()
         ' Removes every row with this name.
-        dbCommand.CommandText = "DELETE FROM tpv_tiendas WHERE nombre= @nombre"
+        dbCommand.CommandText = "DELETE FROM tpv_tiendas WHERE nombre= ?"
         dbCommand.Parameters.Clear()
         dbCommand.Parameters.AddWithValue("@nombre", cbTiendas.Text)
         dbCommand.ExecuteNonQuery()

@@ -127,7 +127,7 @@ Partial Module Mod_Excel
                     If IsDBNull(unRegistro("ID_COMBI")) Then
                         ' ID_COMBI is null when the LEFT JOIN finds no attribute row for this
                         ' barcode, so colour, size and flavour stay blank.
-                        Continue For
+                        nFila = nFila + 1 : Continue For
                     End If
 
                     'DATOS de la categoria si la combinación de atributos posee uno de color o talla

@@ -312,6 +312,7 @@ Public Class clsProveedores
         Parametro.ParameterName = Nombre
         Parametro.Value = If(Valor, "")
         dbCommand.Parameters.Add(Parametro)
+        dbCommand.CommandText = System.Text.RegularExpressions.Regex.Replace(dbCommand.CommandText, Nombre & "\b", "?")
     End Sub
 
     Private Sub AgregarParametrosProveedor()

@@ -86,7 +86,7 @@ ERR_LOAD:
     Private Sub btnEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminar.Click
         If MessageBox.Show("¿Está seguro que desea eliminar la refencia " & ListView1.SelectedItems(0).Text & "?", "Eliminar", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
         ' Every row with this name is deleted, so layouts that share a name are removed together.
-        dbCommand.CommandText = "DELETE FROM tpv_etiquetas WHERE nombre=@nombre"
+        dbCommand.CommandText = "DELETE FROM tpv_etiquetas WHERE nombre=?"
         ' dbCommand is shared, so its parameters are cleared before and after use to keep @nombre
         ' out of other queries.
         dbCommand.Parameters.Clear()

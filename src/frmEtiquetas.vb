@@ -13,11 +13,13 @@ Partial Public Class frmEtiquetas
     Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
 
     ''' <summary>
-    ''' Declares the ANSI entry point of the Win32 call, so the printer name is converted to the
-    ''' system code page. It returns True on success. The new default applies to the whole Windows
-    ''' user session, not just this form, and stays in place after the form closes.
+    ''' Hands on to the print spooler's SetDefaultPrinter (here its stand-in, stubs/Winspool). It
+    ''' returns True on success. The new default applies to the whole user session, not just this
+    ''' form, and stays in place after the form closes.
     ''' </summary>
-    Public Declare Function SetDefaultPrinter Lib "winspool.drv" Alias "SetDefaultPrinterA" (ByVal pszPrinter As String) As Boolean
+    Public Function SetDefaultPrinter(ByVal pszPrinter As String) As Boolean
+        Return Winspool.SetDefaultPrinter(pszPrinter)
+    End Function
 
     Private prtSettings As PrinterSettings
     ''' <summary>

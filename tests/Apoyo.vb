@@ -48,6 +48,9 @@ Public Module Apoyo
         hilo.SetApartmentState(ApartmentState.STA)
         hilo.Start()
         If Not hilo.Join(TimeSpan.FromMinutes(1)) Then Throw New TimeoutException("La prueba no terminó")
+        ' Los formularios se finalizan ahora, con la interfaz parada: libgdiplus no admite que otro hilo la use a la vez.
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
         SyncLock respuestas
             respuestas.Clear()
         End SyncLock
