@@ -914,7 +914,8 @@ Partial Public Class Sincronizar
     ''' <summary>
     ''' CONTROL 2: prepares a new database (at start when tpv_tiendas is missing, or from the menu
     ''' "Crear tablas"). Creates and updates the tables as Comprobar_Tablas does; when tpv_usuarios
-    ''' is empty it adds the first administrator with id 1, as the table's counter starts at 2.
+    ''' is empty it adds the first administrator with id 1, as the table's counter starts at 2, and
+    ''' the single row of tpv_parametros when there is none.
     ''' </summary>
     Private Sub Crear_Tablas()
         Comprobar_Tablas()
@@ -924,6 +925,9 @@ Partial Public Class Sincronizar
         dbCommand.Parameters.AddWithValue("password", "admin")
         dbCommand.ExecuteNonQuery()
         dbCommand.Parameters.Clear()
+        ' Los parámetros se guardan con UPDATE sobre su única fila: una base nueva la recibe vacía.
+        dbCommand.CommandText = "INSERT INTO tpv_parametros (fecha_sincronizacion) SELECT NOW() FROM DUAL WHERE NOT EXISTS (SELECT 1 FROM tpv_parametros)"
+        dbCommand.ExecuteNonQuery()
         lblDetalle.Text = "CREACIÓN DE TABLAS FINALIZADA"
     End Sub
 

@@ -49,7 +49,7 @@ Public Class FicherosTests
     ''' <summary>Base limpia con la fila de parámetros de una tienda ya configurada (IVA 21, 10 y 4 %) y sus formas de pago.</summary>
     Private Sub BaseConParametros()
         BaseLimpia()
-        Ejecutar("INSERT INTO tpv_parametros (TipoIva1, TipoIva2, TipoIva3, fecha_sincronizacion) VALUES (21, 10, 4, NOW());" &
+        Ejecutar("UPDATE tpv_parametros SET TipoIva1=21, TipoIva2=10, TipoIva3=4;" &
                  "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('01','Contado'),('02','Transferencia')")
     End Sub
 

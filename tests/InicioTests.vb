@@ -43,6 +43,7 @@ Public Class InicioTests
         EnInterfaz(AddressOf LorroRex.Leer_Parametros_Iniciales)
         Assert.Contains(Mensajes, Function(m) m.Contains("¿Desea crearlas?"))
         Assert.Equal("admin", Valor("SELECT password FROM tpv_usuarios WHERE id=1 AND nombre='Administrador' AND tipo=0"))
+        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_parametros")))
         EnInterfaz(Sub()
                        Dim c = Caratula()
                        Responder(DialogResult.Yes)
@@ -52,6 +53,7 @@ Public Class InicioTests
                    End Sub)
         Assert.Equal({"¿Está seguro que desea crear las tablas?"}, Mensajes.ToArray())
         Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_usuarios")))
+        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_parametros")))
         Assert.NotNull(Valor("SELECT 1 FROM information_schema.tables WHERE table_schema='" & BD & "' AND table_name='tpv_gestion'"))
     End Sub
 

@@ -133,8 +133,7 @@ Public Class UtilidadesTests
         BaseLimpia()
         Dim enviados = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "LorroRex", "SMS", "enviados.txt")
         Dim antes = If(IO.File.Exists(enviados), IO.File.ReadAllLines(enviados).Length, 0)
-        Consola("mysql", "-uroot " & BD, "INSERT INTO tpv_parametros () VALUES ();" &
-                "INSERT INTO tpv_clientes (Codigo,Nombre,Telefono1) VALUES (1,'ANA','600111222'),(2,'LUIS','+34611222333'),(3,'EVA','622333444'),(4,'PACO','12345');")
+        Consola("mysql", "-uroot " & BD, "INSERT INTO tpv_clientes (Codigo,Nombre,Telefono1) VALUES (1,'ANA','600111222'),(2,'LUIS','+34611222333'),(3,'EVA','622333444'),(4,'PACO','12345');")
         EnInterfaz(Sub()
                        Dim c = Caratula()
                        c.EnvíoDeSMSToolStripMenuItem.PerformClick()
