@@ -4,6 +4,8 @@ set -euo pipefail
 export LANG=es_ES.UTF-8
 cd "$(dirname "$0")"
 bash .ci/setup.sh
+# El dominio de la tienda web (parámetros) apunta al servidor de fotos de esta máquina si no tiene otro.
+mariadb -uroot lorrorexdat -e "UPDATE tpv_parametros SET Dominio='http://127.0.0.1:8087' WHERE TRIM(Dominio)=''" 2>/dev/null || true
 dotnet build src/LorroRex.vbproj -c Release -nologo -v q -clp:ErrorsOnly
 cd src/bin/Release/net48
 # Carpeta de imágenes C:\EvvoLin\LorroRex\Imagenes: Mono escribe sus ficheros en ./C:/EvvoLin/... y busca la

@@ -25,3 +25,9 @@ if ! (exec 3<>/dev/tcp/127.0.0.1/8089) 2>/dev/null; then
   mkdir -p "$HOME/LorroRex/SMS"
   setsid nohup mono stubs/PasarelaSMS/bin/Release/net48/PasarelaSMS.exe 8089 "$HOME/LorroRex/SMS/enviados.txt" >/dev/null 2>&1 < /dev/null &
 fi
+# Servidor web de la tienda (stubs/TiendaWeb): sirve las fotos de ~/LorroRex/TiendaWeb en 127.0.0.1:8087.
+if ! (exec 3<>/dev/tcp/127.0.0.1/8087) 2>/dev/null; then
+  dotnet build stubs/TiendaWeb/TiendaWeb.vbproj -c Release -nologo -v q -clp:ErrorsOnly >/dev/null
+  mkdir -p "$HOME/LorroRex/TiendaWeb/img/p"
+  setsid nohup mono stubs/TiendaWeb/bin/Release/net48/TiendaWeb.exe "$HOME/LorroRex/TiendaWeb" 8087 >/dev/null 2>&1 < /dev/null &
+fi

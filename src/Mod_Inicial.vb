@@ -259,6 +259,8 @@ ControlError:
             TxcRe(5) = Param.TipoRE5
             EurosPuntos = Param.EurosPuntos
             FotoPrestashop = Param.NombreFotoPrestashop
+            ' Sin licencia (conexión local) no hay dominio de la tienda web: se toma el de los parámetros.
+            If Trim(DominioTienda) = "" Then DominioTienda = Trim(Param.Dominio)
             ' Only the value 1 sets the flag.
             If Param.SoloAlquiler = 1 Then
                 flagOcultarAlquiler = True

@@ -133,7 +133,7 @@ Public Class Pedidos
                 itmX = New ListViewItem()
                 itmX = New ListViewItem(docRoot("id_order").ToString)
                 itmX.SubItems.Add(NOMBRE_CLIENTE_PRESTASHOP(docRoot("id_customer")))
-                itmX.SubItems.Add(Format(Date.Parse(Strings.Left(docRoot("date_add").ToString, 8)), "dd/MM/yyyy"))
+                itmX.SubItems.Add(Format(Date.Parse(Strings.Left(docRoot("date_add").ToString, 10)), "dd/MM/yyyy"))
                 itmX.SubItems.Add(Format(docRoot("total_paid_real"), Formato2mil))
                 itmX.SubItems.Add(nombreEstado("name"))
                 ListView1.Items.Add(itmX)

@@ -24,7 +24,7 @@ Partial Public Class Sincronizar
                 End If
             Next
         End If
-        Resultado = DATOS_TABLA("SELECT precio, descripcion, id_producto FROM tpv_productos_atributos ORDER BY id_producto")
+        Resultado = DATOS_TABLA("SELECT precio, descripcion, id_producto, id_combinacion FROM tpv_productos_atributos ORDER BY id_producto")
         If Resultado.Tables(0).Rows.Count > 0 Then
             For Each Registro As Object In Resultado.Tables(0).Rows
                 lblSync.Text = "Comprobando precio de " & Registro("descripcion")
@@ -32,9 +32,7 @@ Partial Public Class Sincronizar
                 parteentera = Format(Registro("precio"), Formato2).ToString
                 If Strings.Right(parteentera, 2) = "99" Then
                     PpRedondeo = Registro("precio") + 0.01
-                    ' The WHERE clause matches on id_producto, so every attribute row of that
-                    ' product receives this row's new price.
-                    dbCommand.CommandText = "UPDATE tpv_productos_atributos FIELDS SET precio=" & MySqlNumero(PpRedondeo) & " WHERE id_producto=" & Registro("id_producto")
+                    dbCommand.CommandText = "UPDATE tpv_productos_atributos FIELDS SET precio=" & MySqlNumero(PpRedondeo) & " WHERE id_combinacion=" & Registro("id_combinacion")
                     dbCommand.ExecuteNonQuery()
                 End If
             Next

@@ -38,7 +38,7 @@ Partial Public Class Sincronizar
                 Dim ean_p As String = DrProductos("EAN_P")
                 ' An existing main photo is never replaced. Only missing ones are created from the
                 ' first variant found.
-                If Not File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & ean_p & ".jpg") Then
+                If Dir("C:\EvvoLin\LorroRex\Imagenes\" & ean_p & ".jpg") = "" Then
                     lblSync.Text = "Creando foto del producto con código de barras " & ean_p
                     Application.DoEvents()
                     File.Copy("C:\EvvoLin\LorroRex\Imagenes\" & codbarras & ".jpg", "C:\EvvoLin\LorroRex\Imagenes\" & ean_p & ".jpg", True)
@@ -93,7 +93,7 @@ error1:
                 ' products.
                 If DsProductos.Tables(0).Rows.Count = 0 Then
                     'borramos el fichero a borrar
-                    File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & ficheroborrar & ".jpg")
+                    File.Delete(fichero)
                 End If
             End If
             DsProductos = Nothing
@@ -135,7 +135,7 @@ error1:
             ' The file is deleted when the current shop (nTienda) has no row for the barcode, even
             ' if other shops have one.
             If DsProductos.Tables(0).Rows.Count = 0 Then
-                File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & codbarras & ".jpg")
+                File.Delete(fichero)
             End If
             DsProductos = Nothing
             If flagDETENER Then Exit For
