@@ -5,7 +5,7 @@ Imports MySql.Data.MySqlClient
 Partial Public Class EntradaAlbaranes
     Inherits System.Windows.Forms.Form
 
-    Public Sub Guardar_ArticulosSpagnolo(rutaFile As String)
+    Public Sub Guardar_ArticulosSpagnolo(rutaFile As String, Optional Marca As String = "Spagnolo")
         Dim Critetio As clsCategorias
         Dim NUEVACATEGORIA As Integer
         Dim COLUMNA As Integer
@@ -38,7 +38,7 @@ Partial Public Class EntradaAlbaranes
 
             ' The supplier category is matched by name. If it is missing, it is created with id
             ' MAX(id)+1, or 1 when the table is empty.
-            losDATOS = DATOS_TABLA("SELECT * FROM tpv_categorias WHERE nombre= 'Spagnolo'")
+            losDATOS = ConsultaConParametro("SELECT * FROM tpv_categorias WHERE nombre= ?", "nombre", Marca)
             If losDATOS.Tables(0).Rows.Count = 0 Then
                 losDATOS = DATOS_TABLA("SELECT MAX(id) AS MAXIMO FROM tpv_categorias")
                 filaDatos = losDATOS.Tables(0).Rows(0)
@@ -49,7 +49,7 @@ Partial Public Class EntradaAlbaranes
                 End If
                 losDATOS = Nothing
 
-                Critetio = New clsCategorias(NUEVACATEGORIA, "Spagnolo", 1, True)
+                Critetio = New clsCategorias(NUEVACATEGORIA, Marca, 1, True)
                 Critetio.GrabarNuevo()
                 Critetio = Nothing
             Else
