@@ -58,7 +58,7 @@ Partial Module Mod_Excel
 
             If oDataSet.Tables(0).Rows.Count > 0 Then
                 For Each oRow As Object In oDataSet.Tables(0).Rows
-                    oDataSet2 = DATOS_TABLA("SELECT referencia, nombre, color, talla, SUM(cantidad) AS SUMA_UNI, SUM(coste) AS SUMA_COSTE FROM tpv_albaranes WHERE tienda= '" & TiendaSQL & "' AND fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' AND ean13= '" & oRow("ean13") & "' GROUP BY ean13")
+                    oDataSet2 = DATOS_TABLA("SELECT referencia, nombre, color, talla, SUM(cantidad) AS SUMA_UNI, SUM(coste * cantidad) AS SUMA_COSTE FROM tpv_albaranes WHERE tienda= '" & TiendaSQL & "' AND fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' AND ean13= '" & oRow("ean13") & "' GROUP BY ean13")
 
                     If oDataSet2.Tables(0).Rows.Count > 0 Then
                         oDataRow2 = oDataSet2.Tables(0).Rows(0)
@@ -76,7 +76,7 @@ Partial Module Mod_Excel
                     ' rather than the previous row's figures.
                     UniVenta = 0
                     Venta = 0
-                    oDataSet2 = DATOS_TABLA("SELECT SUM(Cantidad) AS SUMA_UNI, SUM(PrecioVenta) AS SUMA_VENTA FROM tpv_tickets_lineas WHERE Tienda= '" & TiendaSQL & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' AND CodigoBarras= '" & oRow("ean13") & "' GROUP BY CodigoBarras")
+                    oDataSet2 = DATOS_TABLA("SELECT SUM(Cantidad) AS SUMA_UNI, SUM(Cantidad * PrecioVenta) AS SUMA_VENTA FROM tpv_tickets_lineas WHERE Tienda= '" & TiendaSQL & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' AND CodigoBarras= '" & oRow("ean13") & "' GROUP BY CodigoBarras")
 
                     If oDataSet2.Tables(0).Rows.Count > 0 Then
                         oDataRow2 = oDataSet2.Tables(0).Rows(0)

@@ -426,4 +426,42 @@ Public Class StockTests
         Assert.False(IO.File.Exists(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "restauracion.bat")))
     End Sub
 
+    ''' <summary>
+    ''' Borrar base de datos vacía las tablas de productos, tickets, clientes, vales... y deja las
+    ''' tiendas y los usuarios; un "No" a la segunda pregunta no borra nada. Tras borrar, el programa
+    ''' termina (End): ese paso corre en otro proceso, esta misma prueba con LORROREX_BORRAR.
+    ''' </summary>
+    <Fact>
+    Public Sub BorrarBaseDeDatosVaciaLasTablasDeDatos()
+        Dim borrar = Sub(respuestas As Object())
+                         EnInterfaz(Sub()
+                                        Dim c = Caratula()
+                                        Responder(respuestas)
+                                        c.BorrarBaseDeDatosToolStripMenuItem.PerformClick()
+                                    End Sub)
+                     End Sub
+        If Environment.GetEnvironmentVariable("LORROREX_BORRAR") IsNot Nothing Then
+            Conectar()
+            borrar({DialogResult.Yes, DialogResult.Yes})
+            Return
+        End If
+        Datos()
+        SQL("INSERT INTO tpv_clientes (Codigo,Nombre) VALUES (1,'Ana')", "INSERT INTO tpv_tickets SET CodigoBarras='T1',Ticket=1,Tienda='TIENDA1'",
+            "INSERT INTO tpv_vales SET CodigoBarras='V1',Vale=1,Total=10,Tienda='TIENDA1'")
+        Dim cuenta = "SELECT CONCAT_WS(' ',(SELECT COUNT(*) FROM tpv_productos),(SELECT COUNT(*) FROM tpv_productos_tienda),(SELECT COUNT(*) FROM tpv_categorias)," &
+                     "(SELECT COUNT(*) FROM tpv_clientes),(SELECT COUNT(*) FROM tpv_tickets),(SELECT COUNT(*) FROM tpv_vales))"
+        borrar({DialogResult.Yes, DialogResult.No})
+        Assert.Equal(2, Mensajes.Count)
+        Assert.Equal("1 2 2 1 1 1", Valor(cuenta))
+        Environment.SetEnvironmentVariable("LORROREX_BORRAR", "1")
+        Try
+            Dim hijo = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", "xunit.console.exe LorroRex.Tests.dll -noappdomain -noshadow -method " & GetType(StockTests).FullName & ".BorrarBaseDeDatosVaciaLasTablasDeDatos") With {.UseShellExecute = False})
+            If Not hijo.WaitForExit(60000) Then hijo.Kill()
+        Finally
+            Environment.SetEnvironmentVariable("LORROREX_BORRAR", Nothing)
+        End Try
+        Assert.Equal("0 0 0 0 0 0", Valor(cuenta))
+        Assert.Equal("TIENDA1 TIENDA2 Administrador", Valor("SELECT CONCAT_WS(' ',(SELECT GROUP_CONCAT(nombre ORDER BY nombre SEPARATOR ' ') FROM tpv_tiendas),(SELECT GROUP_CONCAT(nombre) FROM tpv_usuarios))"))
+    End Sub
+
 End Class

@@ -4,7 +4,7 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Public Class UtilidadesTests
 
     ''' <summary>Dos productos con stock en TIENDA1 y dos tickets de hoy con tres líneas.</summary>
-    Private Sub Ventas()
+    Friend Shared Sub Ventas()
         Dim hoy = "'" & Date.Today.ToString("yyyy-MM-dd") & "'"
         Dim sql = "INSERT INTO tpv_vendedores SET Codigo='1',Descripcion='ANA',Tienda='TIENDA1';"
         For Each p In {"10,'8400000000011','CAMISA AZUL','REF10',20,8,4", "11,'8400000000028','CAMISA ROJA','REF11',30,12,2"}
@@ -177,6 +177,38 @@ Public Class UtilidadesTests
                    End Sub)
         Assert.Equal("8412345000000 PELELE RAYAS 19.950 12.500 Baby niño", Valor("SELECT CONCAT_WS(' ',p.ean13,p.nombre,p.precio,p.coste,c.nombre) FROM tpv_productos p JOIN tpv_categorias c ON c.id=p.categoria WHERE p.referencia='71234'"))
         Assert.Equal("8412345000000 Color: Azul | Talla: 6M 2;8412345000001 Color: Azul | Talla: 9M 3", Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',ean13,descripcion,cantidad) ORDER BY ean13 SEPARATOR ';') FROM tpv_productos_atributos"))
+    End Sub
+
+    ''' <summary>Hoja1 sin cabeceras, nombre y móvil (número o texto); las filas con móvil o nombre erróneos se avisan y no entran.</summary>
+    <Fact>
+    Public Sub LaAgendaDeSmsSeImportaDeUnaHojaDeCalculo()
+        BaseLimpia()
+        Dim ruta = IO.Path.Combine(IO.Path.GetTempPath(), "agenda_" & Guid.NewGuid().ToString("N") & ".xls")
+        Dim libro As New NPOI.HSSF.UserModel.HSSFWorkbook()
+        Dim hoja = libro.CreateSheet("Hoja1")
+        Dim filas = {New Object() {"ANA", 600111222.0}, New Object() {"LUIS MARTÍNEZ GARCÍA", "611222333"}, New Object() {"EVA", "12345"}, New Object() {"", "622333444"}}
+        For i = 0 To filas.Length - 1
+            Dim fila = hoja.CreateRow(i)
+            fila.CreateCell(0).SetCellValue(CStr(filas(i)(0)))
+            If TypeOf filas(i)(1) Is Double Then fila.CreateCell(1).SetCellValue(CDbl(filas(i)(1))) Else fila.CreateCell(1).SetCellValue(CStr(filas(i)(1)))
+        Next
+        Using f = IO.File.Create(ruta)
+            libro.Write(f)
+        End Using
+        Dim agenda As String() = Nothing
+        EnInterfaz(Sub()
+                       Caratula().EnvíoDeSMSToolStripMenuItem.PerformClick()
+                       Dim s = Application.OpenForms.OfType(Of LorroRex.sms)().Single()
+                       Responder(DialogResult.Yes, CType(Sub(d)
+                                                             d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
+                                                             d.AcceptButton.PerformClick()
+                                                         End Sub, Action(Of Form)))
+                       s.btnExcel.PerformClick()
+                       agenda = s.LvAgenda.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & ":" & i.SubItems(1).Text).ToArray()
+                   End Sub)
+        IO.File.Delete(ruta)
+        Assert.Equal({"Error en fila 3 Teléfono de longitud errónea [9 caracteres]", "Error en fila 4 Falta nombre [15 caracteres]"}, Mensajes.Skip(1).ToArray())
+        Assert.Equal({"ANA:600111222", "LUIS MARTÍNEZ G:611222333"}, agenda)
     End Sub
 
 End Class

@@ -1,14 +1,17 @@
 ' Stand-in for the Windows programs that LorroRex starts and that do not exist here: mysqldump.exe
-' and mysql.exe (backup and restore of the database) and cmd.exe (which runs the restore's batch
-' file). One program, copied beside LorroRex.exe under each of those names, does the work of the
-' name it was started as: mysqldump and mysql hand on to the MariaDB client programs of the same
-' name with the same arguments; cmd runs the lines of a batch file, or those it reads from its
-' input, with their "<" and ">" redirections.
+' and mysql.exe (backup and restore of the database), cmd.exe (which runs the restore's batch
+' file) and explorer.exe (which shows the folder of a saved report). One program, copied beside
+' LorroRex.exe under each of those names, does the work of the name it was started as: mysqldump
+' and mysql hand on to the MariaDB client programs of the same name with the same arguments; cmd
+' runs the lines of a batch file, or those it reads from its input, with their "<" and ">"
+' redirections; explorer opens the folder with xdg-open where the machine has it, and otherwise
+' does nothing.
 Module Programas
 
     Function Main(argumentos As String()) As Integer
         Dim nombre = Path.GetFileNameWithoutExtension(Reflection.Assembly.GetEntryAssembly().Location).ToLowerInvariant()
         If nombre = "cmd" Then Return Cmd(argumentos)
+        If nombre = "explorer" Then Return Explorar(argumentos)
         Return Ejecutar(nombre, argumentos, Nothing, Nothing)
     End Function
 
@@ -53,6 +56,15 @@ Module Programas
             salida = Ejecutar(RutaLocal(resto(0)), resto.GetRange(1, resto.Count - 1).ToArray(), entrada, destino)
         Next
         Return salida
+    End Function
+
+    ''' <summary>explorer carpeta: la abre con el programa del escritorio; sin xdg-open no hace nada.</summary>
+    Function Explorar(argumentos As String()) As Integer
+        Try
+            Return Ejecutar("xdg-open", {RutaLocal(String.Join(" ", argumentos))}, Nothing, Nothing)
+        Catch ex As ComponentModel.Win32Exception
+            Return 0
+        End Try
     End Function
 
     ''' <summary>Ejecuta el programa con sus argumentos, la entrada leída de un fichero y la salida a otro si se dan.</summary>
