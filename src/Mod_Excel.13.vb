@@ -184,11 +184,11 @@ Partial Module Mod_Excel
                             x_Hoja.Cells(nFila, 9) = unCampo("Fecha")
                             x_Hoja.Cells(nFila, 10) = unCampo("Caja")
 
-                            ' Totals are plain sums of each line's values. For example, lines
-                            ' priced 2.50 (qty 3) and 1.00 (qty 1) give a PVP total of 3.50 and a
+                            ' Totals are weighted by quantity. For example, lines priced 2.50
+                            ' (qty 3) and 1.00 (qty 1) give a PVP total of 8.50 and a
                             ' quantity total of 4.
-                            acuPVP = acuPVP + Double.Parse(unCampo("PrecioVenta"))
-                            acuCoste = acuCoste + Double.Parse(unCampo("Coste"))
+                            acuPVP = acuPVP + Double.Parse(unCampo("PrecioVenta")) * Double.Parse(unCampo("Cantidad"))
+                            acuCoste = acuCoste + Double.Parse(unCampo("Coste")) * Double.Parse(unCampo("Cantidad"))
                             acuCantidad = acuCantidad + Double.Parse(unCampo("Cantidad"))
                             nFila = nFila + 1
                         Next

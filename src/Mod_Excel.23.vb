@@ -47,9 +47,8 @@ Partial Module Mod_Excel
             dbCommand.CommandText = "DELETE FROM tpv_ranking"
             dbCommand.ExecuteNonQuery()
 
-            ' DISTINCT applies to the whole selected row, so lines with the same combination,
-            ' quantity and price count only once.
-            losDatos = DATOS_TABLA("SELECT DISTINCT(Id_combinacion), Cantidad, PrecioVenta FROM tpv_tickets_lineas " &
+            ' Every sale line counts, also lines with the same combination, quantity and price.
+            losDatos = DATOS_TABLA("SELECT Id_combinacion, Cantidad, PrecioVenta FROM tpv_tickets_lineas " &
                                        "WHERE CodigoBarras <> '0' " &
                                             "AND Tienda= '" & Replace(Replace(TiendaActiva, "\", "\\"), "'", "''") & "' " &
                                             "AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' " &

@@ -100,8 +100,8 @@ Partial Module Mod_Excel
                             x_Hoja.Cells(nFila, 9) = Double.Parse(registro("PrecioVenta"))
                             x_Hoja.Cells(nFila, 10) = Double.Parse(registro("Cantidad"))
 
-                            PrecioVenta += Double.Parse(registro("PrecioVenta"))
-                            PrecioCoste += Double.Parse(registro("Coste"))
+                            PrecioVenta += Double.Parse(registro("PrecioVenta")) * Double.Parse(registro("Cantidad"))
+                            PrecioCoste += Double.Parse(registro("Coste")) * Double.Parse(registro("Cantidad"))
 
                             nFila += 1
                         Next
