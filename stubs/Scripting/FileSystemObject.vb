@@ -1,6 +1,6 @@
 ' Stand-in for the Microsoft Scripting Runtime (Scripting.FileSystemObject, Drive, TextStream), a COM
 ' library not available here: drives are those of the real file system (statvfs) and text files are
-' written with System.IO.
+' written with System.IO, in the Windows ANSI code page (1252) unless Unicode is asked for.
 Imports System.Runtime.InteropServices
 
 Namespace Scripting
@@ -16,7 +16,7 @@ Namespace Scripting
 
         Public Function CreateTextFile(FileName As String, Optional Overwrite As Boolean = True, Optional Unicode As Boolean = False) As TextStream
             Dim fichero As New FileStream(FileName, If(Overwrite, FileMode.Create, FileMode.CreateNew))
-            Return New TextStream(New StreamWriter(fichero, If(Unicode, Encoding.Unicode, Encoding.Default)))
+            Return New TextStream(New StreamWriter(fichero, If(Unicode, Encoding.Unicode, Encoding.GetEncoding(1252))))
         End Function
     End Class
 
