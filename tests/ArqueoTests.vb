@@ -32,17 +32,7 @@ Public Class ArqueoTests
     ''' <summary>Abre Estadísticas desde el menú, elige el arqueo y lo pide con esas respuestas; devuelve la hora de inicio.</summary>
     Private Function Arqueo(elegir As Func(Of LorroRex.frmEstadisticas, RadioButton), ParamArray respuestas() As Object) As Date
         Dim inicio = Date.Now
-        EnInterfaz(Sub()
-                       Dim c = Caratula()
-                       Responder(CType(Sub(f)
-                                           Dim e = CType(f, LorroRex.frmEstadisticas)
-                                           elegir(e).Checked = True
-                                           Responder(respuestas)
-                                           e.btnAceptar.PerformClick()
-                                           e.Close()
-                                       End Sub, Action(Of Form)))
-                       c.EstadísticasToolStripMenuItem.PerformClick()
-                   End Sub)
+        UtilidadesTests.Pedir(elegir, respuestas)
         Return inicio
     End Function
 

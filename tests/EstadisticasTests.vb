@@ -20,33 +20,6 @@ Public Class EstadisticasTests
                 "UPDATE tpv_tickets_lineas l JOIN tpv_productos p ON p.id=l.Id SET l.Referencia=p.referencia, l.Familia=p.categoria, l.Proveedor=p.proveedor, l.Id_combinacion=p.id+90;")
     End Sub
 
-    ''' <summary>Abre Estadísticas desde el menú, hace lo pedido en el formulario y lo cierra.</summary>
-    Private Sub Estadisticas(accion As Action(Of LorroRex.frmEstadisticas))
-        EnInterfaz(Sub()
-                       Dim c = Caratula()
-                       Responder(CType(Sub(f)
-                                           accion(CType(f, LorroRex.frmEstadisticas))
-                                           f.Close()
-                                       End Sub, Action(Of Form)))
-                       c.EstadísticasToolStripMenuItem.PerformClick()
-                       Application.RaiseIdle(EventArgs.Empty)
-                   End Sub)
-    End Sub
-
-    ''' <summary>Pide el informe (con las respuestas a sus diálogos) y devuelve la hoja que ve el usuario.</summary>
-    Private Function Informe(elegir As Func(Of LorroRex.frmEstadisticas, RadioButton), ParamArray respuestas() As Object) As Excel.Worksheet
-        Dim carpeta = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "LorroRex", "Excel")
-        Dim antes = If(IO.Directory.Exists(carpeta), IO.Directory.GetFiles(carpeta), {})
-        Estadisticas(Sub(e)
-                         elegir(e).Checked = True
-                         Responder(respuestas)
-                         e.btnAceptar.PerformClick()
-                     End Sub)
-        Assert.Equal("Creación de hoja excel concluida", Mensajes.LastOrDefault())
-        Dim libro = IO.Directory.GetFiles(carpeta).Except(antes).Single()
-        Return New Excel.Application().Workbooks.Open(libro).Worksheets(1)
-    End Function
-
     ''' <summary>Las filas de la hoja, cada una con los valores no vacíos de esas columnas separados por un espacio.</summary>
     Private Function Filas(hoja As Excel.Worksheet, desde As Integer, hasta As Integer, ParamArray columnas() As Integer) As String()
         Return Enumerable.Range(desde, hasta - desde + 1).Select(Function(f) String.Join(" ", columnas.Select(Function(c) hoja.Cells(f, c).Value).Where(Function(v) v IsNot Nothing))).ToArray()
@@ -56,7 +29,7 @@ Public Class EstadisticasTests
     Public Sub ElListadoDeProductosDaCadaUnoConSuCategoriaYProveedor()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdListadoProductos)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdListadoProductos)
         Assert.Equal({"CAMISA AZUL REF10 8400000000011 CAMISAS TEXTIL SUR 8 20 10", "CAMISA ROJA REF11 8400000000028 BLUSAS MODAS NORTE 12 30 11", ""},
                      Filas(hoja, 5, 7, 1, 2, 3, 4, 5, 6, 7, 11))
     End Sub
@@ -65,14 +38,14 @@ Public Class EstadisticasTests
     Public Sub ElListadoDeClientesVaPorTiendaDeAltaYNombre()
         BaseLimpia()
         Consola("mysql", "-uroot --default-character-set=utf8mb4 " & BD, "INSERT INTO tpv_clientes (Codigo,Nombre,Poblacion,Fax,Puntos,MailContacto) VALUES (1,'LUIS','Sevilla','España',15,'TIENDA2'),(2,'EVA','Cádiz','España',0,'TIENDA1'),(3,'ANA','Huelva','Portugal',7,'TIENDA1');")
-        Dim hoja = Informe(Function(e) e.rdListadoClientes)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdListadoClientes)
         Assert.Equal({"3 ANA Huelva Portugal 7 TIENDA1", "2 EVA Cádiz España 0 TIENDA1", "1 LUIS Sevilla España 15 TIENDA2", ""}, Filas(hoja, 5, 8, 1, 3, 7, 9, 13, 14))
     End Sub
 
     <Fact>
     Public Sub SinTiendaElegidaLosInformesDeTiendaLaPiden()
         BaseLimpia()
-        Estadisticas(Sub(e)
+        UtilidadesTests.Estadisticas(Sub(e)
                          e.cbTiendas.SelectedIndex = -1
                          e.rdRankingRef.Checked = True
                          e.btnAceptar.PerformClick()
@@ -84,7 +57,7 @@ Public Class EstadisticasTests
     Public Sub ElRankingPorReferenciaSumaUnidadesEImportes()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdRankingRef)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdRankingRef)
         Assert.Equal({"REF10 CAMISA AZUL 2 40 CAMISAS TEXTIL SUR", "REF11 CAMISA ROJA 2 60 BLUSAS MODAS NORTE", ""}, Filas(hoja, 6, 8, 1, 2, 3, 4, 5, 6))
     End Sub
 
@@ -92,7 +65,7 @@ Public Class EstadisticasTests
     Public Sub ElRankingPorProveedorSumaUnidadesEImportes()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdRankingProv)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdRankingProv)
         Assert.Equal({"TEXTIL SUR 2 40", "MODAS NORTE 2 60", ""}, Filas(hoja, 6, 8, 1, 2, 3))
     End Sub
 
@@ -100,7 +73,7 @@ Public Class EstadisticasTests
     Public Sub ElRankingPorAtributosCuentaCadaVentaBajoSuTallaYSuColor()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdRankingAttr)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdRankingAttr)
         Assert.Equal({"Color", "Rojo 2 60", "Azul 2 40", "", "Talla", "L 2 60", "M 2 40", ""}, Filas(hoja, 7, 14, 1, 2, 3))
     End Sub
 
@@ -108,7 +81,7 @@ Public Class EstadisticasTests
     Public Sub ElListadoDeReposicionesDaLoVendidoConProveedorYStock()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdListadoReposiciones, DialogResult.Yes)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdListadoReposiciones, DialogResult.Yes)
         Assert.Equal({"8400000000011 2 REF10 CAMISA AZUL TEXTIL SUR Cod.:1 4", "8400000000028 2 REF11 CAMISA ROJA MODAS NORTE Cod.:2 2", ""}, Filas(hoja, 1, 3, 1, 2, 4, 5, 6, 7))
     End Sub
 
@@ -116,7 +89,7 @@ Public Class EstadisticasTests
     Public Sub LaEstadisticaPorProveedorAgrupaLasLineasYLasTotaliza()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdProveedor)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdProveedor)
         Assert.Equal({"TEXTIL SUR", "1 10 CAMISA AZUL 8 20 2", "", "TEXTIL SUR 16 40", "", "MODAS NORTE", "2 11 CAMISA ROJA 12 30 1", "1 11 CAMISA ROJA 12 30 1", "", "MODAS NORTE 24 60", ""},
                      Filas(hoja, 6, 16, 1, 5, 6, 7, 9, 10))
     End Sub
@@ -125,7 +98,7 @@ Public Class EstadisticasTests
     Public Sub LaEstadisticaPorFamiliaAgrupaLasLineasYLasTotaliza()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdFamilia)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdFamilia)
         Assert.Equal({"CAMISAS", "1 10 CAMISA AZUL 8 20 2", "", "CAMISAS 16 40", "", "BLUSAS", "2 11 CAMISA ROJA 12 30 1", "1 11 CAMISA ROJA 12 30 1", "", "BLUSAS 24 60", ""},
                      Filas(hoja, 6, 16, 1, 5, 6, 7, 9, 10))
     End Sub
@@ -134,7 +107,7 @@ Public Class EstadisticasTests
     Public Sub LaEstadisticaPorAtributoAgrupaLasLineasPorCombinacion()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdAtributos)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdAtributos)
         Assert.Equal({"Color: Azul | Talla: M", "", "CAMISA AZUL 8400000000011 CAMISAS 8 20 2 1", "", "Color: Azul | Talla: M 16 40 2", "", "Color: Rojo | Talla: L", "",
                       "CAMISA ROJA 8400000000028 BLUSAS 12 30 1 2", "CAMISA ROJA 8400000000028 BLUSAS 12 30 1 1", "", "Color: Rojo | Talla: L 24 60 2", ""},
                      Filas(hoja, 6, 18, 1, 2, 3, 4, 6, 7, 8))
@@ -144,7 +117,7 @@ Public Class EstadisticasTests
     Public Sub LaEstadisticaPorProductoDaSoloLaReferenciaPedida()
         BaseLimpia()
         Datos()
-        Dim hoja = Informe(Function(e) e.rdProducto, CType(Sub(f)
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdProducto, CType(Sub(f)
                                                              f.Controls.OfType(Of TextBox)().First().Text = "REF11"
                                                              CType(f.AcceptButton, Button).PerformClick()
                                                          End Sub, Action(Of Form)))

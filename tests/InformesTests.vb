@@ -18,36 +18,14 @@ Public Class InformesTests
                 "INSERT INTO tpv_tickets SET CodigoBarras='T9',Ticket=9,Fecha=" & Hoy & ",Hora='11:00',Vendedor='1',Total=45,Efectivo=45,Tienda='TIENDA2',Caja='1';" & sql)
     End Sub
 
-    ''' <summary>Abre Estadísticas desde el menú, elige el informe y pulsa Aceptar.</summary>
-    Private Sub Pedir(elegir As Func(Of LorroRex.frmEstadisticas, RadioButton))
-        EnInterfaz(Sub()
-                       Dim c = Caratula()
-                       Responder(CType(Sub(f)
-                                           Dim e = CType(f, LorroRex.frmEstadisticas)
-                                           elegir(e).Checked = True
-                                           e.btnAceptar.PerformClick()
-                                           e.Close()
-                                       End Sub, Action(Of Form)))
-                       c.EstadísticasToolStripMenuItem.PerformClick()
-                       Application.RaiseIdle(EventArgs.Empty)
-                   End Sub)
-    End Sub
-
     ''' <summary>La hoja del informe: el libro que queda a la vista o, si se da, el guardado en Documentos\EvvoLin.</summary>
     Private Function Informe(elegir As Func(Of LorroRex.frmEstadisticas, RadioButton), Optional guardado As String = Nothing) As Excel.Worksheet
-        Dim documentos = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
-        Dim carpeta = IO.Path.Combine(documentos, "LorroRex", "Excel")
-        Dim antes = If(IO.Directory.Exists(carpeta), IO.Directory.GetFiles(carpeta), {})
-        Dim libro = If(guardado Is Nothing, Nothing, IO.Path.Combine(documentos, "EvvoLin", guardado))
-        If libro IsNot Nothing AndAlso IO.File.Exists(libro) Then IO.File.Delete(libro)
-        Pedir(elegir)
-        If libro Is Nothing Then
-            Assert.Equal({"Creación de hoja excel concluida"}, Mensajes.ToArray())
-            libro = IO.Directory.GetFiles(carpeta).Except(antes).Single()
-        Else
-            ' Después el programa abre la carpeta con explorer.exe, sin más mensajes.
-            Assert.StartsWith("Creación de hoja excel concluida. Guardado en ", Mensajes.Single())
-        End If
+        If guardado Is Nothing Then Return UtilidadesTests.Informe(elegir)
+        Dim libro = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "EvvoLin", guardado)
+        If IO.File.Exists(libro) Then IO.File.Delete(libro)
+        UtilidadesTests.Pedir(elegir)
+        ' Después el programa abre la carpeta con explorer.exe, sin más mensajes.
+        Assert.StartsWith("Creación de hoja excel concluida. Guardado en ", Mensajes.Single())
         Return New Excel.Application().Workbooks.Open(libro).Worksheets(1)
     End Function
 
@@ -146,7 +124,7 @@ Public Class InformesTests
     Public Sub ElInformeDiarioRehaceLosDiariosDeTodasLasTiendas()
         BaseLimpia()
         MasVentas("INSERT INTO tpv_tiendas SET nombre='TIENDA2';INSERT INTO tpv_diarios SET Fecha='2020-01-01',Tienda='TIENDA1',TotalVentas=999;")
-        Pedir(Function(e) e.rdInformeDiario)
+        UtilidadesTests.Pedir(Function(e) e.rdInformeDiario)
         Assert.Equal({"Operación realizada"}, Mensajes.ToArray())
         Assert.Equal("1 TIENDA1 100.00 100.00 200.00 1 3 3 165.29;1 TIENDA2 45.00 0.00 45.00 9 9 1 37.19",
                      Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',Fecha=CURDATE(),Tienda,VentasEfectivo,VentasTarjetas,TotalVentas,NTicketInicial,NTicketFinal,NTickets,TotalVentasNetas) ORDER BY Tienda SEPARATOR ';') FROM tpv_diarios"))

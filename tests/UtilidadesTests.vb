@@ -24,22 +24,34 @@ Public Class UtilidadesTests
         Consola("mysql", "-uroot " & BD, sql)
     End Sub
 
-    ''' <summary>Abre Estadísticas desde el menú, pide el informe y devuelve la hoja que ve el usuario.</summary>
-    Private Function Informe(elegir As Func(Of LorroRex.frmEstadisticas, RadioButton)) As Excel.Worksheet
-        Dim carpeta = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "LorroRex", "Excel")
-        Dim antes = If(IO.Directory.Exists(carpeta), IO.Directory.GetFiles(carpeta), {})
+    ''' <summary>Abre Estadísticas desde el menú, hace lo pedido en el formulario y lo cierra.</summary>
+    Friend Shared Sub Estadisticas(accion As Action(Of LorroRex.frmEstadisticas))
         EnInterfaz(Sub()
                        Dim c = Caratula()
                        Responder(CType(Sub(f)
-                                           Dim e = CType(f, LorroRex.frmEstadisticas)
-                                           elegir(e).Checked = True
-                                           e.btnAceptar.PerformClick()
-                                           e.Close()
+                                           accion(CType(f, LorroRex.frmEstadisticas))
+                                           f.Close()
                                        End Sub, Action(Of Form)))
                        c.EstadísticasToolStripMenuItem.PerformClick()
                        Application.RaiseIdle(EventArgs.Empty)
                    End Sub)
-        Assert.Equal({"Creación de hoja excel concluida"}, Mensajes.ToArray())
+    End Sub
+
+    ''' <summary>Elige el informe y lo pide, con esas respuestas a sus diálogos.</summary>
+    Friend Shared Sub Pedir(elegir As Func(Of LorroRex.frmEstadisticas, RadioButton), ParamArray respuestas() As Object)
+        Estadisticas(Sub(e)
+                         elegir(e).Checked = True
+                         Responder(respuestas)
+                         e.btnAceptar.PerformClick()
+                     End Sub)
+    End Sub
+
+    ''' <summary>Pide el informe (con las respuestas a sus diálogos) y devuelve la hoja que ve el usuario.</summary>
+    Friend Shared Function Informe(elegir As Func(Of LorroRex.frmEstadisticas, RadioButton), ParamArray respuestas() As Object) As Excel.Worksheet
+        Dim carpeta = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "LorroRex", "Excel")
+        Dim antes = If(IO.Directory.Exists(carpeta), IO.Directory.GetFiles(carpeta), {})
+        Pedir(elegir, respuestas)
+        Assert.Equal("Creación de hoja excel concluida", Mensajes.LastOrDefault())
         Dim libro = IO.Directory.GetFiles(carpeta).Except(antes).Single()
         Return New Excel.Application().Workbooks.Open(libro).Worksheets(1)
     End Function
