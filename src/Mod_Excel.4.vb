@@ -15,8 +15,7 @@ Partial Module Mod_Excel
         Dim x As Object
 
         Try
-            ' Excel is created. It is
-            ' made visible so the user can watch the sheet fill.
+            ' Excel is created and made visible so the user can watch the sheet fill.
             Dim ObjetoExcel As New Guid("00024500-0000-0000-C000-000000000046")
             Dim pApp As Type = Type.GetTypeFromCLSID(ObjetoExcel)
             x_Excel = New Excel.Application

@@ -176,4 +176,95 @@ Public Module Apoyo
         l.OK.PerformClick()
     End Sub
 
+    ''' <summary>Lanza un evento protegido del control (OnClick, OnKeyPress, OnDoubleClick...) como lo hace el usuario.</summary>
+    Public Sub Lanzar(c As Control, metodo As String, e As EventArgs)
+        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>Escribe el texto en la caja, si se da, y pulsa Intro en ella.</summary>
+    Public Sub Intro(caja As Control, Optional texto As String = Nothing)
+        If texto IsNot Nothing Then caja.Text = texto
+        Lanzar(caja, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+    End Sub
+
+    ''' <summary>Ejecuta las sentencias en la base de datos de la prueba.</summary>
+    Public Sub SQL(ParamArray sentencias() As String)
+        For Each s In sentencias
+            Valor(s)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Entra en el menú principal, pulsa la opción del menú y, cuando se abre su pantalla (modal),
+    ''' ejecuta la acción sobre ella y la cierra. Un fallo dentro de la acción hace fallar la prueba.
+    ''' </summary>
+    Public Sub EnPantalla(Of T As Form)(menu As Func(Of LorroRex.frmCaratula, ToolStripItem), accion As Action(Of T))
+        Dim fallo As Exception = Nothing
+        EnInterfaz(Sub()
+                       Dim c = Caratula()
+                       Responder(CType(Sub(f)
+                                           Try
+                                               accion(CType(f, T))
+                                           Catch ex As Exception
+                                               fallo = ex
+                                           Finally
+                                               f.Close()
+                                           End Try
+                                       End Sub, Action(Of Form)))
+                       menu(c).PerformClick()
+                   End Sub)
+        If fallo IsNot Nothing Then Throw New Exception(String.Join(" | ", Mensajes) & vbLf & fallo.ToString(), fallo)
+    End Sub
+
+    ''' <summary>Abre Ventas desde el menú principal (es modal) y, ya cargada, ejecuta la acción sobre ella; luego la cierra.</summary>
+    Public Sub EnVentas(accion As Action(Of LorroRex.Ventas))
+        Dim c = Caratula()
+        Dim fallo As Exception = Nothing
+        Responder(CType(Sub(f) TrasCargar(Sub()
+                                              Try
+                                                  Mensajes.Clear()
+                                                  accion(CType(f, LorroRex.Ventas))
+                                              Catch ex As Exception
+                                                  fallo = ex
+                                              Finally
+                                                  f.Close()
+                                              End Try
+                                          End Sub), Action(Of Form)))
+        c.mnuVentas.PerformClick()
+        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString())
+    End Sub
+
+    ''' <summary>Ejecuta la acción cuando ningún Load está en curso (un DoEvents del Load puede adelantarla).</summary>
+    Public Sub TrasCargar(accion As Action)
+        If New StackTrace().GetFrames().Any(Function(m) m.GetMethod().Name = "OnLoad") Then
+            Dim t As New Windows.Forms.Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   t.Stop()
+                                   TrasCargar(accion)
+                               End Sub
+            t.Start()
+        Else
+            accion()
+        End If
+    End Sub
+
+    ''' <summary>Respuesta a un InputBox: escribe el texto y acepta.</summary>
+    Public Function Escribir(texto As String) As Action(Of Form)
+        Return Sub(f)
+                   f.Controls.OfType(Of TextBox)().First().Text = texto
+                   CType(f.AcceptButton, Button).PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Elige la ruta en el diálogo de guardar o abrir archivo.</summary>
+    Public Function Archivo(ruta As String) As Action(Of Form)
+        Return Sub(d)
+                   d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
+                   d.AcceptButton.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Acepta el diálogo (el InputBox con el valor que propone).</summary>
+    Public ReadOnly Aceptar As Action(Of Form) = Sub(f) f.AcceptButton.PerformClick()
+
 End Module

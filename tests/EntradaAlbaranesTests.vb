@@ -18,17 +18,6 @@ Public Class EntradaAlbaranesTests
         Return ruta
     End Function
 
-    ''' <summary>Elige la ruta en el diálogo de abrir archivo.</summary>
-    Private Shared Function Archivo(ruta As String) As Action(Of Form)
-        Return Sub(d)
-                   d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
-                   d.AcceptButton.PerformClick()
-               End Sub
-    End Function
-
-    ''' <summary>Acepta el InputBox con el valor que propone.</summary>
-    Private Shared ReadOnly Aceptar As Action(Of Form) = Sub(d) d.AcceptButton.PerformClick()
-
     ''' <summary>
     ''' Abre Entrada de albaranes desde el menú principal, elige el formato en su menú y el archivo
     ''' (con el nombre de albarán propuesto) y pulsa Importar, contestando Sí y luego 'respuestas'.

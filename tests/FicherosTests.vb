@@ -1,63 +1,27 @@
 ' Menú Ficheros: productos, categorías, atributos, marcas, clientes, proveedores, vendedores,
 ' formas de pago, usuarios y parámetros, abiertos desde el menú principal como lo hace el usuario.
-Imports System.Reflection
 
 Public Class FicherosTests
-
-    ''' <summary>
-    ''' Entra en el menú principal, pulsa la opción del menú y, cuando se abre su pantalla (modal),
-    ''' ejecuta la acción sobre ella y la cierra. Un fallo dentro de la acción hace fallar la prueba.
-    ''' </summary>
-    Private Sub Abrir(Of T As Form)(menu As Func(Of LorroRex.frmCaratula, ToolStripItem), accion As Action(Of T))
-        Dim fallo As Exception = Nothing
-        EnInterfaz(Sub()
-                       Dim c = Caratula()
-                       Responder(CType(Sub(f)
-                                           Try
-                                               accion(CType(f, T))
-                                           Catch ex As Exception
-                                               fallo = ex
-                                           Finally
-                                               f.Close()
-                                           End Try
-                                       End Sub, Action(Of Form)))
-                       menu(c).PerformClick()
-                   End Sub)
-        If fallo IsNot Nothing Then Throw New Exception(String.Join(" | ", Mensajes) & vbLf & fallo.ToString(), fallo)
-    End Sub
-
-    ''' <summary>Lanza un evento protegido del control (OnClick, OnKeyPress, OnColumnClick...) como lo hace el usuario.</summary>
-    Private Sub Evento(c As Control, metodo As String, e As EventArgs)
-        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
-    End Sub
-
-    Private Sub Intro(c As Control)
-        Evento(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-    End Sub
 
     ''' <summary>Pulsa con el ratón la fila de la lista (la selecciona y hace clic).</summary>
     Private Sub Pulsar(lista As ListView, fila As ListViewItem)
         lista.SelectedItems.Clear()
         fila.Selected = True
-        Evento(lista, "OnClick", EventArgs.Empty)
-    End Sub
-
-    Private Sub Ejecutar(sql As String)
-        Consola("mysql", "-uroot " & BD, sql)
+        Lanzar(lista, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>Base limpia con la fila de parámetros de una tienda ya configurada (IVA 21, 10 y 4 %) y sus formas de pago.</summary>
     Private Sub BaseConParametros()
         BaseLimpia()
-        Ejecutar("UPDATE tpv_parametros SET TipoIva1=21, TipoIva2=10, TipoIva3=4;" &
-                 "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('01','Contado'),('02','Transferencia')")
+        SQL("UPDATE tpv_parametros SET TipoIva1=21, TipoIva2=10, TipoIva3=4;" &
+            "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('01','Contado'),('02','Transferencia')")
     End Sub
 
     <Fact>
     Public Sub UnClienteSeGuardaConSuFormaDePagoSeEncuentraYSeBorra()
         BaseConParametros()
         Dim nombre As String = Nothing, formaPago As String = Nothing
-        Abrir(Of LorroRex.Clientes)(Function(c) c.ClientesToolStripMenuItem,
+        EnPantalla(Of LorroRex.Clientes)(Function(c) c.ClientesToolStripMenuItem,
             Sub(f)
                 f.btnNueva.PerformClick()
                 f.TextBoxExt_01.Text = "12345678Z"
@@ -86,9 +50,9 @@ Public Class FicherosTests
     <Fact>
     Public Sub EnClientesIntroPasaAlCampoSiguienteYElCodigoTecleadoLeeElCliente()
         BaseConParametros()
-        Ejecutar("INSERT INTO tpv_clientes (Codigo, Nombre, FormaPago, TipoIva) VALUES (7, 'Luis Gil', '01', 1)")
+        SQL("INSERT INTO tpv_clientes (Codigo, Nombre, FormaPago, TipoIva) VALUES (7, 'Luis Gil', '01', 1)")
         Dim codigo As String = Nothing, nombre As String = Nothing, activo As String = Nothing, seleccion As Integer
-        Abrir(Of LorroRex.Clientes)(Function(c) c.ClientesToolStripMenuItem,
+        EnPantalla(Of LorroRex.Clientes)(Function(c) c.ClientesToolStripMenuItem,
             Sub(f)
                 f.TextBoxExt_00.Focus()
                 f.TextBoxExt_00.Text = "7"
@@ -108,11 +72,11 @@ Public Class FicherosTests
     <Fact>
     Public Sub UnProductoConDosCombinacionesSeGuardaSeEncuentraPorSuCodigoYSeBorra()
         BaseConParametros()
-        Ejecutar("INSERT INTO tpv_atributos_grupos (id, nombre) VALUES (1, 'Talla');" &
-                 "INSERT INTO tpv_atributos (id, nombre) VALUES (1, 'S'), (2, 'M');" &
-                 "INSERT INTO tpv_atributos_enlace (id_atributo, id_atributos_grupos) VALUES (1, 1), (2, 1)")
+        SQL("INSERT INTO tpv_atributos_grupos (id, nombre) VALUES (1, 'Talla');" &
+            "INSERT INTO tpv_atributos (id, nombre) VALUES (1, 'S'), (2, 'M');" &
+            "INSERT INTO tpv_atributos_enlace (id_atributo, id_atributos_grupos) VALUES (1, 1), (2, 1)")
         Dim precio As Object = Nothing, combinaciones As Object = Nothing, nombre As String = Nothing, talla As String = Nothing
-        Abrir(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
             Sub(f)
                 f.btnNueva.PerformClick()
                 f.TextBoxExt_00.Text = "8400000000017"
@@ -156,7 +120,7 @@ Public Class FicherosTests
     <Fact>
     Public Sub ProductosPideCodigoDescripcionEImpuestosAntesDeGuardar()
         BaseConParametros()
-        Abrir(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
             Sub(f)
                 f.btnGuardar.PerformClick()
                 f.TextBoxExt_00.Text = "8400000000017"
@@ -175,7 +139,7 @@ Public Class FicherosTests
     Public Sub LasCategoriasSeAnadenOrdenanPorNumeroCambianYBorran()
         BaseConParametros()
         Dim orden As String = Nothing
-        Abrir(Of LorroRex.Familias)(Function(c) c.FamiliasToolStripMenuItem,
+        EnPantalla(Of LorroRex.Familias)(Function(c) c.FamiliasToolStripMenuItem,
             Sub(f)
                 For Each cat In {({"10", "Niña"}), ({"9", "Niño"}), ({"100", "Bebé"})}
                     f.btnNueva.PerformClick()
@@ -183,7 +147,7 @@ Public Class FicherosTests
                     f.TextBoxExt_01.Text = cat(1)
                     f.btnGuardar.PerformClick()
                 Next
-                Evento(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
+                Lanzar(f.ListView1, "OnColumnClick", New ColumnClickEventArgs(0))
                 orden = String.Join(",", f.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
                 Pulsar(f.ListView1, f.ListView1.Items(2))
                 f.TextBoxExt_01.Text = "Bebés"
@@ -199,13 +163,13 @@ Public Class FicherosTests
     <Fact>
     Public Sub LosGruposDeAtributosYSusValoresSeAnadenYBorran()
         BaseConParametros()
-        Abrir(Of LorroRex.Atributos)(Function(c) c.AtributosToolStripMenuItem,
+        EnPantalla(Of LorroRex.Atributos)(Function(c) c.AtributosToolStripMenuItem,
             Sub(f)
                 f.btnNueva.PerformClick()
                 f.TextBoxExt_01.Text = "Talla"
                 f.btnGuardar.PerformClick()
                 f.ListView1.Items(0).Selected = True
-                Evento(f.ListView1, "OnDoubleClick", EventArgs.Empty)
+                Lanzar(f.ListView1, "OnDoubleClick", EventArgs.Empty)
                 Dim a = Application.OpenForms.OfType(Of LorroRex.Atributo)().Single()
                 For Each nombre In {"S", "M", "L"}
                     a.btnNueva.PerformClick()
@@ -224,7 +188,7 @@ Public Class FicherosTests
     <Fact>
     Public Sub LasMarcasSeAnadenCambianYBorran()
         BaseConParametros()
-        Abrir(Of LorroRex.Marcas)(Function(c) c.MarcasToolStripMenuItem,
+        EnPantalla(Of LorroRex.Marcas)(Function(c) c.MarcasToolStripMenuItem,
             Sub(f)
                 For Each marca In {"Levi's", "Mayoral"}
                     f.btnNueva.PerformClick()
@@ -245,7 +209,7 @@ Public Class FicherosTests
     Public Sub UnProveedorSeGuardaConSuFormaDePagoYSeEncuentra()
         BaseConParametros()
         Dim nombre As String = Nothing, formaPago As String = Nothing
-        Abrir(Of LorroRex.Proveedores)(Function(c) c.ProveedoresToolStripMenuItem,
+        EnPantalla(Of LorroRex.Proveedores)(Function(c) c.ProveedoresToolStripMenuItem,
             Sub(f)
                 f.btnNueva.PerformClick()
                 f.TextBoxExt_01.Text = "B12345678"
@@ -271,7 +235,7 @@ Public Class FicherosTests
     <Fact>
     Public Sub UnVendedorSeGuardaConSuVariable()
         BaseConParametros()
-        Abrir(Of LorroRex.Vendedores)(Function(c) c.VendedoresToolStripMenuItem,
+        EnPantalla(Of LorroRex.Vendedores)(Function(c) c.VendedoresToolStripMenuItem,
             Sub(f)
                 f.btnNueva.PerformClick()
                 f.TextBoxExt_01.Text = "Marta"
@@ -285,7 +249,7 @@ Public Class FicherosTests
     <Fact>
     Public Sub LasFormasDePagoSeAnadenCambianYBorran()
         BaseConParametros()
-        Abrir(Of LorroRex.FormasPago)(Function(c) c.FormasDePagoToolStripMenuItem,
+        EnPantalla(Of LorroRex.FormasPago)(Function(c) c.FormasDePagoToolStripMenuItem,
             Sub(f)
                 f.btnNueva.PerformClick()
                 f.TextBoxExt_00.Text = "03"
@@ -307,7 +271,7 @@ Public Class FicherosTests
     <Fact>
     Public Sub CadaPerfilDeUsuarioEntraConLosMenusDeSuPerfil()
         BaseConParametros()
-        Abrir(Of LorroRex.Usuarios)(Function(c) c.UsuariosToolStripMenuItem,
+        EnPantalla(Of LorroRex.Usuarios)(Function(c) c.UsuariosToolStripMenuItem,
             Sub(f)
                 For tipo = 1 To 4
                     f.btnNueva.PerformClick()
@@ -331,7 +295,7 @@ Public Class FicherosTests
     <Fact>
     Public Sub LosParametrosGuardadosLosLeeElArranque()
         BaseConParametros()
-        Abrir(Of LorroRex.Parametros)(Function(c) c.ParámetrosToolStripMenuItem,
+        EnPantalla(Of LorroRex.Parametros)(Function(c) c.ParámetrosToolStripMenuItem,
             Sub(f)
                 f.PercentTextBox_01.Text = "7,5"
                 f.PercentTextBox_05.Text = "5,2"
@@ -387,9 +351,9 @@ Public Class FicherosTests
     <Fact>
     Public Sub GestionDeTiendasMuestraLaTiendaYBorraOtra()
         BaseConParametros()
-        Ejecutar("INSERT INTO tpv_tiendas (nombre) VALUES ('TIENDA2')")
+        SQL("INSERT INTO tpv_tiendas (nombre) VALUES ('TIENDA2')")
         Dim tienda As String = Nothing, caja As String = Nothing
-        Abrir(Of LorroRex.Gestion_Tiendas)(Function(c) c.GestiónDeTiendasToolStripMenuItem,
+        EnPantalla(Of LorroRex.Gestion_Tiendas)(Function(c) c.GestiónDeTiendasToolStripMenuItem,
             Sub(f)
                 tienda = f.txtTienda.Text
                 caja = f.txtCaja.Text
@@ -406,7 +370,7 @@ Public Class FicherosTests
     Public Sub AcercaDeSeAbreDesdeAyudaYSeCierra()
         BaseLimpia()
         Dim version As String = Nothing
-        Abrir(Of LorroRex.AcercaDe)(Function(c) c.AcercaDeToolStripMenuItem,
+        EnPantalla(Of LorroRex.AcercaDe)(Function(c) c.AcercaDeToolStripMenuItem,
             Sub(f)
                 version = f.lblVersion.Text
                 f.btnAceptar.PerformClick()

@@ -6,13 +6,6 @@ Imports System.Reflection
 
 Public Class SincronizarTests
 
-    ''' <summary>Ejecuta las sentencias en la base de datos de la prueba.</summary>
-    Private Shared Sub SQL(ParamArray sentencias() As String)
-        For Each s In sentencias
-            Valor(s)
-        Next
-    End Sub
-
     ''' <summary>Filas de una consulta de un campo, separadas por espacios.</summary>
     Private Shared Function Lista(consulta As String) As String
         Return CStr(Valor("SELECT GROUP_CONCAT(x ORDER BY x SEPARATOR ' ') FROM (" & consulta & ") t"))
@@ -94,9 +87,6 @@ Public Class SincronizarTests
                    End Try
                End Sub
     End Function
-
-    ''' <summary>Pulsa el botón de aceptar de un diálogo (el InputBox).</summary>
-    Private Shared ReadOnly Aceptar As Action(Of Form) = Sub(f) f.AcceptButton.PerformClick()
 
     ''' <summary>
     ''' Carpeta del programa C:\EvvoLin\LorroRex\nombre, vacía. Con MONO_IOMAP=all, Mono escribe los
@@ -303,7 +293,7 @@ Public Class SincronizarTests
                  Sub(p)
                      lista = String.Join(" ", p.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))))
                      p.ListView1.Items(0).Selected = True
-                     GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p.ListView1, {EventArgs.Empty})
+                     Lanzar(p.ListView1, "OnClick", EventArgs.Empty)
                      p.btnVer.PerformClick()
                      pedido = p.txtEnvio.Text.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)(0) & "|" & p.txtFormaPago.Text & "|" & p.ckPagado.Checked
                      p.btnAVentas.PerformClick()

@@ -1,18 +1,10 @@
 ' Gestión de stock, inventario y económica, y las acciones del propio menú principal: cada
 ' pantalla abierta desde su menú sobre productos y tiendas hechos para cada prueba.
-Imports System.Reflection
 Imports LorroRex
 
 Public Class StockTests
 
     Private Const EAN As String = "8400000000011"
-
-    ''' <summary>Ejecuta las sentencias en la base de datos de la prueba.</summary>
-    Private Shared Sub SQL(ParamArray sentencias() As String)
-        For Each s In sentencias
-            Valor(s)
-        Next
-    End Sub
 
     ''' <summary>
     ''' Base limpia con las tiendas TIENDA1 y TIENDA2, las categorías 1 Camisas y 2 Pantalones y el
@@ -29,31 +21,6 @@ Public Class StockTests
     Private Shared Function Stock(tienda As String) As Object
         Return Valor($"SELECT cantidad FROM tpv_productos_tienda WHERE ean13='{EAN}' AND tienda='{tienda}'")
     End Function
-
-    ''' <summary>Escribe el texto en la caja y pulsa Intro en ella.</summary>
-    Private Shared Sub Intro(caja As Control, texto As String)
-        caja.Text = texto
-        caja.GetType().GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(caja, {New KeyPressEventArgs(ChrW(13))})
-    End Sub
-
-    ''' <summary>Abre desde el menú principal la pantalla modal del menú y hace 'accion' en ella; luego la cierra.</summary>
-    Private Shared Sub EnPantalla(Of T As Form)(menu As Func(Of frmCaratula, ToolStripMenuItem), accion As Action(Of T))
-        EnInterfaz(Sub()
-                       Dim c = Caratula()
-                       Dim fallo As Exception = Nothing
-                       Responder(CType(Sub(f)
-                                           Try
-                                               accion(CType(f, T))
-                                           Catch ex As Exception
-                                               fallo = ex
-                                           Finally
-                                               f.Close()
-                                           End Try
-                                       End Sub, Action(Of Form)))
-                       menu(c).PerformClick()
-                       If fallo IsNot Nothing Then Throw fallo
-                   End Sub)
-    End Sub
 
     ''' <summary>Abre desde el menú principal la pantalla no modal del menú y hace 'accion' en ella.</summary>
     Private Shared Sub EnVentana(Of T As Form)(menu As Func(Of frmCaratula, ToolStripMenuItem), accion As Action(Of T))
@@ -196,7 +163,7 @@ Public Class StockTests
                                          camisa.Selected = True
                                          camisa.Checked = True ' el doble clic marca la casilla; el programa la devuelve
                                          Responder(Escribir("9"))
-                                         f.lvInventario.GetType().GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.lvInventario, {EventArgs.Empty})
+                                         Lanzar(f.lvInventario, "OnDoubleClick", EventArgs.Empty)
                                          Assert.Equal("9", camisa.SubItems(5).Text)
                                          f.lvInventario.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(3).Text <> EAN).Checked = True
                                          Responder(DialogResult.Yes)
@@ -305,7 +272,7 @@ Public Class StockTests
                                       Sub(f)
                                           boton(f).PerformClick()
                                           f.ListView1.Items(0).Selected = True
-                                          f.ListView1.GetType().GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.ListView1, {EventArgs.Empty})
+                                          Lanzar(f.ListView1, "OnClick", EventArgs.Empty)
                                           boton(f).PerformClick()
                                       End Sub)
             Assert.Equal({"seleccione vendedor"}, Mensajes.ToArray())
@@ -315,14 +282,6 @@ Public Class StockTests
 
     ' ---------------------------------------------------------------------------------------------
     ' Acciones del menú principal
-
-    ''' <summary>Respuesta a un InputBox: escribe el texto y acepta.</summary>
-    Private Shared Function Escribir(texto As String) As Action(Of Form)
-        Return Sub(f)
-                   f.Controls.OfType(Of TextBox)().First().Text = texto
-                   CType(f.AcceptButton, Button).PerformClick()
-               End Sub
-    End Function
 
     <Fact>
     Public Sub LasAccionesDelMenuRellenanYCorrigenLosDatos()
@@ -374,14 +333,6 @@ Public Class StockTests
         Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_log")))
         Assert.InRange((Now.TimeOfDay - hora).TotalSeconds, -1, 10)
     End Sub
-
-    ''' <summary>Elige la ruta en el diálogo de guardar o abrir archivo.</summary>
-    Private Shared Function Archivo(ruta As String) As Action(Of Form)
-        Return Sub(d)
-                   d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
-                   d.AcceptButton.PerformClick()
-               End Sub
-    End Function
 
     ''' <summary>
     ''' La copia la escribe mysqldump.exe (el de stubs/Programas, que pasa a mysqldump); la

@@ -90,8 +90,7 @@ Public Class UtilidadesTests
                                            e.alto_etiqueta.DecimalValue = 30 : e.ancho_etiqueta.DecimalValue = 60
                                            e.FuenteTamanyo.IntegerValue = 10 : e.FuenteCodBarras.IntegerValue = 20
                                            For Each ean In {"8400000000011", "8400000000028"}
-                                               e.txtBarras.Text = ean
-                                               e.txtBarras.GetType().GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(e.txtBarras, {New KeyPressEventArgs(ChrW(13))})
+                                               Intro(e.txtBarras, ean)
                                            Next
                                            e.btnAceptar.PerformClick()
                                            e.Close()
@@ -127,7 +126,7 @@ Public Class UtilidadesTests
                        Responder(CType(Sub(f)
                                            Dim e = CType(f, LorroRex.frmEtiquetas)
                                            e.NFilas.IntegerValue = 8 : e.NColumnas.IntegerValue = 3
-                                           Responder(CType(Sub(i) i.AcceptButton.PerformClick(), Action(Of Form)))
+                                           Responder(Aceptar)
                                            e.btnGuardar.PerformClick()
                                            filas.Add(Valor("SELECT CONCAT(nombre,' ',filas,'x',columnas) FROM tpv_etiquetas"))
                                            Responder(DialogResult.Yes)
@@ -211,10 +210,7 @@ Public Class UtilidadesTests
         EnInterfaz(Sub()
                        Caratula().EnvíoDeSMSToolStripMenuItem.PerformClick()
                        Dim s = Application.OpenForms.OfType(Of LorroRex.sms)().Single()
-                       Responder(DialogResult.Yes, CType(Sub(d)
-                                                             d.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = ruta
-                                                             d.AcceptButton.PerformClick()
-                                                         End Sub, Action(Of Form)))
+                       Responder(DialogResult.Yes, Archivo(ruta))
                        s.btnExcel.PerformClick()
                        agenda = s.LvAgenda.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & ":" & i.SubItems(1).Text).ToArray()
                    End Sub)

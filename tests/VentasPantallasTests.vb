@@ -1,7 +1,6 @@
 ' Pantallas que se abren desde Ventas: tickets del día, cancelados, devoluciones, vales, pendientes
 ' de pago, alquileres, tarjetas regalo, stocks por tienda y el buscador de vendedores, clientes,
 ' productos y vales. Cada una se abre con su botón de Ventas, y Ventas desde el menú principal.
-Imports System.Reflection
 
 Public Class VentasPantallasTests
 
@@ -29,24 +28,6 @@ Public Class VentasPantallasTests
               "INSERT INTO tpv_tickets_lineas SET BarrasTicket='T1', Ticket=1, Linea=2, Fecha=CURDATE(), CodigoBarras='" & Pantalon & "', Descripcion='PANTALON', PVP=20, Cantidad=2, PrecioVenta=20, Id=2, Tienda='TIENDA1', Caja='1'")
     End Sub
 
-    ''' <summary>Abre Ventas desde el menú principal, ejecuta la acción sobre ella y la cierra.</summary>
-    Private Sub EnVentas(accion As Action(Of LorroRex.Ventas))
-        Dim c = Caratula()
-        Dim fallo As Exception = Nothing
-        Responder(CType(Sub(f) TrasCargar(Sub()
-                                              Try
-                                                  Mensajes.Clear()
-                                                  accion(CType(f, LorroRex.Ventas))
-                                              Catch ex As Exception
-                                                  fallo = ex
-                                              Finally
-                                                  f.Close()
-                                              End Try
-                                          End Sub), Action(Of Form)))
-        c.mnuVentas.PerformClick()
-        If fallo IsNot Nothing Then Throw New Exception(fallo.ToString())
-    End Sub
-
     ''' <summary>Deja correr el bucle de mensajes hasta que se cumpla la condición (como mucho 5 s).</summary>
     Private Sub Esperar(condicion As Func(Of Boolean))
         Dim limite = Now.AddSeconds(5)
@@ -56,50 +37,17 @@ Public Class VentasPantallasTests
         End While
     End Sub
 
-    ''' <summary>Ejecuta la acción cuando ningún Load está en curso (un DoEvents del Load puede adelantarla).</summary>
-    Private Sub TrasCargar(accion As Action)
-        If New Diagnostics.StackTrace().GetFrames().Any(Function(m) m.GetMethod().Name = "OnLoad") Then
-            Dim t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   t.Stop()
-                                   TrasCargar(accion)
-                               End Sub
-            t.Start()
-        Else
-            accion()
-        End If
-    End Sub
-
     ''' <summary>La última pantalla abierta del tipo dado.</summary>
     Private Function Abierta(Of T As Form)() As T
         Application.DoEvents()
         Return Application.OpenForms.OfType(Of T)().Last()
     End Function
 
-    ''' <summary>Lanza un evento protegido del control (OnClick, OnDoubleClick...).</summary>
-    Private Sub Lanzar(c As Control, metodo As String, e As EventArgs)
-        c.GetType().GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
-    End Sub
-
     ''' <summary>Marca la fila de la lista y hace clic en ella.</summary>
     Private Sub Elegir(lista As ListView, fila As Integer, Optional doble As Boolean = False)
         lista.Items(fila).Selected = True
         Lanzar(lista, If(doble, "OnDoubleClick", "OnClick"), EventArgs.Empty)
     End Sub
-
-    ''' <summary>Escribe el texto en la caja y pulsa Intro.</summary>
-    Private Sub Intro(caja As TextBox, texto As String)
-        caja.Text = texto
-        Lanzar(caja, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-    End Sub
-
-    ''' <summary>Respuesta a un InputBox: escribe el texto y acepta.</summary>
-    Private Function Escribir(texto As String) As Action(Of Form)
-        Return Sub(f)
-                   f.Controls.OfType(Of TextBox)().First().Text = texto
-                   CType(f.AcceptButton, Button).PerformClick()
-               End Sub
-    End Function
 
     Private Function LineasVenta(v As LorroRex.Ventas) As String
         Return String.Join("|", Enumerable.Range(1, v.GridControl1.RowCount).Select(Function(i) v.GridControl1(i, 2).Text & ";" & v.GridControl1(i, 3).Text & ";" & v.GridControl1(i, 4).Text))

@@ -1,7 +1,6 @@
 ' Pantalla de ventas (Ventas), abierta desde el menú Ventas: lectura de códigos y búsqueda de productos,
 ' líneas, vendedor y cliente, cobro en cada forma de pago, ticket guardado e impreso en la impresora PDF
 ' (CUPS con cups-pdf), stock, puntos, vales, devoluciones, pendientes de pago, cajón y venta de prueba.
-Imports System.Reflection
 
 Public Class VentasTests
 
@@ -24,45 +23,6 @@ Public Class VentasTests
         Valor("INSERT INTO tpv_vendedores (Codigo, Descripcion, Tienda) VALUES ('01', 'Ana', 'TIENDA1')")
         Valor("UPDATE tpv_tiendas SET Impresora='PDF', NumeroTicket=1")
         EnInterfaz(Sub() LorroRex.Leer_Parametros_Iniciales())
-    End Sub
-
-    ''' <summary>Abre Ventas desde el menú (es modal) y, ya cargada, ejecuta la acción sobre ella; luego la cierra.</summary>
-    Private Sub EnVentas(accion As Action(Of LorroRex.Ventas))
-        Dim c = Caratula()
-        Responder(CType(Sub(f) TrasCargar(Sub()
-                                              Try
-                                                  Mensajes.Clear()
-                                                  accion(CType(f, LorroRex.Ventas))
-                                              Finally
-                                                  f.Close()
-                                              End Try
-                                          End Sub), Action(Of Form)))
-        c.mnuVentas.PerformClick()
-    End Sub
-
-    ''' <summary>Ejecuta la acción cuando ningún Load está en curso (un DoEvents del Load puede adelantarla).</summary>
-    Private Sub TrasCargar(accion As Action)
-        If New Diagnostics.StackTrace().GetFrames().Any(Function(m) m.GetMethod().Name = "OnLoad") Then
-            Dim t As New Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   t.Stop()
-                                   TrasCargar(accion)
-                               End Sub
-            t.Start()
-        Else
-            accion()
-        End If
-    End Sub
-
-    ''' <summary>Escribe el texto en la caja y pulsa Intro en ella.</summary>
-    Private Sub Intro(c As Control, texto As String)
-        c.Text = texto
-        Lanzar(c, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
-    End Sub
-
-    ''' <summary>Lanza un evento protegido del control (OnKeyPress, OnClick...).</summary>
-    Private Sub Lanzar(c As Control, metodo As String, e As EventArgs)
-        c.GetType().GetMethod(metodo, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
     End Sub
 
     ''' <summary>Pulsa con el ratón en la descripción de esa fila de la rejilla de venta.</summary>

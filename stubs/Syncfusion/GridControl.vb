@@ -88,7 +88,6 @@ Namespace Syncfusion.Windows.Forms.Grid
 
     Public Class GridCurrentCell
         Public Property RowIndex As Integer
-        Public Property ColIndex As Integer
     End Class
 
     ' A block of cells; the program only uses whole rows (GridRangeInfo.Row).
@@ -193,16 +192,6 @@ Namespace Syncfusion.Windows.Forms.Grid
 
     Public Class GridCellClickEventArgs
         Inherits CancelEventArgs
-
-        Public ReadOnly Property RowIndex As Integer
-        Public ReadOnly Property ColIndex As Integer
-        Public ReadOnly Property MouseEventArgs As MouseEventArgs
-
-        Public Sub New(ByVal fila As Integer, ByVal columna As Integer, ByVal e As MouseEventArgs)
-            RowIndex = fila
-            ColIndex = columna
-            MouseEventArgs = e
-        End Sub
     End Class
 
     Public Delegate Sub GridCellClickEventHandler(ByVal sender As Object, ByVal e As GridCellClickEventArgs)
@@ -380,10 +369,9 @@ Namespace Syncfusion.Windows.Forms.Grid
             If CeldaEn(e.Location, fila, columna) Then
                 If fila > 0 Then
                     CurrentCell.RowIndex = fila
-                    CurrentCell.ColIndex = columna
                     Invalidate()
                 End If
-                RaiseEvent CellClick(Me, New GridCellClickEventArgs(fila, columna, e))
+                RaiseEvent CellClick(Me, New GridCellClickEventArgs())
             End If
             MyBase.OnMouseClick(e)
         End Sub
