@@ -183,7 +183,7 @@ Malgl:
         Dim Directorio As DirectoryInfo
         Dim DirectorioInterno As DirectoryInfo
         RutaBase = Directori.Parent.FullName.ToString
-        NombreCarpetaPró = Directori.Parent.ToString
+        NombreCarpetaPró = Directori.Parent.Name
         Directorio = New DirectoryInfo(Directori.FullName.ToString & "\Device")
 
         For Each j In My.Computer.FileSystem.GetDirectories(Directorio.ToString, FileIO.SearchOption.SearchAllSubDirectories, "Harddisk*")

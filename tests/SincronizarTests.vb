@@ -608,4 +608,22 @@ Public Class SincronizarTests
         Assert.Equal("840000000001.jpg=IP 123 Azul 1 8400000000011.jpg=IP 123 Azul 1", Contenido(carpeta))
     End Sub
 
+    <Fact>
+    Public Sub RestablecerCarpetasDevuelveLaCopiaDeGlobalrootASuCarpeta()
+        BaseLimpia()
+        Dim raiz = Escribir(IO.Path.Combine(IO.Path.GetTempPath(), "raiz_" & Guid.NewGuid().ToString("N")))
+        Escribir(IO.Path.Combine(raiz, "Ventas", "GLOBALROOT", "Device", "HarddiskVolumeShadowCopy1", "Datos", "Ventas"), "enero")
+        Menu(Function(c) c.RestablecerCarpetasToolStripMenuItem, Pantalla(Of LorroRex.Sincronizar)(Sub(s)
+                                                                                                       Try
+                                                                                                           s.btnGlobalroot.PerformClick()
+                                                                                                       Catch ex As NullReferenceException
+                                                                                                           ' Tras copiar abre errores.txt, que Mono no abre (README)
+                                                                                                       End Try
+                                                                                                       s.Close()
+                                                                                                   End Sub), raiz)
+        Assert.Equal({"Todos las carpetas han sido reestablecidas"}, Mensajes.ToArray())
+        Assert.Equal("enero.jpg=enero", Contenido(IO.Path.Combine(raiz, "Ventas")))
+        Assert.False(IO.Directory.Exists(IO.Path.Combine(raiz, "Ventas", "GLOBALROOT")))
+    End Sub
+
 End Class
