@@ -173,7 +173,7 @@ Public Class CSVPersonalizado
         Dim sTmp As String
         ' Every .csv in the folder is deleted first so chunk files left from an earlier, larger
         ' run are not imported with the new ones.
-        For Each sTmp In System.IO.Directory.GetFiles("C:\EvvoLin\LorroRex\Prestashop", "*.csv")
+        For Each sTmp In My.Computer.FileSystem.GetFiles("C:\EvvoLin\LorroRex\Prestashop", FileIO.SearchOption.SearchTopLevelOnly, "*.csv")
             System.IO.File.Delete(sTmp)
         Next
 
@@ -337,7 +337,7 @@ Public Class CSVPersonalizado
         System.Windows.Forms.Application.DoEvents()
 
         Dim sTmp As String
-        For Each sTmp In System.IO.Directory.GetFiles("C:\EvvoLin\LorroRex\Prestashop", "*.csv")
+        For Each sTmp In My.Computer.FileSystem.GetFiles("C:\EvvoLin\LorroRex\Prestashop", FileIO.SearchOption.SearchTopLevelOnly, "*.csv")
             System.IO.File.Delete(sTmp)
         Next
 

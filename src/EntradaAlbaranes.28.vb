@@ -135,7 +135,7 @@ Partial Public Class EntradaAlbaranes
                         If Len(HojaExcel.Cells(nFila, 12).value.ToString) <= 13 Then
                             Dim viejaimagen As String = Febrecepcion
                             Febrecepcion = HojaExcel.Cells(nFila, 12).value.ToString
-                            If System.IO.File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & viejaimagen & ".jpg") Then
+                            If Dir("C:\EvvoLin\LorroRex\Imagenes\" & viejaimagen & ".jpg") <> "" Then
                                 System.IO.File.Copy("C:\EvvoLin\LorroRex\Imagenes\" & viejaimagen & ".jpg", "C:\EvvoLin\LorroRex\Imagenes\" & Febrecepcion & ".jpg", True)
                             End If
                         End If

@@ -105,7 +105,7 @@ Public Class ImportarDatos
         Carpeta_Prestashop()
         ' Every existing CSV in the export folder is deleted first, so files from an earlier,
         ' larger export cannot remain next to the new ones.
-        For Each vFichero In Directory.GetFiles("C:\EvvoLin\LorroRex\Prestashop", "*.csv")
+        For Each vFichero In My.Computer.FileSystem.GetFiles("C:\EvvoLin\LorroRex\Prestashop", FileIO.SearchOption.SearchTopLevelOnly, "*.csv")
             File.Delete(vFichero)
         Next
         lblProgreso.Text = "Exportando PRODUCTOS, (paso 1 de 3). Espere ..."

@@ -59,7 +59,7 @@ Partial Module Mod_Excel
             If FotosPorURL = False Then
                 ' The local photo is looked up by the shop-table EAN13. The URL further down uses
                 ' the product-table EAN13 instead.
-                If File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & itm("EAN13") & ".jpg") = False Then
+                If Dir("C:\EvvoLin\LorroRex\Imagenes\" & itm("EAN13") & ".jpg") = "" Then
                         Continue For
                     End If
                 End If

@@ -56,7 +56,7 @@ Partial Module Mod_Excel
                 If Not FotosPorURL Then
                     ' Without URL photos, the product is kept only if a local image named after
                     ' the shop EAN13 exists. The links built later use EAN13_PROD instead.
-                    If Not System.IO.File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13") & ".jpg") Then Continue For
+                    If Dir("C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13") & ".jpg") = "" Then Continue For
                 End If
 
 
@@ -125,27 +125,27 @@ Partial Module Mod_Excel
                     Ficheros = DominioTienda & "/imagenes/" & registro("EAN13_PROD") & ".jpg"
 
                     Jpeg01 = "C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13_PROD") & "_1.jpg"
-                    If System.IO.File.Exists(Jpeg01) Then
+                    If Dir(Jpeg01) <> "" Then
                         Ficheros = Ficheros & "," & DominioTienda & "/imagenes/" & registro("EAN13_PROD") & "_1.jpg"
                     End If
                     Jpeg01 = "C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13_PROD") & "_2.jpg"
-                    If System.IO.File.Exists(Jpeg01) Then
+                    If Dir(Jpeg01) <> "" Then
                         Ficheros = Ficheros & "," & DominioTienda & "/imagenes/" & registro("EAN13_PROD") & "_2.jpg"
                     End If
                     Jpeg01 = "C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13_PROD") & "_3.jpg"
-                    If System.IO.File.Exists(Jpeg01) Then
+                    If Dir(Jpeg01) <> "" Then
                         Ficheros = Ficheros & "," & DominioTienda & "/imagenes/" & registro("EAN13_PROD") & "_3.jpg"
                     End If
                     Jpeg01 = "C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13_PROD") & "_4.jpg"
-                    If System.IO.File.Exists(Jpeg01) Then
+                    If Dir(Jpeg01) <> "" Then
                         Ficheros = Ficheros & "," & DominioTienda & "/imagenes/" & registro("EAN13_PROD") & "_4.jpg"
                     End If
                     Jpeg01 = "C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13_PROD") & "_5.jpg"
-                    If System.IO.File.Exists(Jpeg01) Then
+                    If Dir(Jpeg01) <> "" Then
                         Ficheros = Ficheros & "," & DominioTienda & "/imagenes/" & registro("EAN13_PROD") & "_5.jpg"
                     End If
                     Jpeg01 = "C:\EvvoLin\LorroRex\Imagenes\" & registro("EAN13_PROD") & "_6.jpg"
-                    If System.IO.File.Exists(Jpeg01) Then
+                    If Dir(Jpeg01) <> "" Then
                         Ficheros = Ficheros & "," & DominioTienda & "/imagenes/" & registro("EAN13_PROD") & "_6.jpg"
                     End If
 

@@ -48,7 +48,7 @@ Partial Module Mod_Excel
                 ' When images are not taken from URLs, the exported URL points to the shop's
                 ' /imagenes/<EAN13>.jpg. Products without that local file are skipped.
                 If Not FotosPorURL Then
-                    If Not File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & Datos1("EAN13") & ".jpg") Then
+                    If Dir("C:\EvvoLin\LorroRex\Imagenes\" & Datos1("EAN13") & ".jpg") = "" Then
                         GoTo NextDatos1
                     End If
                 End If
@@ -166,7 +166,7 @@ Err_:
                 ' combination.
                 If IsDBNull(Datos1("EAN13")) Then GoTo NextDatos1
                 If Not FotosURL Then
-                    If Not File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & Datos1("EAN13") & ".jpg") Then
+                    If Dir("C:\EvvoLin\LorroRex\Imagenes\" & Datos1("EAN13") & ".jpg") = "" Then
                         GoTo NextDatos1
                     End If
                 End If

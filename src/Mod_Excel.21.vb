@@ -41,7 +41,7 @@ Partial Module Mod_Excel
                 ' domain.
                 If FotosPorURL = False Then
                     'Compruebo si existe la foto
-                    If File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & REG("EAN13") & ".jpg") = False Then
+                    If Dir("C:\EvvoLin\LorroRex\Imagenes\" & REG("EAN13") & ".jpg") = "" Then
                         GoTo SIGUIENTE
                     End If
                 End If

@@ -5,9 +5,9 @@ Partial Module Mod_Funciones
     Friend Sub Carpeta_Prestashop()
         Try
             ' If the folder already exists, nothing is created and no error is raised.
-            If Directory.Exists("C:\EvvoLin\LorroRex\Prestashop") = True Then Exit Sub
+            If Dir("C:\EvvoLin\LorroRex\Prestashop", vbDirectory) <> "" Then Exit Sub
             ' CreateDirectory also creates any missing parent folders along the path.
-            Directory.CreateDirectory("C:\EvvoLin\LorroRex\Prestashop")
+            My.Computer.FileSystem.CreateDirectory("C:\EvvoLin\LorroRex\Prestashop")
         Catch ex As Exception
             MsgBox(Err.Description)
 

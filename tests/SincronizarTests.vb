@@ -90,16 +90,16 @@ Public Class SincronizarTests
 
     ''' <summary>
     ''' Carpeta del programa C:\EvvoLin\LorroRex\nombre, vacía. Con MONO_IOMAP=all, Mono escribe los
-    ''' ficheros de esas rutas en ./C:/EvvoLin/LorroRex/nombre/ pero busca las carpetas por el nombre
-    ''' entero: un enlace con ese nombre lleva a la misma carpeta.
+    ''' ficheros de esas rutas en ./C:/EvvoLin/LorroRex/nombre/ pero algunas llamadas buscan por el
+    ''' nombre entero: un enlace con ese nombre, si se pide, lleva a la misma carpeta.
     ''' </summary>
-    Private Shared Function CarpetaPrograma(nombre As String) As String
+    Private Shared Function CarpetaPrograma(nombre As String, Optional conEnlace As Boolean = True) As String
         Dim real = IO.Path.GetFullPath("C:/EvvoLin/LorroRex/" & nombre)
         If IO.Directory.Exists(real) Then IO.Directory.Delete(real, True)
         IO.Directory.CreateDirectory(real)
         Dim enlace = "C:\\EvvoLin\\LorroRex\\" & nombre ' Mono quita una barra de cada par
         Consola("rm", "-rf " & enlace)
-        Consola("ln", "-s " & real & " " & enlace)
+        If conEnlace Then Consola("ln", "-s " & real & " " & enlace)
         Return real
     End Function
 
@@ -331,7 +331,7 @@ Public Class SincronizarTests
     <Fact>
     Public Sub CrearArchivosCSVEscribeLosDeLosProductosMarcados()
         BaseLimpia()
-        Dim carpeta = CarpetaPrograma("Prestashop")
+        Dim carpeta = CarpetaPrograma("Prestashop", conEnlace:=False)
         IO.File.WriteAllText(IO.Path.Combine(carpeta, "viejo.csv"), "")
         Producto(1, "840000000001", "R1", combinaciones:={"Color: Azul | Talla: S"})
         Producto(2, "840000000002", "R2")
@@ -350,6 +350,25 @@ Public Class SincronizarTests
         Assert.DoesNotContain("viejo.csv", csv)
         Assert.Contains("1;1;Camisas;", IO.File.ReadAllText(IO.Path.Combine(carpeta, "categorias.csv")))
         Assert.Contains(csv, Function(x) x <> "categorias.csv" AndAlso IO.File.ReadAllText(IO.Path.Combine(carpeta, x)).Contains("R1") AndAlso Not IO.File.ReadAllText(IO.Path.Combine(carpeta, x)).Contains("R2"))
+    End Sub
+
+    <Fact>
+    Public Sub CrearArchivosCSVSoloLlevaLosProductosConFoto()
+        BaseLimpia()
+        Dim carpeta = CarpetaPrograma("Prestashop", conEnlace:=False)
+        IO.Directory.Delete(carpeta) ' la crea el programa
+        Escribir(CarpetaPrograma("Imagenes", conEnlace:=False), "840000000001")
+        Producto(1, "840000000001", "R1")
+        Producto(2, "840000000002", "R2")
+        SQL("INSERT INTO tpv_categorias (id,nombre) VALUES (1,'Camisas')")
+        Menu(Function(c) c.CrearArchivosCSVDeProductosToolStripMenuItem, DialogResult.No,
+             Pantalla(Of LorroRex.CSVPersonalizado)(
+                 Sub(v)
+                     v.btnCargar.PerformClick()
+                     v.btnGuardar.PerformClick()
+                 End Sub), DialogResult.Yes, Aceptar, DialogResult.OK, DialogResult.No)
+        Dim filas = IO.File.ReadAllLines(IO.Path.Combine(carpeta, "productos01.csv")).Skip(1).Select(Function(l) l.Split(";"c)(0) & ":" & l.Split(";"c)(12))
+        Assert.Equal({"1:R1"}, filas)
     End Sub
 
     ' ---------------------------------------------------------------------------------------------
