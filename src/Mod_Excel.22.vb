@@ -34,7 +34,7 @@ Partial Module Mod_Excel
                 If dtsAtributos.Tables(0).Rows.Count > 0 Then
                     For Each Fila2 In dtsAtributos.Tables(0).Rows
                         ' Combinations without an image file or without stock are not exported.
-                        If Not System.IO.File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & Fila2("ean13") & ".jpg") Then
+                        If Dir("C:\EvvoLin\LorroRex\Imagenes\" & Fila2("ean13") & ".jpg") = "" Then
                             Continue For
                         End If
                         If Fila2("cantidad") <= 0 Then
@@ -122,8 +122,8 @@ L0:
                 ' The shared command keeps parameters from the previous row, so they are cleared
                 ' before each insert.
                 dbCommand.Parameters.Clear()
-                dbCommand.CommandText = "INSERT INTO tpv_clientes SET Codigo=@Codigo,Nif =@Nif,Nombre =@Nombre,Direccion=@Direccion,CPostal=@CPostal,Poblacion=@Poblacion,Provincia=@Provincia," &
-                                        "Mail=@Mail,Telefono1=@Telefono1,FormaPago='00'"
+                dbCommand.CommandText = "INSERT INTO tpv_clientes SET Codigo=?,Nif =?,Nombre =?,Direccion=?,CPostal=?,Poblacion=?,Provincia=?," &
+                                        "Mail=?,Telefono1=?,FormaPago='00'"
                 dbCommand.Parameters.AddWithValue("@Codigo", x_Hoja.Cells(nFila, 1).value)
                 dbCommand.Parameters.AddWithValue("@Nif", Format(Now(), "fffffff") & "A")
                 dbCommand.Parameters.AddWithValue("@Nombre", x_Hoja.Cells(nFila, 2).value.ToString & " " & x_Hoja.Cells(nFila, 3).value)

@@ -740,6 +740,8 @@ Partial Public Class Sincronizar
         '- creamos la tabla
         dbCommand.CommandText = "CREATE TABLE IF NOT EXISTS tpv_productos_alquilados (BarrasTicket VARCHAR(12) NOT NULL DEFAULT '',Ticket INT(11) NOT NULL DEFAULT '0',Fecha DATE NOT NULL DEFAULT '0000-00-00',Hora VARCHAR(5) NOT NULL DEFAULT '',HoraDevolucion VARCHAR(5) NOT NULL DEFAULT '',Cliente INT(10) NOT NULL DEFAULT '0',CodigoBarras VARCHAR(13) NOT NULL DEFAULT '',Descripcion VARCHAR(250) NOT NULL DEFAULT '',PrecioVenta DOUBLE(10,3) NOT NULL DEFAULT '0.000',Id INT(11) NOT NULL DEFAULT '0',Id_combinacion INT(11) NOT NULL DEFAULT '0',Tienda VARCHAR(128) NOT NULL DEFAULT '',Caja VARCHAR(128) NOT NULL DEFAULT '')COLLATE='latin1_swedish_ci'ENGINE = InnoDB;"
         dbCommand.ExecuteNonQuery()
+        dbCommand.CommandText = "ALTER TABLE tpv_productos_alquilados MODIFY BarrasTicket VARCHAR(50)"
+        dbCommand.ExecuteNonQuery()
 
         '- TABLA DE PREPARACIÓN DE MAYORAL
         lblDetalle.Text = "CREANDO TABLA DE preparación de productos ..."
@@ -914,8 +916,10 @@ Partial Public Class Sincronizar
     ''' <summary>
     ''' CONTROL 2: prepares a new database (at start when tpv_tiendas is missing, or from the menu
     ''' "Crear tablas"). Creates and updates the tables as Comprobar_Tablas does; when tpv_usuarios
-    ''' is empty it adds the first administrator with id 1, as the table's counter starts at 2, and
-    ''' the single row of tpv_parametros when there is none.
+    ''' is empty it adds the first administrator with id 1, as the table's counter starts at 2; when
+    ''' tpv_formaspago is empty, the payment method "00" Contado, which the customer card selects by
+    ''' name and the imports give to the customers and suppliers they create; and the single row of
+    ''' tpv_parametros when there is none.
     ''' </summary>
     Private Sub Crear_Tablas()
         Comprobar_Tablas()
@@ -923,6 +927,11 @@ Partial Public Class Sincronizar
         dbCommand.Parameters.Clear()
         dbCommand.Parameters.AddWithValue("nombre", "Administrador")
         dbCommand.Parameters.AddWithValue("password", "admin")
+        dbCommand.ExecuteNonQuery()
+        dbCommand.CommandText = "INSERT INTO tpv_formaspago (Clave,Descripcion) SELECT ?,? FROM DUAL WHERE NOT EXISTS (SELECT Clave FROM tpv_formaspago)"
+        dbCommand.Parameters.Clear()
+        dbCommand.Parameters.AddWithValue("Clave", "00")
+        dbCommand.Parameters.AddWithValue("Descripcion", "Contado")
         dbCommand.ExecuteNonQuery()
         dbCommand.Parameters.Clear()
         ' Los parámetros se guardan con UPDATE sobre su única fila: una base nueva la recibe vacía.

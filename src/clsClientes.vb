@@ -500,6 +500,7 @@ Public Class clsClientes
             Agregar_Parametros_Cliente()
             ' A code that matches no row updates nothing and raises no error.
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
         Catch ex As Exception
             Throw New ArgumentException("Error de actualización clientes : " & m_Codigo)
         End Try
@@ -514,6 +515,7 @@ Public Class clsClientes
             Agregar_Parametro("@Codigo", m_Codigo)
             ' A code that matches no row deletes nothing and raises no error.
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
         Catch ex As Exception
             Throw New ArgumentException("Error de eliminación de registro cliente : " & m_Codigo)
         End Try
@@ -585,6 +587,7 @@ Public Class clsClientes
             dbCommand.Parameters.Clear()
             Agregar_Parametros_Cliente()
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
             'Efectuar commit
             dbTrans.Commit()
         Catch ex As Exception
@@ -713,6 +716,7 @@ Public Class clsClientes
             dbCommand.Parameters.Clear()
             Agregar_Parametro("@Codigo", m_Codigo)
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
 
         Catch ex As Exception
             Throw New ArgumentException("Error acumulando puntos al cliente : " & m_Codigo)

@@ -376,6 +376,7 @@ Public Class clsProveedores
             dbCommand.CommandText = sqlCadena
             AgregarParametrosProveedor()
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
         Catch ex As Exception
             Throw New ArgumentException("Error de actualización proveedor : " & m_Codigo)
         End Try
@@ -390,6 +391,7 @@ Public Class clsProveedores
             dbCommand.CommandText = "DELETE FROM tpv_proveedores WHERE Codigo=@Codigo"
             AgregarParametro("@Codigo", m_Codigo)
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
 
         Catch ex As Exception
             Throw New ArgumentException("Error de eliminación de registro proveedor : " & m_Codigo)
@@ -448,6 +450,7 @@ Public Class clsProveedores
             dbCommand.Parameters.Clear()
             AgregarParametrosProveedor()
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
             ' This is the only commit, and it is reached only after the UPDATE has run.
             dbTrans.Commit()
         Catch ex As Exception

@@ -275,6 +275,7 @@ Public Class clsTicketsLineaCancelados
             dbCommand.Parameters.AddWithValue("@Proveedor", If(m_Proveedor, ""))
             dbCommand.Parameters.AddWithValue("@BarrasTicket", If(m_BarrasTicket, ""))
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
         Catch ex As Exception
             Throw New ArgumentException("Error de actualización : ")
         End Try
@@ -334,6 +335,7 @@ Public Class clsTicketsLineaCancelados
             dbCommand.Parameters.AddWithValue("@Caja", If(nCaja, ""))
             dbCommand.Parameters.AddWithValue("@BarrasTicket", If(m_BarrasTicket, ""))
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
             dbTrans.Commit()
         Catch ex As Exception
             Throw New ArgumentException("Error de grabación nuevo registro : ")

@@ -93,6 +93,7 @@ Public Class clsUsuarios
             dbCommand.Parameters.AddWithValue("@nombre", If(m_Nombre, ""))
             dbCommand.Parameters.AddWithValue("@password", If(m_Password, ""))
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
         Catch ex As Exception
             Throw New ArgumentException("Error de actualización  : " & m_Id)
         End Try
@@ -119,6 +120,7 @@ Public Class clsUsuarios
             dbCommand.Parameters.AddWithValue("@nombre", If(m_Nombre, ""))
             dbCommand.Parameters.AddWithValue("@password", If(m_Password, ""))
             dbCommand.ExecuteNonQuery()
+            dbCommand.Parameters.Clear()
         Catch ex As Exception
             If Err.Number = 23000 Or Err.Number = 5 Then
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

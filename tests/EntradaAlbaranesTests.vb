@@ -25,17 +25,20 @@ Public Class EntradaAlbaranesTests
     ''' </summary>
     Private Shared Function Importar(menu As Func(Of EntradaAlbaranes, ToolStripMenuItem), ruta As String, crear As Boolean, ParamArray respuestas() As Object) As Integer
         Dim lineas As Integer
-        EnEntrada(Sub(f)
-                      menu(f).PerformClick()
-                      Responder(Archivo(ruta), Aceptar)
-                      f.btnProductos.PerformClick()
-                      f.ckIntroducirEnTienda.Checked = crear
-                      Responder(DialogResult.Yes)
-                      Responder(respuestas)
-                      f.btnImportar.PerformClick()
-                      lineas = f.ListView1.Items.Count
-                  End Sub)
+        EnEntrada(Sub(f) lineas = Importar(f, menu, ruta, crear, respuestas))
         Return lineas
+    End Function
+
+    ''' <summary>Lo mismo en la pantalla ya abierta.</summary>
+    Private Shared Function Importar(f As EntradaAlbaranes, menu As Func(Of EntradaAlbaranes, ToolStripMenuItem), ruta As String, crear As Boolean, ParamArray respuestas() As Object) As Integer
+        menu(f).PerformClick()
+        Responder(Archivo(ruta), Aceptar)
+        f.btnProductos.PerformClick()
+        f.ckIntroducirEnTienda.Checked = crear
+        Responder(DialogResult.Yes)
+        Responder(respuestas)
+        f.btnImportar.PerformClick()
+        Return f.ListView1.Items.Count
     End Function
 
     ''' <summary>Abre Entrada de albaranes como lo hace su menú en el principal y hace 'accion' con ella.</summary>
@@ -395,6 +398,19 @@ Public Class EntradaAlbaranesTests
         Dim ruta = Libro("ean.xls", {2, 1, "NUEVA", 2, "Nuevo", 7, "Azul", 8, "L", 9, "8400000000369"})
         Importar(Function(f) f.ActualizarDatosDeProductoDesdeEAN13ToolStripMenuItem, ruta, False)
         Assert.Equal("NUEVA|Nuevo|Nuevo|Color: Azul | Talla: L", Valor("SELECT CONCAT_WS('|',p.referencia,p.nombre,t.nombre,a.descripcion) FROM tpv_productos p JOIN tpv_productos_tienda t ON t.id=p.id JOIN tpv_productos_atributos a ON a.id_producto=p.id"))
+    End Sub
+
+    <Fact>
+    Public Sub TrasCrearUnProveedorActualizaLosDatosDesdeElEan13EnLaMismaPantalla()
+        BaseLimpia()
+        Producto(7, "8400000000369", "VIEJA", "Viejo", 1)
+        Dim proveedores = Libro("prov2.xls", {2, 1, "8400000000369", 2, "Nuevo SA"})
+        Dim ean = Libro("ean2.xls", {2, 1, "NUEVA", 2, "Nuevo", 9, "8400000000369"})
+        EnEntrada(Sub(f)
+                      Importar(f, Function(e) e.ActualizarProveedoresToolStripMenuItem, proveedores, False, DialogResult.No)
+                      Importar(f, Function(e) e.ActualizarDatosDeProductoDesdeEAN13ToolStripMenuItem, ean, False)
+                  End Sub)
+        Assert.Equal("NUEVA|Nuevo|Nuevo SA", Valor("SELECT CONCAT_WS('|',p.referencia,p.nombre,v.Nombre) FROM tpv_productos p JOIN tpv_proveedores v ON v.Codigo=p.proveedor"))
     End Sub
 
     <Fact>

@@ -14,7 +14,7 @@ Public Class FicherosTests
     Private Sub BaseConParametros()
         BaseLimpia()
         SQL("UPDATE tpv_parametros SET TipoIva1=21, TipoIva2=10, TipoIva3=4;" &
-            "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('01','Contado'),('02','Transferencia')")
+            "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('02','Transferencia')")
     End Sub
 
     <Fact>
@@ -48,9 +48,35 @@ Public Class FicherosTests
     End Sub
 
     <Fact>
+    Public Sub EnUnaBaseNuevaSeGuardanUnClienteYUnProveedorAlContado()
+        BaseLimpia()
+        EnPantalla(Of LorroRex.Clientes)(Function(c) c.ClientesToolStripMenuItem,
+            Sub(f)
+                f.btnNueva.PerformClick()
+                f.TextBoxExt_01.Text = "12345678Z"
+                f.TextBoxExt_02.Text = "Ana Pérez"
+                f.cbTiposIva.SelectedIndex = 1
+                f.btnGuardar.PerformClick()
+            End Sub)
+        Assert.Empty(Mensajes)
+        EnPantalla(Of LorroRex.Proveedores)(Function(c) c.ProveedoresToolStripMenuItem,
+            Sub(f)
+                f.btnNueva.PerformClick()
+                f.TextBoxExt_01.Text = "B12345678"
+                f.TextBoxExt_02.Text = "Textiles Norte"
+                f.cbFormasPago.SelectedItem = "Contado"
+                f.cbTiposIva.SelectedIndex = 1
+                f.btnGuardar.PerformClick()
+            End Sub)
+        Assert.Empty(Mensajes)
+        Assert.Equal("Ana Pérez=00", Valor("SELECT CONCAT(Nombre, '=', FormaPago) FROM tpv_clientes"))
+        Assert.Equal("Textiles Norte=00", Valor("SELECT CONCAT(Nombre, '=', FormaPago) FROM tpv_proveedores"))
+    End Sub
+
+    <Fact>
     Public Sub EnClientesIntroPasaAlCampoSiguienteYElCodigoTecleadoLeeElCliente()
         BaseConParametros()
-        SQL("INSERT INTO tpv_clientes (Codigo, Nombre, FormaPago, TipoIva) VALUES (7, 'Luis Gil', '01', 1)")
+        SQL("INSERT INTO tpv_clientes (Codigo, Nombre, FormaPago, TipoIva) VALUES (7, 'Luis Gil', '00', 1)")
         Dim codigo As String = Nothing, nombre As String = Nothing, activo As String = Nothing, seleccion As Integer
         EnPantalla(Of LorroRex.Clientes)(Function(c) c.ClientesToolStripMenuItem,
             Sub(f)

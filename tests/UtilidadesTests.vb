@@ -219,4 +219,24 @@ Public Class UtilidadesTests
         Assert.Equal({"ANA:600111222", "LUIS MARTÍNEZ G:611222333"}, agenda)
     End Sub
 
+    ''' <summary>El libro está en una ruta fija del escritorio; con MONO_IOMAP, bajo la carpeta de trabajo.</summary>
+    <Fact>
+    Public Sub LosNombresFalsosDeUnLibroSustituyenALosClientes()
+        BaseLimpia()
+        SQL("INSERT INTO tpv_clientes (Codigo, Nombre) VALUES (9, 'ANTIGUO')")
+        IO.Directory.CreateDirectory("C:/Users/DrasaDex/Desktop")
+        Dim libro = New Excel.Application().Workbooks.Add()
+        Dim filas = {New Object() {"Codigo", "Nombre", "Apellidos", "Direccion", "CP", "Poblacion", "Provincia", "Mail", "Telefono"},
+                     New Object() {1, "Ana", "Pérez", "Mayor 1", 8001, "Barcelona", "Barcelona", "ana@x.es", "600111222"}}
+        For f = 1 To 2
+            For c = 1 To 9
+                libro.Worksheets(1).Cells(f, c) = filas(f - 1)(c - 1)
+            Next
+        Next
+        libro.SaveAs("C:/Users/DrasaDex/Desktop/nombres.xlsx")
+        EnInterfaz(Sub() Caratula().ImportarFakeNamesToolStripMenuItem.PerformClick())
+        Assert.Equal({"Grabación concluida"}, Mensajes.ToArray())
+        Assert.Equal("1|Ana Pérez|Mayor 1|08001|Barcelona|ana@x.es|600111222|00", Valor("SELECT GROUP_CONCAT(CONCAT_WS('|',Codigo,Nombre,Direccion,CPostal,Poblacion,Mail,Telefono1,FormaPago)) FROM tpv_clientes"))
+    End Sub
+
 End Class

@@ -256,6 +256,28 @@ Public Class VentasPantallasTests
     End Sub
 
     <Fact>
+    Public Sub ElDetalleDeUnAlquilerAbreSuTicket()
+        Preparar()
+        Const Ticket = "LR151226114540669"
+        Valor("INSERT INTO tpv_atributos SET id=9, nombre='60';" &
+              "INSERT INTO tpv_productos_combinacion SET id_combinacion=3, id_atributo=9, id_gatributo=1;" &
+              "INSERT INTO tpv_tickets SET CodigoBarras='" & Ticket & "', Ticket=6, Fecha=CURDATE(), Hora='10:00', Vendedor='1', Total=10, Efectivo=10, Tienda='TIENDA1', Caja='1';" &
+              "INSERT INTO tpv_tickets_lineas SET BarrasTicket='" & Ticket & "', Ticket=6, Linea=1, Fecha=CURDATE(), CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PVP=10, Cantidad=1, PrecioVenta=10, Id=1, Tienda='TIENDA1', Caja='1';" &
+              "INSERT INTO tpv_productos_alquilados SET BarrasTicket='" & Ticket & "', Ticket=6, Fecha=CURDATE(), Hora='10:00', HoraDevolucion='11:01', Cliente=7, CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PrecioVenta=10, Id=1, Id_combinacion=3, Tienda='TIENDA1', Caja='1'")
+        Dim visto As String = ""
+        EnInterfaz(Sub() EnVentas(Sub(v)
+                                      v.btnAlquileres.PerformClick()
+                                      Dim a = Abierta(Of LorroRex.ProductosAlquilados)()
+                                      Elegir(a.ListView1, 0)
+                                      a.btnVer.PerformClick()
+                                      Dim t = Abierta(Of LorroRex.Tickets)()
+                                      visto = t.lblnBarras.Text & ";" & t.ListView2.Items(0).SubItems(2).Text
+                                  End Sub))
+        Assert.Empty(Mensajes)
+        Assert.Equal(Ticket & ";CAMISETA", visto)
+    End Sub
+
+    <Fact>
     Public Sub UnaTarjetaRegaloNuevaSeGrabaYSeCobraEnLaVenta()
         Preparar()
         Dim lineas As String = ""
