@@ -64,7 +64,7 @@ Public Class Inventario_Sel
 
                 ' The photo flag only checks for a .jpg named after the typed barcode in the fixed
                 ' images folder.
-                If System.IO.File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & Me.txtBarras.Text & ".jpg") = True Then
+                If Dir("C:\EvvoLin\LorroRex\Imagenes\" & Me.txtBarras.Text & ".jpg") <> "" Then
                     lvInv.SubItems.Add("x")
                 Else
                     lvInv.SubItems.Add(" ")
@@ -207,7 +207,7 @@ ERROR_:
                 lvInv.SubItems.Add(DR("CANT_PROD"))
 
                 'Hay foto
-                If System.IO.File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & DR("EAN13") & ".jpg") = True Then
+                If Dir("C:\EvvoLin\LorroRex\Imagenes\" & DR("EAN13") & ".jpg") <> "" Then
                     lvInv.SubItems.Add("x")
                 Else
                     lvInv.SubItems.Add(" ")
@@ -348,7 +348,7 @@ ERROR_:
                                 lvInv.SubItems.Add(oArticulo.Nombre & " " & oArticulo.DescripAttr & " (" & NOMBRE_CATEGORIA(oArticulo.Categoria) & ")")
                                 lvInv.SubItems.Add(STOCK_DISPONIBLE(oArticulo.EAN13, "", Me.cbTiendas.Text))
 
-                                If System.IO.File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & losProductos("ean13") & ".jpg") = True Then
+                                If Dir("C:\EvvoLin\LorroRex\Imagenes\" & losProductos("ean13") & ".jpg") <> "" Then
                                     lvInv.SubItems.Add("x")
                                 Else
                                     lvInv.SubItems.Add(" ")
@@ -456,7 +456,7 @@ ERROR_:
                     lvInv.SubItems.Add(DR("CANT_PROD"))
 
                     'Hay foto
-                    If System.IO.File.Exists("C:\EvvoLin\LorroRex\Imagenes\" & DR("EAN13") & ".jpg") = True Then
+                    If Dir("C:\EvvoLin\LorroRex\Imagenes\" & DR("EAN13") & ".jpg") <> "" Then
                         lvInv.SubItems.Add("x")
                     Else
                         lvInv.SubItems.Add(" ")

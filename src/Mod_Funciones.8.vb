@@ -240,8 +240,8 @@ Partial Module Mod_Funciones
         Try
             ' The folder is created and the message shown only when it does not exist yet;
             ' CreateDirectory also creates any missing parent folders.
-            If Directory.Exists("C:\EvvoLin\LorroRex\Imagenes") = False Then
-                Directory.CreateDirectory("C:\EvvoLin\LorroRex\Imagenes")
+            If Dir("C:\EvvoLin\LorroRex\Imagenes", vbDirectory) = "" Then
+                My.Computer.FileSystem.CreateDirectory("C:\EvvoLin\LorroRex\Imagenes")
                 MessageBox.Show("Directorio de imagenes de productos creado en: " & vbNewLine & "C:\EvvoLin\LorroRex\Imagenes", "Creación directorio", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch

@@ -224,7 +224,7 @@ Partial Public Class Productos
         Dim NombreImagen As String = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & ".jpg"
 
         ' If an image already exists for this barcode, it is shown and no dialog opens.
-        If File.Exists(NombreImagen) Then
+        If Dir(NombreImagen) <> "" Then
             Foto.ImageLocation = NombreImagen
         Else
 
@@ -455,56 +455,16 @@ Partial Public Class Productos
 
             End If
 
-            ' Photos are found by barcode alone: <barcode>.jpg plus _1 to _6. Changing the barcode
-            ' breaks the link to existing files, and any missing file shows the placeholder image.
+            ' Photos are found by barcode alone: <barcode>.jpg here, _1 to _6 in Cargar_Fotos when the
+            ' Fotos tab is shown (a picture box loads its ImageLocation in the background, and under
+            ' Mono a second load of the same box while one runs fails). Changing the barcode breaks
+            ' the link to existing files, and any missing file shows the placeholder image.
             Dim NombreImagen As String = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & ".jpg"
 
-            If File.Exists(NombreImagen) Then
+            If Dir(NombreImagen) <> "" Then
                 Foto.ImageLocation = NombreImagen
             Else
                 Foto.ImageLocation = Application.StartupPath & "\" & "sin_imagen.jpg"
-            End If
-
-            NombreImagen = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_1.jpg"
-            If File.Exists(NombreImagen) Then
-                Foto1.ImageLocation = NombreImagen
-            Else
-                Foto1.ImageLocation = Application.StartupPath & "\" & "sin_imagen.jpg"
-            End If
-
-            NombreImagen = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_2.jpg"
-            If File.Exists(NombreImagen) Then
-                Foto2.ImageLocation = NombreImagen
-            Else
-                Foto2.ImageLocation = Application.StartupPath & "\" & "sin_imagen.jpg"
-            End If
-
-            NombreImagen = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_3.jpg"
-            If File.Exists(NombreImagen) Then
-                Foto3.ImageLocation = NombreImagen
-            Else
-                Foto3.ImageLocation = Application.StartupPath & "\" & "sin_imagen.jpg"
-            End If
-
-            NombreImagen = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_4.jpg"
-            If File.Exists(NombreImagen) Then
-                Foto4.ImageLocation = NombreImagen
-            Else
-                Foto4.ImageLocation = Application.StartupPath & "\" & "sin_imagen.jpg"
-            End If
-
-            NombreImagen = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_5.jpg"
-            If File.Exists(NombreImagen) Then
-                Foto5.ImageLocation = NombreImagen
-            Else
-                Foto5.ImageLocation = Application.StartupPath & "\" & "sin_imagen.jpg"
-            End If
-
-            NombreImagen = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_6.jpg"
-            If File.Exists(NombreImagen) Then
-                Foto6.ImageLocation = NombreImagen
-            Else
-                Foto6.ImageLocation = Application.StartupPath & "\" & "sin_imagen.jpg"
             End If
 
         Catch ex As Exception

@@ -145,51 +145,53 @@ Partial Public Class Productos
     End Sub
     ''' <summary>
     ''' Slots 1 to 6 show &lt;code&gt;_n.jpg from the image folder. Each missing file shows
-    ''' sin_imagen.jpg from the startup folder.
+    ''' sin_imagen.jpg from the startup folder. Load reads each picture before returning: a
+    ''' background load (ImageLocation) still running when browsing loads the box again fails
+    ''' under Mono.
     ''' </summary>
     Private Sub Cargar_Fotos()
         '1
         Dim DIR_IMAGEN As String = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_1.jpg"
-        If File.Exists(DIR_IMAGEN) Then
-            Foto1.ImageLocation = (DIR_IMAGEN)
+        If Dir(DIR_IMAGEN) <> "" Then
+            Foto1.Load(New Uri(DIR_IMAGEN).AbsoluteUri)
         Else
-            Foto1.ImageLocation = Application.StartupPath & "\sin_imagen.jpg"
+            Foto1.Load(New Uri(Application.StartupPath & "\sin_imagen.jpg").AbsoluteUri)
         End If
         '2
         DIR_IMAGEN = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_2.jpg"
-        If (File.Exists(DIR_IMAGEN)) Then
-            Foto2.ImageLocation = (DIR_IMAGEN)
+        If (Dir(DIR_IMAGEN) <> "") Then
+            Foto2.Load(New Uri(DIR_IMAGEN).AbsoluteUri)
         Else
-            Foto2.ImageLocation = Application.StartupPath & "\sin_imagen.jpg"
+            Foto2.Load(New Uri(Application.StartupPath & "\sin_imagen.jpg").AbsoluteUri)
         End If
         '3
         DIR_IMAGEN = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_3.jpg"
-        If File.Exists(DIR_IMAGEN) Then
-            Foto3.ImageLocation = (DIR_IMAGEN)
+        If Dir(DIR_IMAGEN) <> "" Then
+            Foto3.Load(New Uri(DIR_IMAGEN).AbsoluteUri)
         Else
-            Foto3.ImageLocation = Application.StartupPath & "\sin_imagen.jpg"
+            Foto3.Load(New Uri(Application.StartupPath & "\sin_imagen.jpg").AbsoluteUri)
         End If
         '4
         DIR_IMAGEN = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_4.jpg"
-        If File.Exists(DIR_IMAGEN) Then
-            Foto4.ImageLocation = (DIR_IMAGEN)
+        If Dir(DIR_IMAGEN) <> "" Then
+            Foto4.Load(New Uri(DIR_IMAGEN).AbsoluteUri)
         Else
-            Foto4.ImageLocation = Application.StartupPath & "\sin_imagen.jpg"
+            Foto4.Load(New Uri(Application.StartupPath & "\sin_imagen.jpg").AbsoluteUri)
         End If
         '5
         DIR_IMAGEN = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_5.jpg"
-        If File.Exists(DIR_IMAGEN) Then
-            Foto5.ImageLocation = (DIR_IMAGEN)
+        If Dir(DIR_IMAGEN) <> "" Then
+            Foto5.Load(New Uri(DIR_IMAGEN).AbsoluteUri)
         Else
-            Foto5.ImageLocation = Application.StartupPath & "\sin_imagen.jpg"
+            Foto5.Load(New Uri(Application.StartupPath & "\sin_imagen.jpg").AbsoluteUri)
         End If
 
         '6
         DIR_IMAGEN = "C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_6.jpg"
-        If File.Exists(DIR_IMAGEN) Then
-            Foto6.ImageLocation = (DIR_IMAGEN)
+        If Dir(DIR_IMAGEN) <> "" Then
+            Foto6.Load(New Uri(DIR_IMAGEN).AbsoluteUri)
         Else
-            Foto6.ImageLocation = Application.StartupPath & "\sin_imagen.jpg"
+            Foto6.Load(New Uri(Application.StartupPath & "\sin_imagen.jpg").AbsoluteUri)
         End If
     End Sub
 

@@ -105,9 +105,9 @@ Partial Public Class Productos
    Private Sub MenosFoto1_Click(sender As Object, e As EventArgs) Handles MenosFoto1.Click
 
 
-      ' File.Delete raises no error when the file does not exist, so clearing an empty slot is
-      ' harmless.
-      File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_1.jpg")
+      ' Kill raises an error when no file matches, so it runs only when Dir finds the slot file and
+      ' clearing an empty slot is harmless.
+      If Dir("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_1.jpg") <> "" Then Kill("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_1.jpg")
 
       ' The placeholder is read from the program folder, not the shared image folder, so it must
       ' ship next to the executable.
@@ -118,7 +118,7 @@ Partial Public Class Productos
    Private Sub MenosFoto2_Click(sender As Object, e As EventArgs) Handles MenosFoto2.Click
 
 
-      File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_2.jpg")
+      If Dir("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_2.jpg") <> "" Then Kill("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_2.jpg")
 
       Foto2.ImageLocation = Application.StartupPath + "\sin_imagen.jpg"
 
@@ -127,7 +127,7 @@ Partial Public Class Productos
    Private Sub MenosFoto3_Click(sender As Object, e As EventArgs) Handles MenosFoto3.Click
 
 
-      File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_3.jpg")
+      If Dir("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_3.jpg") <> "" Then Kill("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_3.jpg")
 
       Foto3.ImageLocation = Application.StartupPath + "\sin_imagen.jpg"
 
@@ -136,7 +136,7 @@ Partial Public Class Productos
    Private Sub MenosFoto4_Click(sender As Object, e As EventArgs) Handles MenosFoto4.Click
 
 
-      File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_4.jpg")
+      If Dir("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_4.jpg") <> "" Then Kill("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_4.jpg")
 
       Foto4.ImageLocation = Application.StartupPath + "\sin_imagen.jpg"
 
@@ -145,7 +145,7 @@ Partial Public Class Productos
    Private Sub MenosFoto5_Click(sender As Object, e As EventArgs) Handles MenosFoto5.Click
 
 
-      File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_5.jpg")
+      If Dir("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_5.jpg") <> "" Then Kill("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_5.jpg")
 
       Foto5.ImageLocation = Application.StartupPath + "\sin_imagen.jpg"
 
@@ -154,7 +154,7 @@ Partial Public Class Productos
    Private Sub MenosFoto6_Click(sender As Object, e As EventArgs) Handles MenosFoto6.Click
 
 
-      File.Delete("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_6.jpg")
+      If Dir("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_6.jpg") <> "" Then Kill("C:\EvvoLin\LorroRex\Imagenes\" & TextBoxExt_00.Text & "_6.jpg")
 
       Foto6.ImageLocation = Application.StartupPath + "\sin_imagen.jpg"
 

@@ -135,6 +135,53 @@ Public Class FicherosTests
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_productos")))
     End Sub
 
+    ''' <summary>
+    ''' Deja una foto JPEG del ancho dado en C:\EvvoLin\LorroRex\Imagenes (con MONO_IOMAP, bajo la
+    ''' carpeta de trabajo) y devuelve su ruta.
+    ''' </summary>
+    Private Function Foto(nombre As String, ancho As Integer) As String
+        Dim ruta = IO.Directory.CreateDirectory("C:/EvvoLin/LorroRex/Imagenes").FullName & "/" & nombre & ".jpg"
+        Using b As New Bitmap(ancho, 30)
+            b.Save(ruta, Imaging.ImageFormat.Jpeg)
+        End Using
+        Return ruta
+    End Function
+
+    <Fact>
+    Public Sub ElMenosDeLaFotoBorraSuFichero()
+        BaseConParametros()
+        SQL("INSERT INTO tpv_productos (ean13, nombre, IVA) VALUES ('8400000000017', 'Camiseta', 1)")
+        Dim ruta = Foto("8400000000017_1", 40)
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+            Sub(f)
+                f.TextBoxExt_00.Focus()
+                Intro(f.TextBoxExt_00, "8400000000017")
+                f.TabControl.SelectedIndex = 4
+                f.MenosFoto1.PerformClick()
+            End Sub)
+        Assert.False(IO.File.Exists(ruta))
+    End Sub
+
+    <Fact>
+    Public Sub ConLasFotosALaVistaSePasaDeUnProductoAOtro()
+        BaseConParametros()
+        SQL("INSERT INTO tpv_productos (ean13, nombre, IVA) VALUES ('8400000000017', 'Camiseta', 1), ('8400000000024', 'Pantalón', 1)")
+        Foto("8400000000017_1", 40)
+        Foto("8400000000024_1", 50)
+        Dim anchos As New List(Of Integer)
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+            Sub(f)
+                f.TextBoxExt_00.Focus()
+                Intro(f.TextBoxExt_00, "8400000000017")
+                f.TabControl.SelectedIndex = 4
+                f.btnFichaSiguiente.PerformClick()
+                anchos.Add(f.Foto1.Image.Width)
+                f.btnFichaAnterior.PerformClick()
+                anchos.Add(f.Foto1.Image.Width)
+            End Sub)
+        Assert.Equal({50, 40}, anchos)
+    End Sub
+
     <Fact>
     Public Sub LasCategoriasSeAnadenOrdenanPorNumeroCambianYBorran()
         BaseConParametros()

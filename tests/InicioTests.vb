@@ -5,13 +5,14 @@ Public Class InicioTests
     Public Sub ElArranqueLeeElIniYConLaLicenciaRechazadaUsaLaConexionLocal()
         BaseLimpia()
         LorroRex.nTienda = Nothing
-        ' Sin la carpeta del programa, la limpieza al salir falla antes de End y la prueba sigue viva.
-        If IO.Directory.Exists("C:/EvvoLin") Then IO.Directory.Delete("C:/EvvoLin", True)
         Dim menuVisible As Boolean
         Responder(DialogResult.Yes,
                   CType(Sub(f) Entrar(f, "Administrador", "admin"), Action(Of Form)),
                   CType(Sub(f)
                             menuVisible = CType(f, LorroRex.frmCaratula).EstadísticasToolStripMenuItem.Visible
+                            ' Sin la carpeta del programa (el arranque crea en ella la de imágenes), la
+                            ' limpieza al salir falla antes de End y la prueba sigue viva.
+                            If IO.Directory.Exists("C:/EvvoLin") Then IO.Directory.Delete("C:/EvvoLin", True)
                             SalirDelBucle = True
                             f.Hide()
                         End Sub, Action(Of Form)))
