@@ -12,8 +12,10 @@ Partial Class frmCaratula
 
 
     ''' <summary>
-    ''' Runs when any tracked child window closes. Setting the matching field to Nothing also
-    ''' unhooks this handler from that instance, so the next open creates and wires a fresh window.
+    ''' Runs when any tracked child window closes, and when the one Timer1_Tick opens does. The
+    ''' window is disposed and the main window's timers are turned on again. Setting the matching
+    ''' field to Nothing also unhooks this handler from that instance, so the next open creates and
+    ''' wires a fresh window.
     ''' </summary>
     Private Sub CerrandoForms(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles _
         f0.FormClosed, f1.FormClosed, f2.FormClosed, f3.FormClosed, f4.FormClosed, f6.FormClosed, f7.FormClosed, f8.FormClosed, _
@@ -26,6 +28,13 @@ Partial Class frmCaratula
         f64.FormClosed, f65.FormClosed, f66.FormClosed, f67.FormClosed, f68.FormClosed, f69.FormClosed, f70.FormClosed, f71.FormClosed, _
         f72.FormClosed, f73.FormClosed, f74.FormClosed, f75.FormClosed, f76.FormClosed, f77.FormClosed, f78.FormClosed, f79.FormClosed, _
         f80.FormClosed, f81.FormClosed, f82.FormClosed, f83.FormClosed, f84.FormClosed, f85.FormClosed, f86.FormClosed
+        ' A screen shown with ShowDialog is only hidden when it closes: it is disposed here, after this
+        ' event (BeginInvoke). Left to the finalizer, Mono disposes it on another thread and dies in GDI+.
+        BeginInvoke(New MethodInvoker(AddressOf CType(sender, Form).Dispose))
+        ' The main window is in front again. Windows gives it the focus and its GotFocus turns the
+        ' timers on; Mono without a window manager (as under Xvfb) gives it none, so they go on here.
+        Timer1.Enabled = True
+        Timer2.Enabled = True
         ' Each test is a separate If with no Else and no early exit, so every test runs for every
         ' close. TypeOf also matches derived types, so a window whose class inherits from one of
         ' the listed classes clears that field as well.

@@ -11,8 +11,9 @@ Partial Public Class frmCaratula
 #End Region
 
     ''' <summary>
-    ''' Opens the screen named by NomForm. Each screen is created on its first use and kept in its
-    ''' field. Later opens reuse that same instance, with whatever state it kept from the last time.
+    ''' Opens the screen named by NomForm. Each screen is created when its field is empty and kept
+    ''' there while it is open. Closing it empties the field and disposes it (CerrandoForms), so the
+    ''' next open creates a fresh one.
     ''' ShowDialog blocks here until the screen closes. The entries that call Show return at once
     ''' and leave the menu usable.
     ''' </summary>
@@ -122,8 +123,8 @@ Partial Public Class frmCaratula
                     f24 = New Sincronizar
                 End If
                 ' CONTROL picks the job that a Sincronizar screen runs. It is assigned on every
-                ' open, before ShowDialog, because the instance is reused. This entry, like
-                ' "SincronizarAct", leaves Label1 with the text it already has.
+                ' open, before ShowDialog. This entry, like "SincronizarAct", leaves Label1 with
+                ' the text it already has.
                 f24.CONTROL = 1
                 f24.Top = 0
                 f24.ShowDialog()
@@ -135,8 +136,7 @@ Partial Public Class frmCaratula
                 f25.ShowDialog()
             Case "CrearTablasPrestashop"
                 If f26 Is Nothing Then
-                    ' Label1 tells the user which job is running. It is set on every open because
-                    ' the instance is reused.
+                    ' Label1 tells the user which job is running. It is set on every open.
                     f26 = New Sincronizar
                 End If
                 f26.CONTROL = 2
@@ -179,7 +179,7 @@ Partial Public Class frmCaratula
                     f30 = New Pedidos()
                 End If
                 f30.Top = 0
-                ' Pedidos is reused like the other screens. Its state carries over between opens.
+                ' Pedidos starts afresh on each open, like the other screens.
                 f30.ShowDialog()
             Case "ComprobarTablas"
                 If f31 Is Nothing Then

@@ -407,6 +407,7 @@ Partial Public Class frmCaratula
                 FlagReentrada = 0
                 If TipoUsuario <> 0 Then Exit Sub
                 Dim unformulario As New EntradaAlbaranes
+                AddHandler unformulario.FormClosed, AddressOf CerrandoForms
                 unformulario.Top = 0
                 unformulario.ShowDialog()
         End Select

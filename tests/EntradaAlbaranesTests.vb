@@ -470,21 +470,31 @@ Public Class EntradaAlbaranesTests
     <Fact>
     Public Sub NuevoAlbaranVuelveAAbrirLaEntradaDesdeElMenuPrincipal()
         BaseLimpia()
-        Dim reabierta As Boolean
+        Dim primera As EntradaAlbaranes = Nothing, nueva As EntradaAlbaranes = Nothing, vacia As Boolean
         EnInterfaz(Sub()
-                       Caratula().EntradaDeStockToolStripMenuItem.PerformClick()
+                       Dim c = Caratula()
+                       Dim esperar = Sub(hecho As Func(Of Boolean))
+                                         Dim hasta = Now.AddSeconds(5)
+                                         Do Until hecho() OrElse Now > hasta
+                                             Application.DoEvents()
+                                             Threading.Thread.Sleep(20)
+                                         Loop
+                                     End Sub
+                       ' Más de un segundo en el menú, como el usuario: Timer1 ya ha saltado y está parado.
+                       esperar(Function() Not c.Timer1.Enabled)
+                       c.EntradaDeStockToolStripMenuItem.PerformClick()
+                       primera = Application.OpenForms.OfType(Of EntradaAlbaranes)().First()
+                       primera.TextBoxExt_01.Text = "A1"
                        Responder(CType(Sub(d)
-                                           reabierta = TypeOf d Is EntradaAlbaranes
+                                           nueva = TryCast(d, EntradaAlbaranes)
+                                           vacia = nueva IsNot Nothing AndAlso nueva.TextBoxExt_01.Text = "" AndAlso nueva.ListView1.Items.Count = 0
                                            d.Close()
                                        End Sub, Action(Of Form)))
-                       Application.OpenForms.OfType(Of EntradaAlbaranes)().First().NuevoMenuItem1.PerformClick()
-                       Dim hasta = Now.AddSeconds(5)
-                       Do Until reabierta OrElse Now > hasta
-                           Application.DoEvents()
-                           Threading.Thread.Sleep(20)
-                       Loop
+                       primera.NuevoMenuItem1.PerformClick()
+                       esperar(Function() nueva IsNot Nothing)
                    End Sub)
-        Assert.True(reabierta)
+        Assert.True(vacia)
+        Assert.NotSame(primera, nueva)
         Assert.Equal(0, LorroRex.FlagReentrada)
     End Sub
 
