@@ -83,4 +83,17 @@ Public Class InicioTests
         Assert.True(menus)
     End Sub
 
+    <Fact>
+    Public Sub EnLaVentanaPrincipalMaximizadaCabenUtilidadesYAyuda()
+        BaseLimpia()
+        Dim colocados As String = ""
+        EnInterfaz(Sub()
+                       Dim c = Caratula()
+                       c.Width = 1400
+                       Application.DoEvents()
+                       colocados = c.UtilidadesToolStripMenuItem.Placement.ToString() & " " & c.AyudaToolStripMenuItem.Placement.ToString()
+                   End Sub)
+        Assert.Equal("Main Main", colocados)
+    End Sub
+
 End Class
