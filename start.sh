@@ -8,8 +8,5 @@ bash .ci/setup.sh
 mariadb -uroot lorrorexdat -e "UPDATE tpv_parametros SET Dominio='http://127.0.0.1:8087' WHERE TRIM(Dominio)=''" 2>/dev/null || true
 dotnet build src/LorroRex.vbproj -c Release -nologo -v q -clp:ErrorsOnly
 cd src/bin/Release/net48
-# Carpeta de imágenes C:\EvvoLin\LorroRex\Imagenes: Mono escribe sus ficheros en ./C:/EvvoLin/... y busca la
-# carpeta por su nombre literal; el enlace hace que ambas sean la misma.
-mkdir -p "C:/EvvoLin/LorroRex/Imagenes" && ln -sfn "$PWD/C:/EvvoLin/LorroRex/Imagenes" 'C:\EvvoLin\LorroRex\Imagenes'
 export MONO_IOMAP=all http_proxy=http://127.0.0.1:8089
 if [ -n "${DISPLAY:-}" ]; then exec mono LorroRex.exe; else exec xvfb-run -a mono LorroRex.exe; fi

@@ -234,6 +234,15 @@ Public Module Apoyo
         If fallo IsNot Nothing Then Throw New Exception(fallo.ToString())
     End Sub
 
+    ''' <summary>Deja correr el bucle de mensajes hasta que se cumpla la condición (como mucho 5 s).</summary>
+    Public Sub Esperar(condicion As Func(Of Boolean))
+        Dim limite = Now.AddSeconds(5)
+        While Not condicion() AndAlso Now < limite
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
     ''' <summary>Ejecuta la acción cuando ningún Load está en curso (un DoEvents del Load puede adelantarla).</summary>
     Public Sub TrasCargar(accion As Action)
         If New StackTrace().GetFrames().Any(Function(m) m.GetMethod().Name = "OnLoad") Then

@@ -489,15 +489,8 @@ Public Class EntradaAlbaranesTests
         Dim primera As EntradaAlbaranes = Nothing, nueva As EntradaAlbaranes = Nothing, vacia As Boolean
         EnInterfaz(Sub()
                        Dim c = Caratula()
-                       Dim esperar = Sub(hecho As Func(Of Boolean))
-                                         Dim hasta = Now.AddSeconds(5)
-                                         Do Until hecho() OrElse Now > hasta
-                                             Application.DoEvents()
-                                             Threading.Thread.Sleep(20)
-                                         Loop
-                                     End Sub
                        ' Más de un segundo en el menú, como el usuario: Timer1 ya ha saltado y está parado.
-                       esperar(Function() Not c.Timer1.Enabled)
+                       Esperar(Function() Not c.Timer1.Enabled)
                        c.EntradaDeStockToolStripMenuItem.PerformClick()
                        primera = Application.OpenForms.OfType(Of EntradaAlbaranes)().First()
                        primera.TextBoxExt_01.Text = "A1"
@@ -507,7 +500,7 @@ Public Class EntradaAlbaranesTests
                                            d.Close()
                                        End Sub, Action(Of Form)))
                        primera.NuevoMenuItem1.PerformClick()
-                       esperar(Function() nueva IsNot Nothing)
+                       Esperar(Function() nueva IsNot Nothing)
                    End Sub)
         Assert.True(vacia)
         Assert.NotSame(primera, nueva)

@@ -89,17 +89,13 @@ Public Class SincronizarTests
     End Function
 
     ''' <summary>
-    ''' Carpeta del programa C:\EvvoLin\LorroRex\nombre, vacía. Con MONO_IOMAP=all, Mono escribe los
-    ''' ficheros de esas rutas en ./C:/EvvoLin/LorroRex/nombre/ pero algunas llamadas buscan por el
-    ''' nombre entero: un enlace con ese nombre, si se pide, lleva a la misma carpeta.
+    ''' Carpeta del programa C:\EvvoLin\LorroRex\nombre, vacía: con MONO_IOMAP=all, Mono lleva esas
+    ''' rutas a ./C:/EvvoLin/LorroRex/nombre/.
     ''' </summary>
-    Private Shared Function CarpetaPrograma(nombre As String, Optional conEnlace As Boolean = True) As String
+    Private Shared Function CarpetaPrograma(nombre As String) As String
         Dim real = IO.Path.GetFullPath("C:/EvvoLin/LorroRex/" & nombre)
         If IO.Directory.Exists(real) Then IO.Directory.Delete(real, True)
         IO.Directory.CreateDirectory(real)
-        Dim enlace = "C:\\EvvoLin\\LorroRex\\" & nombre ' Mono quita una barra de cada par
-        Consola("rm", "-rf " & enlace)
-        If conEnlace Then Consola("ln", "-s " & real & " " & enlace)
         Return real
     End Function
 
@@ -328,22 +324,29 @@ Public Class SincronizarTests
         Assert.Equal("1:0 2:1", Lista("SELECT CONCAT(id,':',prestashop) x FROM tpv_productos"))
     End Sub
 
-    <Fact>
-    Public Sub CrearArchivosCSVEscribeLosDeLosProductosMarcados()
-        BaseLimpia()
-        Dim carpeta = CarpetaPrograma("Prestashop", conEnlace:=False)
-        IO.File.WriteAllText(IO.Path.Combine(carpeta, "viejo.csv"), "")
-        Producto(1, "840000000001", "R1", combinaciones:={"Color: Azul | Talla: S"})
-        Producto(2, "840000000002", "R2")
-        SQL("INSERT INTO tpv_categorias (id,nombre) VALUES (1,'Camisas')")
+    ''' <summary>Crear archivos CSV de productos: carga todos, hace 'eleccion', si se da, en la lista y los crea (500 líneas por archivo).</summary>
+    Private Shared Sub CrearCSV(Optional eleccion As Action(Of LorroRex.CSVPersonalizado) = Nothing)
         Menu(Function(c) c.CrearArchivosCSVDeProductosToolStripMenuItem, DialogResult.No,
              Pantalla(Of LorroRex.CSVPersonalizado)(
                  Sub(v)
                      v.btnCargar.PerformClick()
-                     v.ListView1.Items(1).Checked = False
-                     v.ckFotosUrl.Checked = True
+                     eleccion?.Invoke(v)
                      v.btnGuardar.PerformClick()
                  End Sub), DialogResult.Yes, Aceptar, DialogResult.OK, DialogResult.No)
+    End Sub
+
+    <Fact>
+    Public Sub CrearArchivosCSVEscribeLosDeLosProductosMarcados()
+        BaseLimpia()
+        Dim carpeta = CarpetaPrograma("Prestashop")
+        IO.File.WriteAllText(IO.Path.Combine(carpeta, "viejo.csv"), "")
+        Producto(1, "840000000001", "R1", combinaciones:={"Color: Azul | Talla: S"})
+        Producto(2, "840000000002", "R2")
+        SQL("INSERT INTO tpv_categorias (id,nombre) VALUES (1,'Camisas')")
+        CrearCSV(Sub(v)
+                     v.ListView1.Items(1).Checked = False
+                     v.ckFotosUrl.Checked = True
+                 End Sub)
         Assert.Equal("1:1", Lista("SELECT CONCAT(id,':',categoria) x FROM tpv_csv"))
         Dim csv = IO.Directory.GetFiles(carpeta, "*.csv").Select(Function(x) IO.Path.GetFileName(x)).OrderBy(Function(x) x).ToArray()
         Assert.Contains("categorias.csv", csv)
@@ -355,18 +358,13 @@ Public Class SincronizarTests
     <Fact>
     Public Sub CrearArchivosCSVSoloLlevaLosProductosConFoto()
         BaseLimpia()
-        Dim carpeta = CarpetaPrograma("Prestashop", conEnlace:=False)
+        Dim carpeta = CarpetaPrograma("Prestashop")
         IO.Directory.Delete(carpeta) ' la crea el programa
-        Escribir(CarpetaPrograma("Imagenes", conEnlace:=False), "840000000001")
+        Escribir(CarpetaPrograma("Imagenes"), "840000000001")
         Producto(1, "840000000001", "R1")
         Producto(2, "840000000002", "R2")
         SQL("INSERT INTO tpv_categorias (id,nombre) VALUES (1,'Camisas')")
-        Menu(Function(c) c.CrearArchivosCSVDeProductosToolStripMenuItem, DialogResult.No,
-             Pantalla(Of LorroRex.CSVPersonalizado)(
-                 Sub(v)
-                     v.btnCargar.PerformClick()
-                     v.btnGuardar.PerformClick()
-                 End Sub), DialogResult.Yes, Aceptar, DialogResult.OK, DialogResult.No)
+        CrearCSV()
         Dim filas = IO.File.ReadAllLines(IO.Path.Combine(carpeta, "productos01.csv")).Skip(1).Select(Function(l) l.Split(";"c)(0) & ":" & l.Split(";"c)(12))
         Assert.Equal({"1:R1"}, filas)
     End Sub

@@ -323,11 +323,7 @@ Public Class StockTests
                        c.Timer2.Interval = 100
                        c.Activate()
                        c.Focus()
-                       Dim fin = Now.AddSeconds(5)
-                       Do While Now < fin AndAlso CLng(Valor("SELECT COUNT(*) FROM tpv_log")) <> 1
-                           Application.DoEvents()
-                           Threading.Thread.Sleep(50)
-                       Loop
+                       Esperar(Function() CLng(Valor("SELECT COUNT(*) FROM tpv_log")) = 1)
                    End Sub)
         Dim hora = TimeSpan.Parse(CStr(Valor("SELECT MAX(hora) FROM tpv_log")))
         Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_log")))
@@ -365,16 +361,21 @@ Public Class StockTests
         Loop
         Assert.Contains("INSERT INTO `tpv_productos_tienda`", IO.File.ReadAllText(copia))
         SQL("DELETE FROM tpv_productos_tienda", "DROP TABLE tpv_taras")
-        Environment.SetEnvironmentVariable("LORROREX_RESTAURAR", copia)
-        Try
-            Dim hijo = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", "xunit.console.exe LorroRex.Tests.dll -noappdomain -noshadow -method " & GetType(StockTests).FullName & ".LaCopiaDeSeguridadSeEscribeYSeRestaura") With {.UseShellExecute = False})
-            If Not hijo.WaitForExit(60000) Then hijo.Kill()
-        Finally
-            Environment.SetEnvironmentVariable("LORROREX_RESTAURAR", Nothing)
-        End Try
+        EnOtroProceso("LaCopiaDeSeguridadSeEscribeYSeRestaura", "LORROREX_RESTAURAR", copia)
         Assert.Equal(5, CInt(Stock("TIENDA1")))
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_taras")))
         Assert.False(IO.File.Exists(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "restauracion.bat")))
+    End Sub
+
+    ''' <summary>Corre esta prueba de nuevo en otro proceso, con la variable de entorno dada (el programa termina con End).</summary>
+    Private Shared Sub EnOtroProceso(prueba As String, variable As String, valor As String)
+        Environment.SetEnvironmentVariable(variable, valor)
+        Try
+            Dim hijo = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", "xunit.console.exe LorroRex.Tests.dll -noappdomain -noshadow -method " & GetType(StockTests).FullName & "." & prueba) With {.UseShellExecute = False})
+            If Not hijo.WaitForExit(60000) Then hijo.Kill()
+        Finally
+            Environment.SetEnvironmentVariable(variable, Nothing)
+        End Try
     End Sub
 
     ''' <summary>
@@ -404,13 +405,7 @@ Public Class StockTests
         borrar({DialogResult.Yes, DialogResult.No})
         Assert.Equal(2, Mensajes.Count)
         Assert.Equal("1 2 2 1 1 1", Valor(cuenta))
-        Environment.SetEnvironmentVariable("LORROREX_BORRAR", "1")
-        Try
-            Dim hijo = Diagnostics.Process.Start(New Diagnostics.ProcessStartInfo("mono", "xunit.console.exe LorroRex.Tests.dll -noappdomain -noshadow -method " & GetType(StockTests).FullName & ".BorrarBaseDeDatosVaciaLasTablasDeDatos") With {.UseShellExecute = False})
-            If Not hijo.WaitForExit(60000) Then hijo.Kill()
-        Finally
-            Environment.SetEnvironmentVariable("LORROREX_BORRAR", Nothing)
-        End Try
+        EnOtroProceso("BorrarBaseDeDatosVaciaLasTablasDeDatos", "LORROREX_BORRAR", "1")
         Assert.Equal("0 0 0 0 0 0", Valor(cuenta))
         Assert.Equal("TIENDA1 TIENDA2 Administrador", Valor("SELECT CONCAT_WS(' ',(SELECT GROUP_CONCAT(nombre ORDER BY nombre SEPARATOR ' ') FROM tpv_tiendas),(SELECT GROUP_CONCAT(nombre) FROM tpv_usuarios))"))
     End Sub

@@ -28,15 +28,6 @@ Public Class VentasPantallasTests
               "INSERT INTO tpv_tickets_lineas SET BarrasTicket='T1', Ticket=1, Linea=2, Fecha=CURDATE(), CodigoBarras='" & Pantalon & "', Descripcion='PANTALON', PVP=20, Cantidad=2, PrecioVenta=20, Id=2, Tienda='TIENDA1', Caja='1'")
     End Sub
 
-    ''' <summary>Deja correr el bucle de mensajes hasta que se cumpla la condición (como mucho 5 s).</summary>
-    Private Sub Esperar(condicion As Func(Of Boolean))
-        Dim limite = Now.AddSeconds(5)
-        While Not condicion() AndAlso Now < limite
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-    End Sub
-
     ''' <summary>La última pantalla abierta del tipo dado.</summary>
     Private Function Abierta(Of T As Form)() As T
         Application.DoEvents()
