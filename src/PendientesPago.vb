@@ -267,15 +267,11 @@ Salir:
 
         Dim fr As New Clientes
         Me.AddOwnedForm(fr)
-        ' Subitem 4 is the hidden client id. The combos are filled before Leer_Cliente reads the
-        ' record.
+        ' Subitem 4 is the hidden client id. Showing the card fills its combos (Clientes_Load)
+        ' before Leer_Cliente reads the record.
         fr.TextBoxExt_00.Text = ListView1.SelectedItems(0).SubItems(4).Text
-        CARGAR_CB_FORMASPAGO(fr.cbFormasPago)
-        CARGAR_CB_TIPOSIVA(fr.cbTiposIva)
-        fr.cbFormasPago.SelectedIndex = fr.cbFormasPago.Items.IndexOf("Contado")
-        fr.cbTiposIva.SelectedIndex = fr.cbTiposIva.Items.IndexOf("% Iva : 21,00 - % R.E. : 0,00 ")
-        fr.Leer_Cliente(fr.TextBoxExt_00.Text)
         fr.Show()
+        fr.Leer_Cliente(fr.TextBoxExt_00.Text)
     End Sub
 
     Private Sub TextBoxExt_00_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxExt_00.KeyPress

@@ -223,16 +223,10 @@ Public Class ProductosAlquilados
         Dim idCli As Integer = ID_CLIENTE(Me.ListView1.SelectedItems(0).SubItems(7).Text)
 
         Me.AddOwnedForm(frm)
-        frm.cbFormasPago.Items.Clear()
-        frm.cbTiposIva.Items.Clear()
-
-        CARGAR_CB_FORMASPAGO(frm.cbFormasPago)
-        CARGAR_CB_TIPOSIVA(frm.cbTiposIva)
 
         frm.TextBoxExt_00.Text = idCli
-        frm.Leer_Cliente(idCli)
-
         frm.Show()
+        frm.Leer_Cliente(idCli)
     End Sub
 
     Private Sub TextBoxExt_00_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxExt_00.KeyPress

@@ -269,6 +269,38 @@ Public Class VentasPantallasTests
     End Sub
 
     <Fact>
+    Public Sub ElClienteDeUnPendienteYDeUnAlquilerSeMuestraYSeGuardaConSuFormaDePagoYSuIva()
+        Preparar()
+        Valor("UPDATE tpv_parametros SET TipoIva1=21, TipoIva2=10;" &
+              "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('02','Transferencia');" &
+              "UPDATE tpv_clientes SET FormaPago='02', TipoIva=2 WHERE Codigo=7;" &
+              "INSERT INTO tpv_pendientes SET fecha=CURDATE(), hora='10:00', vendedor='ANA', id_cliente=7, cliente='LUIS PEREZ', ticket=5, cod_barras='T5', importe=50, pendiente=50, tienda='TIENDA1';" &
+              "INSERT INTO tpv_atributos SET id=9, nombre='60';" &
+              "INSERT INTO tpv_productos_combinacion SET id_combinacion=3, id_atributo=9, id_gatributo=1;" &
+              "INSERT INTO tpv_productos_alquilados SET BarrasTicket='T6', Ticket=6, Fecha=CURDATE(), Hora='10:00', HoraDevolucion='11:01', Cliente=7, CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PrecioVenta=10, Id=1, Id_combinacion=3, Tienda='TIENDA1', Caja='1'")
+        Dim vistos As New List(Of String)
+        Dim ficha = Sub(boton As Button)
+                        boton.PerformClick()
+                        Dim c = Abierta(Of LorroRex.Clientes)()
+                        vistos.Add(c.TextBoxExt_02.Text & ";" & c.cbFormasPago.Text & ";" & c.cbTiposIva.SelectedIndex)
+                        c.btnGuardar.PerformClick()
+                        c.Close()
+                    End Sub
+        EnInterfaz(Sub() EnVentas(Sub(v)
+                                      v.btnPendientesPago.PerformClick()
+                                      Dim p = Abierta(Of LorroRex.PendientesPago)()
+                                      Elegir(p.ListView1, 0)
+                                      ficha(p.btnCliente)
+                                      v.btnAlquileres.PerformClick()
+                                      Dim a = Abierta(Of LorroRex.ProductosAlquilados)()
+                                      Elegir(a.ListView1, 0)
+                                      ficha(a.btnAnyadirCliente)
+                                  End Sub))
+        Assert.Equal({"LUIS PEREZ;Transferencia;2", "LUIS PEREZ;Transferencia;2"}, vistos.ToArray())
+        Assert.Equal("02=2", Valor("SELECT CONCAT(FormaPago, '=', TipoIva) FROM tpv_clientes WHERE Codigo=7"))
+    End Sub
+
+    <Fact>
     Public Sub UnaTarjetaRegaloNuevaSeGrabaYSeCobraEnLaVenta()
         Preparar()
         Dim lineas As String = ""
