@@ -28,6 +28,18 @@ Public Class VentasPantallasTests
               "INSERT INTO tpv_tickets_lineas SET BarrasTicket='T1', Ticket=1, Linea=2, Fecha=CURDATE(), CodigoBarras='" & Pantalon & "', Descripcion='PANTALON', PVP=20, Cantidad=2, PrecioVenta=20, Id=2, Tienda='TIENDA1', Caja='1'")
     End Sub
 
+    ''' <summary>Ticket 5 de LUIS PEREZ pendiente de pago (50 €).</summary>
+    Private Sub Pendiente()
+        Valor("INSERT INTO tpv_pendientes SET fecha=CURDATE(), hora='10:00', vendedor='ANA', id_cliente=7, cliente='LUIS PEREZ', ticket=5, cod_barras='T5', importe=50, pendiente=50, tienda='TIENDA1'")
+    End Sub
+
+    ''' <summary>Camiseta (talla 60) alquilada a LUIS PEREZ en el ticket 6, con el código de barras dado.</summary>
+    Private Sub Alquiler(Optional ticket As String = "T6")
+        Valor("INSERT INTO tpv_atributos SET id=9, nombre='60';" &
+              "INSERT INTO tpv_productos_combinacion SET id_combinacion=3, id_atributo=9, id_gatributo=1;" &
+              "INSERT INTO tpv_productos_alquilados SET BarrasTicket='" & ticket & "', Ticket=6, Fecha=CURDATE(), Hora='10:00', HoraDevolucion='11:01', Cliente=7, CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PrecioVenta=10, Id=1, Id_combinacion=3, Tienda='TIENDA1', Caja='1'")
+    End Sub
+
     ''' <summary>La última pantalla abierta del tipo dado.</summary>
     Private Function Abierta(Of T As Form)() As T
         Application.DoEvents()
@@ -193,7 +205,7 @@ Public Class VentasPantallasTests
     <Fact>
     Public Sub UnaEntregaDeUnPendienteSeCobraEnLaVentaYRebajaLoPendiente()
         Preparar()
-        Valor("INSERT INTO tpv_pendientes SET fecha=CURDATE(), hora='10:00', vendedor='ANA', id_cliente=7, cliente='LUIS PEREZ', ticket=5, cod_barras='T5', importe=50, pendiente=50, tienda='TIENDA1'")
+        Pendiente()
         Dim lineas As String = ""
         EnInterfaz(Sub() EnVentas(Sub(v)
                                       v.btnPendientesPago.PerformClick()
@@ -210,7 +222,7 @@ Public Class VentasPantallasTests
     <Fact>
     Public Sub UnPendienteSinElegirAvisaYElegidoSeBorra()
         Preparar()
-        Valor("INSERT INTO tpv_pendientes SET fecha=CURDATE(), hora='10:00', vendedor='ANA', id_cliente=7, cliente='LUIS PEREZ', ticket=5, cod_barras='T5', importe=50, pendiente=50, tienda='TIENDA1'")
+        Pendiente()
         EnInterfaz(Sub() EnVentas(Sub(v)
                                       v.btnPendientesPago.PerformClick()
                                       Dim p = Abierta(Of LorroRex.PendientesPago)()
@@ -226,9 +238,7 @@ Public Class VentasPantallasTests
     <Fact>
     Public Sub DevolverUnProductoAlquiladoLoQuitaDeLaListaYDevuelveSuStock()
         Preparar()
-        Valor("INSERT INTO tpv_atributos SET id=9, nombre='60';" &
-              "INSERT INTO tpv_productos_combinacion SET id_combinacion=3, id_atributo=9, id_gatributo=1;" &
-              "INSERT INTO tpv_productos_alquilados SET BarrasTicket='T6', Ticket=6, Fecha=CURDATE(), Hora='10:00', HoraDevolucion='11:01', Cliente=7, CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PrecioVenta=10, Id=1, Id_combinacion=3, Tienda='TIENDA1', Caja='1'")
+        Alquiler()
         Dim fila As String = "", quedan As Integer = -1
         EnInterfaz(Sub() EnVentas(Sub(v)
                                       v.btnAlquileres.PerformClick()
@@ -250,11 +260,9 @@ Public Class VentasPantallasTests
     Public Sub ElDetalleDeUnAlquilerAbreSuTicket()
         Preparar()
         Const Ticket = "LR151226114540669"
-        Valor("INSERT INTO tpv_atributos SET id=9, nombre='60';" &
-              "INSERT INTO tpv_productos_combinacion SET id_combinacion=3, id_atributo=9, id_gatributo=1;" &
-              "INSERT INTO tpv_tickets SET CodigoBarras='" & Ticket & "', Ticket=6, Fecha=CURDATE(), Hora='10:00', Vendedor='1', Total=10, Efectivo=10, Tienda='TIENDA1', Caja='1';" &
-              "INSERT INTO tpv_tickets_lineas SET BarrasTicket='" & Ticket & "', Ticket=6, Linea=1, Fecha=CURDATE(), CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PVP=10, Cantidad=1, PrecioVenta=10, Id=1, Tienda='TIENDA1', Caja='1';" &
-              "INSERT INTO tpv_productos_alquilados SET BarrasTicket='" & Ticket & "', Ticket=6, Fecha=CURDATE(), Hora='10:00', HoraDevolucion='11:01', Cliente=7, CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PrecioVenta=10, Id=1, Id_combinacion=3, Tienda='TIENDA1', Caja='1'")
+        Alquiler(Ticket)
+        Valor("INSERT INTO tpv_tickets SET CodigoBarras='" & Ticket & "', Ticket=6, Fecha=CURDATE(), Hora='10:00', Vendedor='1', Total=10, Efectivo=10, Tienda='TIENDA1', Caja='1';" &
+              "INSERT INTO tpv_tickets_lineas SET BarrasTicket='" & Ticket & "', Ticket=6, Linea=1, Fecha=CURDATE(), CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PVP=10, Cantidad=1, PrecioVenta=10, Id=1, Tienda='TIENDA1', Caja='1'")
         Dim visto As String = ""
         EnInterfaz(Sub() EnVentas(Sub(v)
                                       v.btnAlquileres.PerformClick()
@@ -273,11 +281,9 @@ Public Class VentasPantallasTests
         Preparar()
         Valor("UPDATE tpv_parametros SET TipoIva1=21, TipoIva2=10;" &
               "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('02','Transferencia');" &
-              "UPDATE tpv_clientes SET FormaPago='02', TipoIva=2 WHERE Codigo=7;" &
-              "INSERT INTO tpv_pendientes SET fecha=CURDATE(), hora='10:00', vendedor='ANA', id_cliente=7, cliente='LUIS PEREZ', ticket=5, cod_barras='T5', importe=50, pendiente=50, tienda='TIENDA1';" &
-              "INSERT INTO tpv_atributos SET id=9, nombre='60';" &
-              "INSERT INTO tpv_productos_combinacion SET id_combinacion=3, id_atributo=9, id_gatributo=1;" &
-              "INSERT INTO tpv_productos_alquilados SET BarrasTicket='T6', Ticket=6, Fecha=CURDATE(), Hora='10:00', HoraDevolucion='11:01', Cliente=7, CodigoBarras='" & Camiseta & "', Descripcion='CAMISETA', PrecioVenta=10, Id=1, Id_combinacion=3, Tienda='TIENDA1', Caja='1'")
+              "UPDATE tpv_clientes SET FormaPago='02', TipoIva=2 WHERE Codigo=7")
+        Pendiente()
+        Alquiler()
         Dim vistos As New List(Of String)
         Dim ficha = Sub(boton As Button)
                         boton.PerformClick()
