@@ -113,15 +113,17 @@ Public Class Atributo
         Try
             ' StateImageIndex 1 marks a row as not current and 0 as the current one. The previous
             ' row is reset before the new one is marked.
-            lwItemActual.StateImageIndex = 1
+            If lwItemActual IsNot Nothing Then lwItemActual.StateImageIndex = 1
             If blnHayCambios Then
                 ControlCambios()
             End If
             ' Selecting any row ends new-record mode, so a later save updates instead of
             ' inserting.
             blnNuevoRegistro = False
-            lwItemActual = Me.ListView1.SelectedItems(0)
-            lwItemActual.StateImageIndex = 0
+            If Me.ListView1.SelectedItems.Count > 0 Then
+                lwItemActual = Me.ListView1.SelectedItems(0)
+                lwItemActual.StateImageIndex = 0
+            End If
         Catch ex As Exception
         End Try
     End Sub
@@ -152,6 +154,7 @@ Public Class Atributo
                 lwItem = New ListViewItem(Me.TextBoxExt_00.Text)
                 lwItem.SubItems.Add(Me.TextBoxExt_01.Text)
                 ListView1.Items.Add(lwItem)
+                lwItemActual = lwItem
             Else
                 lwItemActual.SubItems(1).Text = TextBoxExt_01.Text
             End If
@@ -224,6 +227,7 @@ Public Class Atributo
         If resultado = DialogResult.Yes Then
             Grabar()
         Else
+            blnHayCambios = False
         End If
     End Sub
 
@@ -254,6 +258,9 @@ Public Class Atributo
     '-------------------------------
     Private Sub btnNueva_Click(sender As System.Object, e As System.EventArgs) Handles btnNueva.Click
         Try
+            If blnHayCambios Then
+                ControlCambios()
+            End If
             ResetCampos(Me)
             blnNuevoRegistro = True
             TextBoxExt_00.ReadOnly = False
@@ -287,16 +294,19 @@ Public Class Atributo
     Private Sub btnEliminar_Click(sender As System.Object, e As System.EventArgs) Handles btnEliminar.Click
         If MessageBox.Show("¿Desea ELIMINAR el registro ?", "Borrar", _
              MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
-            ' Without a current row there is nothing to delete, even after confirming.
-            If lwItemActual Is Nothing Then Exit Sub
+            ' Without a current row, or while a new record is being entered, there is nothing to
+            ' delete, even after confirming.
+            If lwItemActual Is Nothing OrElse blnNuevoRegistro Then Exit Sub
             Try
                 cAtributo.Eliminar()   ' Eliminamos el registro
                 lwItemActual.Remove()  ' Eliminamos el registro del listview
                 ' The filter uses only id_atributo, so this removes the attribute's links to every
-                ' group, not just the current one. The id comes from TextBoxExt_00, which
-                ' Leer_Registro filled from the selected row.
-                dbCommand.CommandText = "DELETE FROM tpv_atributos_enlace WHERE id_atributo=" & CInt(TextBoxExt_00.Text)
+                ' group, not just the current one. The id comes from cAtributo, the record just
+                ' deleted.
+                dbCommand.CommandText = "DELETE FROM tpv_atributos_enlace WHERE id_atributo=" & CInt(cAtributo.Id)
                 dbCommand.ExecuteNonQuery()
+                lwItemActual = Nothing
+                cAtributo = Nothing
                 ResetCampos(Me)
                 blnHayCambios = False
 
