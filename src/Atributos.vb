@@ -4,6 +4,7 @@ Imports System.Data.OleDb
 Public Class Atributos
     Private m_TextBoxExt As ArrayControles(Of TextBox)
     Dim lwItemActual As ListViewItem
+    Dim lwItemRegistro As ListViewItem
     Dim blnHayCambios As Boolean
     Dim blnNuevoRegistro As Boolean
     Dim cGAtributos As clsGAtributos
@@ -66,6 +67,7 @@ Public Class Atributos
             End If
             ResetCampos(Me)
             Leer_Registro(lwItemActual.Text, lwItemActual.SubItems(1).Text)
+            lwItemRegistro = lwItemActual
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -97,7 +99,7 @@ Public Class Atributos
         Try
             ' StateImageIndex 0 marks the current row and 1 marks the others, so the row being
             ' left is set back to 1 first.
-            lwItemActual.StateImageIndex = 1
+            If lwItemActual IsNot Nothing Then lwItemActual.StateImageIndex = 1
             If blnHayCambios = True Then
                 ControlCambios()
             End If
@@ -126,14 +128,15 @@ Public Class Atributos
             End If
 
             ' Keep the list in step with what was saved: add a row for a new group, or rename the
-            ' selected row.
+            ' row of the group being edited.
             If blnNuevoRegistro = True Then
                 Dim lista As New ListViewItem
                 lista = New ListViewItem(TextBoxExt_00.Text)
                 lista.SubItems.Add(TextBoxExt_01.Text)
                 ListView1.Items.Add(lista)
+                lwItemRegistro = lista
             Else
-                lwItemActual.SubItems(1).Text = TextBoxExt_01.Text
+                lwItemRegistro.SubItems(1).Text = TextBoxExt_01.Text
             End If
             blnNuevoRegistro = False
             blnHayCambios = False
@@ -189,6 +192,8 @@ Public Class Atributos
         myboton = MessageBoxButtons.YesNo
         If MessageBox.Show(Msg, Titulo, myboton) = Windows.Forms.DialogResult.Yes Then
             Grabar()
+        Else
+            blnHayCambios = False
         End If
     End Sub
 
@@ -219,6 +224,9 @@ Public Class Atributos
         Dim maximo As Integer
 
         Try
+            If blnHayCambios = True Then
+                ControlCambios()
+            End If
             ResetCampos(Me)
             blnNuevoRegistro = True
             TextBoxExt_00.ReadOnly = False
@@ -248,12 +256,14 @@ Public Class Atributos
 
     Private Sub btnEliminar_Click(sender As Object, e As EventArgs) Handles btnEliminar.Click
         If MessageBox.Show("¿Desea ELIMINAR el registro ?", "Borrar", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = Windows.Forms.DialogResult.Yes Then
-            ' Checked after the confirmation, so with nothing selected the user is still asked
-            ' before nothing happens.
-            If (lwItemActual Is Nothing) Then Exit Sub
+            ' Checked after the confirmation, so with nothing selected, or while a new group is
+            ' being entered, the user is still asked before nothing happens.
+            If (lwItemActual Is Nothing) OrElse blnNuevoRegistro Then Exit Sub
             Try
                 cGAtributos.Eliminar()
                 lwItemActual.Remove()
+                lwItemActual = Nothing
+                cGAtributos = Nothing
                 ResetCampos(Me)
                 blnHayCambios = False
             Catch ex As Exception
