@@ -16,6 +16,7 @@ Public Class AtributosDesuso
         Dim dsDatos As DataSet
 
         ListView1.Items.Clear()
+        FlagParar = False
 
         lblAviso.Text = "Espere. Cargando datos ..."
         ' Lets the label repaint before the blocking query.
@@ -39,8 +40,8 @@ Public Class AtributosDesuso
                     li = New ListViewItem("")
                     li.SubItems.Add(dsRow("ID"))
                     li.SubItems.Add("" & dsRow("REF"))
-                    li.SubItems.Add(dsRow("NOMBRE"))
-                    li.SubItems.Add(dsRow("ATTR"))
+                    li.SubItems.Add("" & dsRow("NOMBRE"))
+                    li.SubItems.Add("" & dsRow("ATTR"))
                     li.SubItems.Add(dsRow("EAN13"))
                     li.SubItems.Add(dsRow("CANTIDAD"))
                     li.SubItems.Add(dsRow("ID_COMBI"))
@@ -68,6 +69,7 @@ Public Class AtributosDesuso
 
         On Error GoTo salir
         ListView1.Items.Clear()
+        FlagParar = False
 
         lblAviso.Text = "Espere. Cargando datos ..."
         Application.DoEvents()
@@ -124,6 +126,8 @@ salir:
         ' This loop never reads FlagParar, so a click here would leave the flag set and stop the
         ' next load after its first row.
         btnDetener.Enabled = False
+        btnBorrar.Enabled = False
+        ckTodos.Enabled = False
 
         ' Walk backwards because checked items are removed inside the loop; going forward would
         ' shift the indexes and skip the item after each removal.
@@ -155,6 +159,8 @@ salir:
         Next
         colorearListView(ListView1)
         btnDetener.Enabled = True
+        btnBorrar.Enabled = True
+        ckTodos.Enabled = True
     End Sub
 
     Private Sub ckTodos_CheckStateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ckTodos.CheckStateChanged
