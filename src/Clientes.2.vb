@@ -136,7 +136,7 @@ Partial Public Class Clientes
 
     Private Sub cbFormasPago_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbFormasPago.SelectedIndexChanged
         ' While blnIgnora is set, selection changes leave focus and ClaveFormaPago as they are.
-        If Not blnIgnora Then
+        If Not blnIgnora AndAlso cbFormasPago.SelectedItem IsNot Nothing Then
             cbTiposIva.Focus()
             ClaveFormaPago = CLAVE_FORMAPAGO(cbFormasPago.SelectedItem.ToString())
         End If
@@ -222,7 +222,7 @@ Partial Public Class Clientes
         Grabar()
         ' When FlagNuevo is set the Owner must be a Buscador_G or the cast throws. The flag is
         ' cleared before closing so the form does not start in new mode again.
-        If FlagNuevo Then
+        If FlagNuevo AndAlso blnGrabadoOk Then
             CType(Me.Owner, Buscador_G).Nuevo_ClienteVentas(CInt(cCliente.Codigo))
             FlagNuevo = False
             Me.Close()
@@ -279,12 +279,12 @@ Partial Public Class Clientes
             ' Lets the tab switch paint before the lookup runs.
             System.Windows.Forms.Application.DoEvents()
             ' With no selected item this throws and the empty Catch ignores it. blnHayCambios is
-            ' still reset below.
+            ' reset only when the lookup completes.
             TextBoxExt_00.Text = ListView1.SelectedItems.Item(0).Text
             Leer_Cliente(TextBoxExt_00.Text)
+            blnHayCambios = False
         Catch
         End Try
-        blnHayCambios = False
     End Sub
 
     Private Sub ControlCambios()
@@ -303,7 +303,10 @@ Partial Public Class Clientes
         End If
     End Sub
 
+    Private blnGrabadoOk As Boolean
+
     Private Sub Grabar()
+        blnGrabadoOk = False
         Try
             If blnNuevoRegistro Then
                 If Not IsNothing(cCliente) Then
@@ -363,6 +366,7 @@ Partial Public Class Clientes
             ' Reached only when the write did not throw; on failure both flags stay set.
             blnNuevoRegistro = False
             blnHayCambios = False
+            blnGrabadoOk = True
 
             ' Clears the screen and starts another new record, so blnNuevoRegistro is True again
             ' after every save.
