@@ -9,6 +9,8 @@ Partial Public Class Clientes
 
 #Region "Variables"
 
+    Private strCodigoCargado As String = Nothing
+
 #End Region
 
 #Region "Métodos"
@@ -28,9 +30,10 @@ Partial Public Class Clientes
 
             'Lanzamos el constructor de la clase
             'False: El registro existe
-            cCliente = New clsClientes(TextBoxExt_00.Text, False)
+            cCliente = New clsClientes(Codigo, False)
 
             If cCliente.ClienteExistente Then
+                strCodigoCargado = Codigo
                 'INFORMAMOS CONTROLES
 
                 TextBoxExt_01.Text = cCliente.Nif
@@ -138,9 +141,9 @@ Partial Public Class Clientes
         TextBoxExt_00.Text = Format(Numero, "000000")
         cParam = Nothing
 
-        ' Only the last four digits are kept and they are not padded. For example, 12345 gives
-        ' 4302345, while 7 gives 4307.
-        TextBoxExt_22.Text = "430" & Strings.Right(Numero, 4)
+        ' Only the last four digits of the padded number are kept. For example, 12345 gives
+        ' 4302345, while 7 gives 4300007.
+        TextBoxExt_22.Text = "430" & Strings.Right(Format(Numero, "000000"), 4)
 
         TextBoxExt_01.Focus()
         TextBoxExt_01.SelectAll()
@@ -287,9 +290,9 @@ Partial Public Class Clientes
 
     Private Sub btnModificarPuntos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnModificarPuntos.Click
 
-        ' cCliente is assigned by Leer_Cliente even when no customer matched, so this only proves
-        ' a read was attempted, not that the record exists.
-        If Not IsNothing(cCliente) Then
+        ' cCliente is assigned by Leer_Cliente even when no customer matched, so the record must
+        ' also be checked as existing.
+        If Not IsNothing(cCliente) AndAlso cCliente.ClienteExistente Then
 
             Dim Puntos As Integer = cCliente.Puntos
             Dim destino As String = InputBox("Introduzca el nuevo saldo de puntos para " & cCliente.Nombre & vbCrLf &
@@ -302,8 +305,8 @@ Partial Public Class Clientes
             Puntos = destino
 
             ' This UPDATE runs at once, apart from any save of the form, and keys on the code
-            ' shown in TextBoxExt_00 rather than on cCliente.
-            sqlCadena = "UPDATE tpv_clientes FIELDS SET Puntos =" & Puntos & " WHERE Codigo='" & MySqlHelper.EscapeString(TextBoxExt_00.Text) & "'"
+            ' of the customer loaded into cCliente.
+            sqlCadena = "UPDATE tpv_clientes FIELDS SET Puntos =" & Puntos & " WHERE Codigo='" & MySqlHelper.EscapeString(strCodigoCargado) & "'"
             dbCommand.CommandText = sqlCadena
             dbCommand.ExecuteNonQuery()
 
