@@ -215,6 +215,7 @@ errorhandler:
                 ' Resetting the flag keeps the next load from stopping at once.
                 If FlagDetenerCarga Then
                     FlagDetenerCarga = False
+                    Me.btnVerTienda.Enabled = True
                     Exit Sub
                 End If
             Next
