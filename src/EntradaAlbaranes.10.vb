@@ -6,6 +6,18 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Partial Public Class EntradaAlbaranes
     Inherits System.Windows.Forms.Form
 
+    Private Shared ReadOnly UltimosCodigosGenerados As New Dictionary(Of String, Long)
+
+    ' A 13-digit barcode made from the clock in the given format, moved past the last code of that
+    ' format given out, so that rows read within one clock tick get different codes.
+    Private Shared Function GenerarCodigoBarras(Optional formato As String = "yyMMddfffffff") As String
+        Dim Codigo As Long = CLng(Format(Now, formato))
+        Dim Ultimo As Long
+        If UltimosCodigosGenerados.TryGetValue(formato, Ultimo) AndAlso Codigo <= Ultimo Then Codigo = Ultimo + 1
+        UltimosCodigosGenerados(formato) = Codigo
+        Return Format(Codigo, "0000000000000")
+    End Function
+
     Sub Guardar_ArticulosMiranda(ByVal rutaFile As String)
         Dim IdCategoria As Integer
         Dim fila_inicial As Integer
@@ -50,7 +62,7 @@ Partial Public Class EntradaAlbaranes
                 fila_inicial = 6
 
                 ' Rows 1 to 5 are skipped. Data ends at the first row whose column A is empty.
-                While (oSheet.Cells(fila_inicial, 1).value <> "")
+                While (Convert.ToString(oSheet.Cells(fila_inicial, 1).value) <> "")
 
                     Dim refProveedor As String = oSheet.Cells(fila_inicial, 1).value
                     ' Drops the first three characters of the supplier reference, then strips
@@ -77,7 +89,7 @@ Partial Public Class EntradaAlbaranes
                     If Trim(ean13) = "" Then
                         ' Fallback code made of six date digits plus seven fraction-of-second
                         ' digits, 13 characters in all.
-                        ean13 = Format(Now, "yyMMddfffffff")
+                        ean13 = GenerarCodigoBarras()
                     End If
                     Dim cantidad As Double = oSheet.Cells(fila_inicial, 9).value
 
@@ -123,14 +135,14 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
             Catch ex As OutOfMemoryException
-
+                MessageBox.Show(ex.Message & " fila :" & fila_inicial)
             Catch ex As Exception
                 ' Shows the sheet row being read when the error occurred.
                 MessageBox.Show(ex.Message & " fila :" & fila_inicial)
             Finally
                 ' Runs on every exit path, including errors, to close the hidden Excel instance
                 ' opened above.
-                oExcel.Quit()
+                If oExcel IsNot Nothing Then oExcel.Quit()
                 CerrarCOM(oExcel)
                 oBook = Nothing
                 oSheet = Nothing
@@ -182,6 +194,7 @@ Partial Public Class EntradaAlbaranes
                         i = i + 1
                     End While
 
+                    If IsNothing(oSheet.Cells(i, 1).value) Then Exit While
                     fabricante = oSheet.Cells(i, 10).value
                     If IsNothing(fabricante) Then
                         ' All rows with no manufacturer share one category under this name.
@@ -228,7 +241,7 @@ Partial Public Class EntradaAlbaranes
 
                         Dim ean13 As String = oSheet.Cells(i, 9).value
                         If Trim(ean13) = "" Then
-                            ean13 = Format(Now, "yyMMddfffffff")
+                            ean13 = GenerarCodigoBarras()
                         End If
                         ' The dot is turned into a comma before conversion, so this reads
                         ' correctly only under a culture whose decimal separator is the comma. The
@@ -316,12 +329,12 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
             Catch ex As OutOfMemoryException
-
+                MessageBox.Show(ex.Message & " fila :" & i)
             Catch ex As Exception
                 MessageBox.Show(ex.Message & " fila :" & i)
 
             Finally
-                oExcel.Quit()
+                If oExcel IsNot Nothing Then oExcel.Quit()
                 CerrarCOM(oExcel)
                 oBook = Nothing
                 oSheet = Nothing
