@@ -141,7 +141,7 @@ Partial Public Class EntradaAlbaranes
             ' Row 1 is the header. The loop stops at the first row whose column 4 is empty,
             ' because an empty cell compares equal to "". Column 4 only marks where the data ends
             ' and is never read.
-            While xlHoja.Cells.Item(fila, 4).value <> ""
+            While Convert.ToString(xlHoja.Cells.Item(fila, 4).value) <> ""
 
                 ' Column layout for this supplier: 2 name, 3 reference, 5 colour, 6 size, 7 cost,
                 ' 8 price, 9 EAN.
@@ -258,15 +258,17 @@ Partial Public Class EntradaAlbaranes
             Exit Sub
 
         Catch ex1 As System.OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex1.Message + " fila :" + CStr(fila))
         Catch ex2 As Exception
             ' fila is the spreadsheet row that failed, so the user can find it in the file.
             MessageBox.Show(ex2.Message + " fila :" + CStr(fila))
 
         Finally
             ' Cerrar libro y salir de Excel 
-            xlApp.Quit()
-            CerrarCOM(xlApp)
+            If xlApp IsNot Nothing Then
+                xlApp.Quit()
+                CerrarCOM(xlApp)
+            End If
             xlLibro = Nothing
             xlHoja = Nothing
             xlApp = Nothing
@@ -335,7 +337,7 @@ Partial Public Class EntradaAlbaranes
 
             ' Column 1, the reference, both holds data and marks where the data ends. The first
             ' row with an empty reference ends the import.
-            While xlHoja.Cells.Item(fila, 1).value <> ""
+            While Convert.ToString(xlHoja.Cells.Item(fila, 1).value) <> ""
 
                 ' Column layout for this supplier: 1 reference, 2 name, 4 colour, 5 size, 6 EAN, 7
                 ' quantity, 8 cost, 9 price.
@@ -354,17 +356,25 @@ Partial Public Class EntradaAlbaranes
                 ' A blank EAN is replaced by a timestamp: six date digits plus seven
                 ' ten-millionths-of-a-second digits, which gives 13 characters to fill the ean13
                 ' field.
-                If Trim(ean) = "" Then ean = Format(Now, "yyMMddfffffff")
+                If Trim(ean) = "" Then ean = GenerarCodigoBarras()
 
                 ' An empty quantity cell converts to 0. Text that is not a number stops the import
                 ' at that row.
                 cantidad = xlHoja.Cells.Item(fila, 7).value
 
                 ' Buscar el PVP
-                precio = Double.Parse(xlHoja.Cells.Item(fila, 9).value)
+                If IsNothing(xlHoja.Cells.Item(fila, 9).value) Then
+                    precio = 0.0#
+                Else
+                    precio = Double.Parse(xlHoja.Cells.Item(fila, 9).value)
+                End If
 
                 ' Buscar el coste
-                coste = Double.Parse(xlHoja.Cells.Item(fila, 8).value)
+                If IsNothing(xlHoja.Cells.Item(fila, 8).value) Then
+                    coste = 0.0#
+                Else
+                    coste = Double.Parse(xlHoja.Cells.Item(fila, 8).value)
+                End If
 
 
                 lblProgreso.Text = "Preparando producto ... " & referencia & Space(1) & nombreProducto
@@ -437,14 +447,16 @@ Partial Public Class EntradaAlbaranes
             Exit Sub
 
         Catch ex1 As System.OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex1.Message + " fila :" + CStr(fila))
         Catch ex2 As Exception
             MessageBox.Show(ex2.Message + " fila :" + CStr(fila))
 
         Finally
             ' Cerrar libro y salir de Excel 
-            xlApp.Quit()
-            CerrarCOM(xlApp)
+            If xlApp IsNot Nothing Then
+                xlApp.Quit()
+                CerrarCOM(xlApp)
+            End If
             xlLibro = Nothing
             xlHoja = Nothing
             xlApp = Nothing
