@@ -274,14 +274,16 @@ Partial Public Class EntradaAlbaranes
             ' path as well.
             Return
         Catch ex As System.OutOfMemoryException
-
+            MessageBox.Show(ex.Message + " fila :" & Fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message + " fila :" & Fila & "  " & Err.Number)
         Finally
             ' Excel is quit and its COM reference released whatever happened in the loop.
             ' Otherwise a hidden Excel process would be left running.
-            exApp.Quit()
-            CerrarCOM(exApp)
+            If exApp IsNot Nothing Then
+                exApp.Quit()
+                CerrarCOM(exApp)
+            End If
             exLibro = Nothing
             exHoja = Nothing
 
@@ -362,7 +364,7 @@ Partial Public Class EntradaAlbaranes
 
             ' A blank cell reads as Nothing, and Nothing compares equal to "", so an empty column
             ' A ends the loop.
-            Do While exHoja.Cells(Fila, 1).value <> ""
+            Do While Convert.ToString(exHoja.Cells(Fila, 1).value) <> ""
                 Referencia = exHoja.Cells(Fila, 3).value
 
                 Color = exHoja.Cells(Fila, 6).value
@@ -381,7 +383,7 @@ Partial Public Class EntradaAlbaranes
                     If Trim(CodigoBarras) = "" Then
                         ' Rows without a barcode get a timestamp code instead. Six date digits
                         ' plus seven digits of fractions of a second make 13 characters.
-                        CodigoBarras = Format(Now, "yyMMddfffffff")
+                        CodigoBarras = GenerarCodigoBarras()
                     End If
 
                     ' Unlike the other import, the quantity is assigned without an IsNumeric
@@ -464,12 +466,14 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             Application.DoEvents()
         Catch ex As System.OutOfMemoryException
-
+            MessageBox.Show(ex.Message + " fila :" & Fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message + " fila :" & Fila)
         Finally
-            exApp.Quit()
-            CerrarCOM(exApp)
+            If exApp IsNot Nothing Then
+                exApp.Quit()
+                CerrarCOM(exApp)
+            End If
             exLibro = Nothing
             exHoja = Nothing
 
