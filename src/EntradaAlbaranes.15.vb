@@ -83,8 +83,8 @@ Partial Public Class EntradaAlbaranes
 
                 If Trim(EAN13) = "" Then
                     ' A blank barcode gets a 13-character timestamp: yyMMdd plus seven
-                    ' fractional-second digits, e.g. 240315 followed by 1234567.
-                    EAN13 = Format(Now, "yyMMddfffffff")
+                    ' fractional-second digits, e.g. 240315 followed by 1234567, never repeated.
+                    EAN13 = GenerarCodigoBarras()
                 End If
                 cantidad = hojaAsignacionAlm.Cells(COLUMNA, 6).value
 
@@ -152,7 +152,7 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             Application.DoEvents()
         Catch ex2 As System.OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex2.Message & " fila :" & COLUMNA)
         Catch ex As Exception
             ' Earlier rows stay stored and listed, so the row number shows where the import
             ' stopped.
@@ -161,8 +161,10 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' Finally runs after success and after either catch, so the hidden Excel instance is
             ' quit on every path.
-            APPEXCEL.Quit()
-            CerrarCOM(APPEXCEL)
+            If APPEXCEL IsNot Nothing Then
+                APPEXCEL.Quit()
+                CerrarCOM(APPEXCEL)
+            End If
             LibroAsignacionAlm = Nothing
             hojaAsignacionAlm = Nothing
             APPEXCEL = Nothing
