@@ -85,7 +85,7 @@ Partial Public Class EntradaAlbaranes
                 If Trim(pref) = "" Then
                     ' "yyMMdd" plus seven fractional-second digits gives a 13-character reference
                     ' built from the clock.
-                    pref = Format(Now, "yyMMddfffffff")
+                    pref = GenerarCodigoBarras()
                 End If
 
                 stock = wsh.Cells.Item(LINEA + 0, 6).value
@@ -223,7 +223,7 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex1 As System.OutOfMemoryException
-
+            MessageBox.Show(ex1.Message & " fila :" & LINEA)
         Catch exx As Exception
             ' LINEA is the sheet row that failed; earlier rows are already in the database.
             MessageBox.Show(exx.Message & " fila :" & LINEA)
@@ -231,8 +231,10 @@ Partial Public Class EntradaAlbaranes
 
             ' Runs after errors too, so the hidden Excel instance is quit and its references
             ' dropped before collection.
-            objetoExce.Quit()
-            CerrarCOM(objetoExce)
+            If objetoExce IsNot Nothing Then
+                objetoExce.Quit()
+                CerrarCOM(objetoExce)
+            End If
             wb = Nothing
             wsh = Nothing
             objetoExce = Nothing
