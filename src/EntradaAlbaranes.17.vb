@@ -70,7 +70,7 @@ Partial Public Class EntradaAlbaranes
             renglon = 3
 
             ' Reading stops at the first row whose column 1 is empty.
-            Do While theWorkSheet.Cells(renglon, 1).value <> "" 'hasta que no encontremos un codigo vacio
+            Do While Convert.ToString(theWorkSheet.Cells(renglon, 1).value) <> "" 'hasta que no encontremos un codigo vacio
                 Dim Referencia As String
                 Dim descripcion_corta As String
                 Dim Ean As String
@@ -101,7 +101,7 @@ Partial Public Class EntradaAlbaranes
                 ' A blank barcode becomes a timestamp: 6 digits of year, month and day plus 7
                 ' digits of fractions of a second, giving 13 characters, the same length as an
                 ' EAN-13.
-                If Trim(Ean) = "" Then Ean = Format(Now, "yyMMddfffffff") ' lo fabricamos en el importe poner el 7 digitos
+                If Trim(Ean) = "" Then Ean = GenerarCodigoBarras() ' lo fabricamos en el importe poner el 7 digitos
 
                 Dim unidades As Double = theWorkSheet.Cells(renglon, 42).value
                 ' A price or cost cell that cannot be read as a number throws. The import then
@@ -168,15 +168,17 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch theException As OutOfMemoryException ' ah, not enough memory to do that
-            ' not much we can do about this
+            MessageBox.Show(theException.Message & " fila :" & renglon)
         Catch theException As Exception
             ' renglon is the worksheet row being read when the error occurred.
             MessageBox.Show(theException.Message & " fila :" & renglon)
         Finally
             ' Excel is quit and released even after an error, so a hidden Excel process is not
             ' left running.
-            theExcelApp.Quit()
-            CerrarCOM(theExcelApp)
+            If theExcelApp IsNot Nothing Then
+                theExcelApp.Quit()
+                CerrarCOM(theExcelApp)
+            End If
             theExcelWorkBooks = Nothing
             theWorkSheet = Nothing
             theExcelApp = Nothing
@@ -280,7 +282,7 @@ Partial Public Class EntradaAlbaranes
 
 
                 Ean = theWorkSheet.Cells(renglon, 8).value
-                If Trim(Ean) = "" Then Ean = Format(Now, "yyMMddfffffff") ' lo fabricamos en el importe poner el 7 digitos
+                If Trim(Ean) = "" Then Ean = GenerarCodigoBarras() ' lo fabricamos en el importe poner el 7 digitos
 
                 Dim unidades As Double = theWorkSheet.Cells(renglon, 11).value
                 pvp = Double.Parse(theWorkSheet.Cells(renglon, 17).value)
@@ -335,12 +337,14 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch theException As OutOfMemoryException ' ah, not enough memory to do that
-            ' not much we can do about this
+            MessageBox.Show(theException.Message & " fila :" & renglon)
         Catch theException As Exception
             MessageBox.Show(theException.Message & " fila :" & renglon)
         Finally
-            theExcelApp.Quit()
-            CerrarCOM(theExcelApp)
+            If theExcelApp IsNot Nothing Then
+                theExcelApp.Quit()
+                CerrarCOM(theExcelApp)
+            End If
             theExcelWorkBooks = Nothing
             theWorkSheet = Nothing
             theExcelApp = Nothing
