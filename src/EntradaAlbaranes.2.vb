@@ -78,11 +78,12 @@ Partial Public Class EntradaAlbaranes
     End Sub
 
     ''' <summary>
-    ''' The code must be a whole number, because Integer.Parse throws on any other text.
+    ''' The code must be a whole number; any other text is not looked up.
     ''' </summary>
     Private Sub TextBoxExt_00_Leave(sender As Object, e As System.EventArgs) Handles TextBoxExt_00.Leave
-        If TextBoxExt_00.Text <> "" Then
-            lblNombreProveedor.Text = NOMBRE_PROVEEDOR(Integer.Parse(TextBoxExt_00.Text))
+        Dim codigo As Integer
+        If TextBoxExt_00.Text <> "" AndAlso Integer.TryParse(TextBoxExt_00.Text, codigo) Then
+            lblNombreProveedor.Text = NOMBRE_PROVEEDOR(codigo)
         End If
     End Sub
 
