@@ -105,15 +105,18 @@ Partial Public Class EntradaAlbaranes
                 Nombre = Replace(Nombre, "'", "´")
                 Nombre = Replace(Nombre, Chr(34), "´")
                 DtoCodigoBarras = miSheetTemp.Cells(FILA, 3).value
-                ' The barcode cell must hold at least two characters, or Right gets a negative
-                ' length and raises. A 16-character cell keeps the 13 characters between its first
-                ' two and its last.
-                DtoCodigoBarras = Microsoft.VisualBasic.Right(DtoCodigoBarras, Len(DtoCodigoBarras) - 2)
-                DtoCodigoBarras = Microsoft.VisualBasic.Left(DtoCodigoBarras, Len(DtoCodigoBarras) - 1)
+                ' A barcode cell with fewer than three characters is treated as empty. A
+                ' 16-character cell keeps the 13 characters between its first two and its last.
+                If Len(DtoCodigoBarras) > 2 Then
+                    DtoCodigoBarras = Microsoft.VisualBasic.Right(DtoCodigoBarras, Len(DtoCodigoBarras) - 2)
+                    DtoCodigoBarras = Microsoft.VisualBasic.Left(DtoCodigoBarras, Len(DtoCodigoBarras) - 1)
+                Else
+                    DtoCodigoBarras = ""
+                End If
 
                 ' The fallback code is 6 date digits plus 7 fraction-of-second digits, so it is 13
                 ' characters long like the other barcodes.
-                If Trim(DtoCodigoBarras) = "" Then DtoCodigoBarras = Format(Now(), "yyMMddfffffff")
+                If Trim(DtoCodigoBarras) = "" Then DtoCodigoBarras = GenerarCodigoBarras()
                 Cuenta = CType(miSheetTemp.Cells(FILA, 18).value, Double)
 
                 ' An empty price cell makes the parse raise, which ends the import at this row.
@@ -170,8 +173,7 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-            ' Ends without a message, but the Finally block still closes Excel.
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & FILA)
         Catch mex As Exception
             ' The row number lets the user find the cell that stopped the import.
             MessageBox.Show(mex.Message & " fila :" & FILA)
@@ -180,7 +182,12 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' This runs on every path, including the early exit above. Without the quit and the
             ' release, a hidden Excel process keeps running after the import.
-            myApp.Quit()
+            If Not miSheetTemp Is Nothing Then CerrarCOM(miSheetTemp)
+            If Not miWorkBook Is Nothing Then
+                miWorkBook.Close(False)
+                CerrarCOM(miWorkBook)
+            End If
+            If myApp IsNot Nothing Then myApp.Quit()
             ' Liberamos el objeto (MUY IMPORTANTE)
             CerrarCOM(myApp)
             miWorkBook = Nothing
@@ -281,7 +288,7 @@ Partial Public Class EntradaAlbaranes
                 DtoCodigoBarras = miSheetTemp.Cells(FILA, 3).value
                 ' Here the barcode is used as it stands. Trim turns a Nothing cell into "", so an
                 ' empty cell also gets the 13-character time-based code.
-                If Trim(DtoCodigoBarras) = "" Then DtoCodigoBarras = Format(Now(), "yyMMddfffffff")
+                If Trim(DtoCodigoBarras) = "" Then DtoCodigoBarras = GenerarCodigoBarras()
                 Cuenta = CType(miSheetTemp.Cells(FILA, 5).value, Double)
 
                 PVP = Double.Parse(miSheetTemp.Cells(FILA, 8).value)
@@ -332,13 +339,18 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & FILA)
         Catch mex As Exception
             MessageBox.Show(mex.Message & " fila :" & FILA)
 
 
         Finally
-            myApp.Quit()
+            If Not miSheetTemp Is Nothing Then CerrarCOM(miSheetTemp)
+            If Not miWorkBook Is Nothing Then
+                miWorkBook.Close(False)
+                CerrarCOM(miWorkBook)
+            End If
+            If myApp IsNot Nothing Then myApp.Quit()
             ' Liberamos el objeto (MUY IMPORTANTE)
             CerrarCOM(myApp)
             miWorkBook = Nothing
