@@ -74,8 +74,9 @@ Partial Public Class EntradaAlbaranes
                 EAN13 = oSheet.Cells.Item(fila, 7).value
                 If Trim(EAN13) = "" Then
                     ' Blank or missing codes get 13 digits built from the current date and
-                    ' sub-second ticks, yyMMdd plus seven fraction digits.
-                    EAN13 = Format(Now, "yyMMddfffffff")
+                    ' sub-second ticks, yyMMdd plus seven fraction digits, moved past the last
+                    ' code given out so each one differs.
+                    EAN13 = GenerarCodigoBarras()
                 End If
                 unidades = oSheet.Cells.Item(fila, 8).value
                 puc = Double.Parse(oSheet.Cells.Item(fila, 10).value)
@@ -147,15 +148,14 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             Application.DoEvents()
         Catch ex1 As OutOfMemoryException
-            ' Out-of-memory ends the import without a message. The Finally block still runs.
-            Exit Sub
+            MessageBox.Show(ex1.Message & " fila :" & fila)
         Catch ex As Exception
             ' The row number shows the user which spreadsheet row stopped the import.
             MessageBox.Show(ex.Message & " fila :" & fila)
         Finally
             ' Excel is closed and released here so the hidden instance is shut down after errors
             ' as well as on success.
-            oExcel.Quit()
+            If oExcel IsNot Nothing Then oExcel.Quit()
             CerrarCOM(oExcel)
             oBook = Nothing
             oSheet = Nothing
@@ -230,7 +230,7 @@ Partial Public Class EntradaAlbaranes
                 nombre = Replace(nombre, Chr(34), "´")
                 EAN13 = oSheet.Cells.Item(fila, 6).value
                 If Trim(EAN13) = "" Then
-                    EAN13 = Format(Now, "yyMMddfffffff")
+                    EAN13 = GenerarCodigoBarras()
                 End If
                 unidades = oSheet.Cells.Item(fila, 10).value
                 usados = Double.Parse(oSheet.Cells.Item(fila, 9).value)
@@ -333,11 +333,11 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             Application.DoEvents()
         Catch ex1 As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex1.Message & " fila :" & fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & fila)
         Finally
-            oExcel.Quit()
+            If oExcel IsNot Nothing Then oExcel.Quit()
             CerrarCOM(oExcel)
             oBook = Nothing
             oSheet = Nothing
