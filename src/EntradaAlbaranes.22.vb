@@ -106,9 +106,10 @@ Partial Public Class EntradaAlbaranes
 
                 ' A blank or missing barcode is replaced by a 13-character code. It is the
                 ' two-digit year, month and day followed by seven digits of fractions of a second.
-                ' Rows read in quick succession get different codes only if the clock has moved on
-                ' between them.
-                If Trim(Ean13) = "" Then Ean13 = Format(Now, "yyMMddfffffff")
+                ' A code not above the last one given out is moved past it.
+                If Trim(Ean13) = "" Then
+                    Ean13 = GenerarCodigoBarras()
+                End If
 
                 constetxt = oSheet.Cells.Item(Linea, 9).value
                 ' Double.Parse uses the current culture and throws on an empty or non-numeric
@@ -197,12 +198,12 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-
+            MessageBox.Show(ex.Message & " fila :" & Linea)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Linea)
 
         Finally
-            oExcel.Quit() 'Liberamos los recursos
+            If oExcel IsNot Nothing Then oExcel.Quit() 'Liberamos los recursos
             CerrarCOM(oExcel) 'Cerramos el proceso Excel
             oBook = Nothing
             oSheet = Nothing
@@ -280,7 +281,7 @@ Partial Public Class EntradaAlbaranes
 
             Linea = 2
             ' Reading starts at row 2 and ends when column 1, the barcode, is blank.
-            While oSheet.Cells.Item(Linea, 1).value <> ""
+            While Convert.ToString(oSheet.Cells.Item(Linea, 1).value) <> ""
 
                 ' Columns: 1 barcode, 2 reference, 4 description, 6 colour, 7 category, 8 cost, 9
                 ' price.
@@ -306,7 +307,7 @@ Partial Public Class EntradaAlbaranes
 
                 ' A blank barcode is replaced by a 13-character code built from the two-digit
                 ' year, month and day plus seven digits of fractions of a second.
-                If Trim(Ean13) = "" Then Ean13 = Format(Now, "yyMMddfffffff")
+                If Trim(Ean13) = "" Then Ean13 = GenerarCodigoBarras()
 
                 ' This sheet has no quantity column, so each row counts as one unit.
                 Cantidad = 1
@@ -379,12 +380,12 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-
+            MessageBox.Show(ex.Message & " fila :" & Linea)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Linea)
 
         Finally
-            oExcel.Quit() 'Liberamos los recursos
+            If oExcel IsNot Nothing Then oExcel.Quit() 'Liberamos los recursos
             CerrarCOM(oExcel) 'Cerramos el proceso Excel
             oBook = Nothing
             oSheet = Nothing
