@@ -52,7 +52,7 @@ Partial Public Class EntradaAlbaranes
                 If Trim(CStr(xlHoja.Cells(FilaIni, 9).value)) = "" Then
                     ' A blank EAN is replaced by the current time to the tick: 14:05:09.1234567
                     ' gives the 13 characters "1405091234567".
-                    eanstr = Format(Now, "HHmmssfffffff").ToString
+                    eanstr = GenerarCodigoBarras("HHmmssfffffff")
                 Else
                     eanstr = CStr(xlHoja.Cells(FilaIni, 9).value)
                 End If
@@ -117,7 +117,7 @@ Partial Public Class EntradaAlbaranes
                 End If
                 marca = nvacero
 
-                lblTotales.Text = FilaIni & " productos añadidos"
+                lblTotales.Text = (FilaIni - 1) & " productos añadidos"
                 lblProgreso.Text = "Preparando producto ... " & nvaref & " " & nvanombre
                 ' This lets the labels repaint while the loop holds the UI thread.
                 Application.DoEvents()
@@ -186,14 +186,14 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-
+            MessageBox.Show(ex.Message & " fila :" & FilaIni)
         Catch ex As Exception
             ' The message includes the sheet row that failed.
             MessageBox.Show(ex.Message & " fila :" & FilaIni)
         Finally
             ' Excel runs hidden, so it has to be quit and its COM objects released here. Otherwise
             ' an Excel process stays open after both success and failure.
-            xlApp.Quit()
+            If xlApp IsNot Nothing Then xlApp.Quit()
             CerrarCOM(xlApp)
             xlLibro = Nothing
             xlHoja = Nothing
