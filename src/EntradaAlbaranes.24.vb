@@ -80,8 +80,8 @@ Partial Public Class EntradaAlbaranes
                 nombre = Replace(nombre, """", "´")
                 EAN13 = oHoja.Cells(fila, 5).value
                 ' A blank barcode gets a 13-character time stamp: yyMMdd plus seven digits of
-                ' fractions of a second.
-                If Trim(EAN13) = "" Then EAN13 = Format(Now, "yyMMddfffffff")
+                ' fractions of a second, never repeated.
+                If Trim(EAN13) = "" Then EAN13 = GenerarCodigoBarras()
                 Cantidad = oHoja.Cells(fila, 6).value
                 ' Double.Parse throws on an empty or non-numeric cost or price. The Catch below
                 ' then shows that row, and rows already inserted stay in the table.
@@ -149,12 +149,15 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             Application.DoEvents()
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & fila)
         Finally
             'ESTOS SON NECESARIOS PARA LIBERAR REFERENCIAS
-            objApp.Quit()
-            CerrarCOM(objApp)
+            If objApp IsNot Nothing Then
+                objApp.Quit()
+                CerrarCOM(objApp)
+            End If
             '-----
             oLibro = Nothing
             oHoja = Nothing
