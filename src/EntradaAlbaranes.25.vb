@@ -83,8 +83,10 @@ Partial Public Class EntradaAlbaranes
                 If Trim(ObjetoHoja.Cells(laFila, 9).value) = "" Then
                     ' With no barcode in column 9, a 13-digit code is built from the time of day,
                     ' six digits of HHmmss plus seven fraction digits, so 14:05:09.1234567 gives
-                    ' "1405091234567".
-                    ean13 = Format(Now(), "HHmmssfffffff").ToString
+                    ' "1405091234567". It is built again while that code is already in tpv_albaranes.
+                    Do
+                        ean13 = Format(Now(), "HHmmssfffffff").ToString
+                    Loop While ConsultaConParametro("SELECT ean13 FROM tpv_albaranes WHERE ean13= ?", "ean13", ean13).Tables(0).Rows.Count > 0
                 Else
                     ean13 = ObjetoHoja.Cells(laFila, 9).value
                 End If
@@ -342,9 +344,7 @@ Partial Public Class EntradaAlbaranes
 
 
         Catch ex As OutOfMemoryException
-            ' Running out of memory ends the import without a message. The Finally block still
-            ' closes Excel.
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & laFila)
         Catch ex As Exception
             ' The row number tells the user where the import stopped.
             MessageBox.Show(ex.Message & " fila :" & laFila)
@@ -355,8 +355,10 @@ Partial Public Class EntradaAlbaranes
             'Obligamos a donet a liberar la memoria de las variables
             'utilizadasa. Si no la API de Excel quedaría bloqueada en memoria
             'y no vd. no podrá trabajar con ella. Aunque cierre esta aplicación.
-            ObjetoExcel.Quit()
-            CerrarCOM(ObjetoExcel)
+            If ObjetoExcel IsNot Nothing Then
+                ObjetoExcel.Quit()
+                CerrarCOM(ObjetoExcel)
+            End If
             ObjetoLibro = Nothing
             ObjetoHoja = Nothing
             ObjetoExcel = Nothing
