@@ -74,8 +74,7 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-            ' Out of memory ends the import with no message. The Finally block still closes Excel.
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & Fila)
         Catch ex As Exception
             ' The row number lets the user find the failing line in the workbook.
             MessageBox.Show(ex.Message & " fila :" & Fila)
@@ -83,8 +82,10 @@ Partial Public Class EntradaAlbaranes
             dbCommand.Parameters.Clear()
             ' Quit closes the hidden Excel instance. Without it, the process keeps running after
             ' the import.
-            xlApp.Quit()
-            Call CerrarCOM(xlApp)
+            If xlApp IsNot Nothing Then
+                xlApp.Quit()
+                Call CerrarCOM(xlApp)
+            End If
             xlLibro = Nothing
             xlHoja = Nothing
             xlApp = Nothing
@@ -142,8 +143,8 @@ Partial Public Class EntradaAlbaranes
                 DescripcionArt = Replace(DescripcionArt, """", "´")
 
 
-                Color = xlHoja.Cells(Fila, 7).value
-                Talla = xlHoja.Cells(Fila, 8).value
+                Color = Trim(xlHoja.Cells(Fila, 7).value)
+                Talla = Trim(xlHoja.Cells(Fila, 8).value)
 
                 EAN13 = xlHoja.Cells(Fila, 9).value
 
@@ -222,14 +223,16 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & Fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Fila)
         Finally
             ' Clearing here as well removes parameters left by a statement that threw mid-row.
             dbCommand.Parameters.Clear()
-            xlApp.Quit()
-            Call CerrarCOM(xlApp)
+            If xlApp IsNot Nothing Then
+                xlApp.Quit()
+                Call CerrarCOM(xlApp)
+            End If
             xlLibro = Nothing
             xlHoja = Nothing
             xlApp = Nothing
@@ -344,13 +347,15 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & Fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Fila)
         Finally
             dbCommand.Parameters.Clear()
-            xlApp.Quit()
-            Call CerrarCOM(xlApp)
+            If xlApp IsNot Nothing Then
+                xlApp.Quit()
+                Call CerrarCOM(xlApp)
+            End If
             xlLibro = Nothing
             xlHoja = Nothing
             xlApp = Nothing
@@ -390,11 +395,12 @@ Partial Public Class EntradaAlbaranes
             Fila = 2
 
             Do
-                Opcion = InputBox("Introduzca una R para actualizar stock mediante la Referencia " & vbCrLf & _
-                                  "Introduzca una C para actualizar stock mediante el Código de barras (EAN13)", "Seleccione opción", "R")
+                Opcion = UCase(InputBox("Introduzca una R para actualizar stock mediante la Referencia " & vbCrLf & _
+                                  "Introduzca una C para actualizar stock mediante el Código de barras (EAN13)", "Seleccione opción", "R"))
 
-                ' The comparison is case-sensitive, so "r" is rejected. Cancel returns "", so the
-                ' prompt keeps coming back until R or C is typed.
+                ' The answer is upper-cased, so "r" is accepted. Cancel returns "", which ends the
+                ' import; any other text brings the prompt back.
+                If Opcion = "" Then Exit Sub
                 If Opcion <> "R" And Opcion <> "C" Then
                     MsgBox("Introduzca R o C", MsgBoxStyle.Critical)
                 End If
@@ -451,13 +457,15 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & Fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Fila)
         Finally
             dbCommand.Parameters.Clear()
-            xlApp.Quit()
-            Call CerrarCOM(xlApp)
+            If xlApp IsNot Nothing Then
+                xlApp.Quit()
+                Call CerrarCOM(xlApp)
+            End If
             xlLibro = Nothing
             xlHoja = Nothing
             xlApp = Nothing
