@@ -74,6 +74,7 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             System.Windows.Forms.Application.DoEvents()
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & Fila)
 
         Catch ex As Exception
             ' Each row is sent to the database as soon as it is read, so rows before the reported
@@ -82,8 +83,15 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' Excel is told to quit and then released, so the hidden instance does not stay
             ' running after the import.
-            xlsApp.Quit()
-            CerrarCOM(xlsApp)
+            If xlsWrkSheet1 IsNot Nothing Then CerrarCOM(xlsWrkSheet1)
+            If xlsWrkBk IsNot Nothing Then
+                xlsWrkBk.Close(False)
+                CerrarCOM(xlsWrkBk)
+            End If
+            If xlsApp IsNot Nothing Then
+                xlsApp.Quit()
+                CerrarCOM(xlsApp)
+            End If
             xlsWrkBk = Nothing
             xlsWrkSheet1 = Nothing
             xlsApp = Nothing
@@ -138,7 +146,7 @@ Partial Public Class EntradaAlbaranes
                     ' An empty barcode cell, including one with no value, gets a time-based code
                     ' of 6 + 7 = 13 digits. For example, 14:05:09.1234567 gives "1405091234567".
                     ' It can repeat on another day.
-                    EAN13 = Format(Now, "HHmmssfffffff").ToString
+                    EAN13 = GenerarCodigoBarras("HHmmssfffffff")
                 Else
                     EAN13 = xlsWrkSheet1.Cells(Fila, 9).value
                 End If
@@ -227,11 +235,17 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             System.Windows.Forms.Application.DoEvents()
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & Fila)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Fila)
         Finally
-            xlsApp.Quit()
+            If xlsWrkSheet1 IsNot Nothing Then CerrarCOM(xlsWrkSheet1)
+            If xlsWrkBk IsNot Nothing Then
+                xlsWrkBk.Close(False)
+                CerrarCOM(xlsWrkBk)
+            End If
+            If xlsApp IsNot Nothing Then xlsApp.Quit()
             CerrarCOM(xlsApp)
             xlsWrkBk = Nothing
             xlsWrkSheet1 = Nothing
