@@ -121,8 +121,8 @@ Partial Public Class EntradaAlbaranes
                 tamanyo = HojaExcel.Cells(nFila, 10).value
                 If Trim(HojaExcel.Cells(nFila, 11).value) = "" Then
                     ' With no barcode in column 11, a 13-digit code is built from the current
-                    ' time. For example, 14:05:09.1234567 gives "1405091234567".
-                    Febrecepcion = Format(Now, "HHmmssfffffff").ToString
+                    ' time, e.g. 14:05:09.1234567 gives "1405091234567", and is never repeated.
+                    Febrecepcion = GenerarCodigoBarras("HHmmssfffffff")
                 Else
                     Febrecepcion = HojaExcel.Cells(nFila, 11).value
                 End If
@@ -143,7 +143,7 @@ Partial Public Class EntradaAlbaranes
                 End If
                 ' Rows without a supplier are filed under "No definido", which is created the
                 ' first time it is needed.
-                If HojaExcel.Cells(nFila, 13).value = "" Then
+                If Convert.ToString(HojaExcel.Cells(nFila, 13).value) = "" Then
                     proveedor = "No definido"
                 Else
                     proveedor = HojaExcel.Cells(nFila, 13).value
@@ -212,15 +212,17 @@ Partial Public Class EntradaAlbaranes
             System.Windows.Forms.Application.DoEvents()
 
         Catch ex As System.OutOfMemoryException
-
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As System.Exception
             ' The message names the spreadsheet row that failed.
             MessageBox.Show(ex.Message & " fila :" & nFila)
 
         Finally
             ' Excel is quit even after an error, so no hidden Excel instance is left running.
-            Excel.Quit()
-            CerrarCOM(Excel)
+            If Excel IsNot Nothing Then
+                Excel.Quit()
+                CerrarCOM(Excel)
+            End If
             Libro = Nothing
             HojaExcel = Nothing
             Excel = Nothing
