@@ -61,9 +61,9 @@ Partial Public Class EntradaAlbaranes
                 aux_nombre = Replace(aux_nombre, Chr(34), "´")
 
                 If Trim(Hoja.Cells(fila, 9).value) = "" Then
-                    ' A blank EAN13 gets a time-based code of exactly 13 digits: at 14:05:09 with
-                    ' fraction 1234567 it is "1405091234567", so the cut below leaves it whole.
-                    aux_EAN13 = Format(Now, "HHmmssfffffff").ToString
+                    ' A blank EAN13 gets a time-based code of exactly 13 digits, never repeated: at
+                    ' 14:05:09 with fraction 1234567 it is "1405091234567", so the cut below leaves it whole.
+                    aux_EAN13 = GenerarCodigoBarras("HHmmssfffffff")
                 Else
                     aux_EAN13 = Hoja.Cells(fila, 9).value
                 End If
@@ -150,13 +150,16 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch er As System.OutOfMemoryException
+            MessageBox.Show(er.Message + " fila :" + fila.ToString)
         Catch ex As Exception
             MessageBox.Show(ex.Message + " fila :" + fila.ToString)
         Finally
             ' Quitting Excel and releasing the COM object, then collecting, lets the hidden Excel
             ' process end.
-            ObjetoExcel.Quit()
-            Mod_Excel.CerrarCOM(ObjetoExcel)
+            If ObjetoExcel IsNot Nothing Then
+                ObjetoExcel.Quit()
+                Mod_Excel.CerrarCOM(ObjetoExcel)
+            End If
             libro = Nothing
             Hoja = Nothing
             ObjetoExcel = Nothing
