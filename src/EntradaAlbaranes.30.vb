@@ -65,7 +65,7 @@ Partial Public Class EntradaAlbaranes
                     ' When the EAN cell is blank, a 13-digit code is built from the time of day;
                     ' for example, 14:03:27.1234567 gives "1403271234567".
                     If Trim(oXLHoja.Cells(fila, 9).value) = "" Then
-                        ean13 = Format(Now(), "HHmmssfffffff").ToString()
+                        ean13 = GenerarCodigoBarras("HHmmssfffffff")
                     Else
                         ean13 = oXLHoja.Cells(fila, 9).value
                     End If
@@ -171,7 +171,7 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
             Catch errArchivo As OutOfMemoryException
-                Return
+                MessageBox.Show(errArchivo.Message & " fila :" & fila)
             Catch error_Renamed As Exception
                 MessageBox.Show(error_Renamed.Message & " fila :" & fila)
 
@@ -179,8 +179,10 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' Runs on success and on error, so the Excel instance started here is closed after
             ' every import.
-            oXLAplicacion.Quit()
-            CerrarCOM(oXLAplicacion)
+            If oXLAplicacion IsNot Nothing Then
+                oXLAplicacion.Quit()
+                CerrarCOM(oXLAplicacion)
+            End If
             oXLLibros = Nothing
             oXLHoja = Nothing
             oXLAplicacion = Nothing
@@ -246,7 +248,7 @@ Partial Public Class EntradaAlbaranes
                     nombre = Replace(nombre, """", "´")
 
                     If Trim(oXLHoja.Cells(fila, 12).value) = "" Then
-                        ean13 = Format(Now(), "HHmmssfffffff").ToString()
+                        ean13 = GenerarCodigoBarras("HHmmssfffffff")
                     Else
                         ean13 = oXLHoja.Cells(fila, 12).value
                     End If
@@ -336,13 +338,13 @@ Partial Public Class EntradaAlbaranes
                 Application.DoEvents()
 
             Catch errArchivo As OutOfMemoryException
-                Return
+                MessageBox.Show(errArchivo.Message & " fila :" & fila)
             Catch error_Renamed As Exception
                 MessageBox.Show(error_Renamed.Message & " fila :" & fila)
 
             End Try
         Finally
-            oXLAplicacion.Quit()
+            If oXLAplicacion IsNot Nothing Then oXLAplicacion.Quit()
             CerrarCOM(oXLAplicacion)
             oXLLibros = Nothing
             oXLHoja = Nothing
@@ -379,10 +381,10 @@ Partial Public Class EntradaAlbaranes
 
                 Tickets.Cursor = Cursors.WaitCursor
 
-                fila = 1
+                fila = 2249
 
-                ' Only rows 1 to 2249 are checked. Rows below that are left as they are.
-                While fila < 2250
+                ' Only rows 1 to 2249 are checked, from the bottom up. Rows below that are left as they are.
+                While fila >= 1
 
                     If IsNothing(oXLHoja.Cells(fila, 1).value) Then
                         lblProgreso.Text = "Borrandi fila ... " & fila
@@ -392,14 +394,15 @@ Partial Public Class EntradaAlbaranes
                         oXLHoja.Rows(fila).delete()
                     End If
 
-                    fila = fila + 1
+                    fila = fila - 1
                 End While
+                oXLLibros.Save()
                 Tickets.Cursor = Cursors.Default
                 lblProgreso.Text = "Fin operación"
                 Application.DoEvents()
 
             Catch errArchivo As OutOfMemoryException
-                Return
+                MessageBox.Show(errArchivo.Message & " fila :" & fila)
             Catch error_Renamed As Exception
                 MessageBox.Show(error_Renamed.Message & " fila :" & fila)
 
@@ -408,8 +411,13 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' Closes the Excel instance on success and on error, the same as in the import
             ' methods.
-            oXLAplicacion.Quit()
-            CerrarCOM(oXLAplicacion)
+            If oXLLibros IsNot Nothing Then
+                oXLLibros.Close(False)
+            End If
+            If oXLAplicacion IsNot Nothing Then
+                oXLAplicacion.Quit()
+                CerrarCOM(oXLAplicacion)
+            End If
             oXLLibros = Nothing
             oXLHoja = Nothing
             oXLAplicacion = Nothing

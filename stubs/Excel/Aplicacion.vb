@@ -67,7 +67,9 @@ Namespace Microsoft.Office.Interop.Excel
         ' Reads a whole .xls or .xlsx file; the file is left as it is.
         Public Function Open(Filename As String, Optional UpdateLinks As Object = Nothing) As Workbook
             Using f = File.OpenRead(Filename)
-                Return Abrir(WorkbookFactory.Create(f))
+                Dim libro = Abrir(WorkbookFactory.Create(f))
+                libro.Ruta = Filename
+                Return libro
             End Using
         End Function
 
@@ -86,6 +88,8 @@ Namespace Microsoft.Office.Interop.Excel
         Private Shared m_Esperando As Boolean
         Friend ReadOnly Datos As IWorkbook
         Friend Guardado As Boolean = True
+        ' The file the workbook was opened from, where Save writes it back.
+        Friend Ruta As String
         Private m_RutaVisible As String
         Private ReadOnly m_Hojas As New Dictionary(Of ISheet, Worksheet)
         Private ReadOnly m_Estilos As New Dictionary(Of String, ICellStyle)
@@ -102,6 +106,10 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub SaveAs(Filename As Object, Optional FileFormat As Object = Nothing, Optional Password As Object = Nothing, Optional WriteResPassword As Object = Nothing,
                           Optional ReadOnlyRecommended As Object = Nothing, Optional CreateBackup As Object = Nothing, Optional AccessMode As XlSaveAsAccessMode = XlSaveAsAccessMode.xlNoChange)
             Guardar(CStr(Filename), FileFormat)
+        End Sub
+
+        Public Sub Save()
+            Guardar(Ruta, Nothing)
         End Sub
 
         Public Sub Close(Optional SaveChanges As Object = Nothing)
