@@ -70,7 +70,7 @@ Partial Public Class EntradaAlbaranes
                 If Trim(xlWSheet.Cells(cont, 9).value) = "" Then
                     ' Hours, minutes, seconds and seven fraction digits give 13 digits. For
                     ' example, 14:05:09.1234567 gives "1405091234567".
-                    ean13 = Format(Now, "HHmmssfffffff").ToString
+                    ean13 = GenerarCodigoBarras("HHmmssfffffff")
                 Else
                     ean13 = xlWSheet.Cells(cont, 9).value
                 End If
@@ -143,11 +143,13 @@ Partial Public Class EntradaAlbaranes
                     ' The copy with lowercase "jpg" only serves to find the last extension
                     ' regardless of case. The cut is applied to the original text. For example,
                     ' "a.JPG,b" becomes "a.JPG".
-                    Dim _img As String = Replace(img, "JPG", "jpg")
+                    Dim _img As String = LCase(img)
 
                     posimagenes = InStrRev(_img, "jpg")
 
-                    img = Mid(img, 1, posimagenes + 2)
+                    If posimagenes > 0 Then
+                        img = Mid(img, 1, posimagenes + 2)
+                    End If
                 End If
 
                 lblProgreso.Text = "Preparando producto ... " & ref & " " & nombre
@@ -238,14 +240,14 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch ex As System.OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & cont)
         Catch ex As Exception
             ' cont is the spreadsheet row that failed.
             MessageBox.Show(ex.Message & " fila :" & cont)
         Finally
             ' Quitting and releasing the COM object keeps a hidden Excel process from staying
             ' alive after the import.
-            XLAplication.Quit()
+            If XLAplication IsNot Nothing Then XLAplication.Quit()
             CerrarCOM(XLAplication)
             xlWBook = Nothing
             xlWSheet = Nothing
