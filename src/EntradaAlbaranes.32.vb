@@ -60,7 +60,7 @@ Partial Public Class EntradaAlbaranes
 
             ' Row 1 holds headings. Reading stops at the first row whose column A is empty.
             Fila = 2
-            Do Until PuntoPartida.Cells(Fila, 1).value = ""
+            Do Until Convert.ToString(PuntoPartida.Cells(Fila, 1).value) = ""
 
                 StrReferencia = PuntoPartida.Cells(Fila, 1).Value
                 StrColor = PuntoPartida.Cells(Fila, 4).value
@@ -76,8 +76,8 @@ Partial Public Class EntradaAlbaranes
                 StrEan13 = PuntoPartida.Cells(Fila, 9).value
                 If Trim(StrEan13) = "" Then
                     ' With no EAN, a timestamp is used instead: 6 date digits plus 7
-                    ' fraction-of-second digits make 13 characters.
-                    StrEan13 = Format(Now, "yyMMddfffffff")
+                    ' fraction-of-second digits make 13 characters, never repeated.
+                    StrEan13 = GenerarCodigoBarras()
                 End If
 
                 cantidad = PuntoPartida.Cells(Fila, 6).value
@@ -144,7 +144,7 @@ Partial Public Class EntradaAlbaranes
             Application.DoEvents()
 
         Catch excpt As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(excpt.Message & " fila :" & Fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Fila)
             Exit Sub
