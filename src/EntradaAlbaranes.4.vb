@@ -19,7 +19,7 @@ Partial Public Class EntradaAlbaranes
             cbAlbaranes.DroppedDown = True
             Exit Sub
         Else
-            TextBoxExt_01.Text = cbAlbaranes.SelectedItem
+            If cbAlbaranes.SelectedIndex <> -1 Then TextBoxExt_01.Text = cbAlbaranes.SelectedItem
             cbAlbaranes.Visible = False
             cbAlbaranes.SelectedIndex = -1
         End If
@@ -72,7 +72,8 @@ Partial Public Class EntradaAlbaranes
                 nRows += 1
             Next
             TextBoxExt_00.Text = ListView1.Items(0).Text
-            lblNombreProveedor.Text = NOMBRE_PROVEEDOR(TextBoxExt_00.Text)
+            Dim codigo As Integer
+            If Integer.TryParse(TextBoxExt_00.Text, codigo) Then lblNombreProveedor.Text = NOMBRE_PROVEEDOR(codigo)
             Fecha.Value = ListView1.Items(0).SubItems(2).Text
             cbTiendas.SelectedIndex = cbTiendas.Items.IndexOf(ListView1.Items(0).SubItems(3).Text)
             lblTotales.Text = "Total PVP: " & Format(total_pvp, Formato2mil) & " €   ||   Total coste: " & Format(total_coste, Formato2mil) & " €   ||   " & total_cantidad & " productos."
