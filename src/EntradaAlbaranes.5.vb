@@ -103,6 +103,9 @@ Partial Public Class EntradaAlbaranes
             For Each myRow In rColores.Tables(0).Rows
 
                 nombre_color = myRow.Item("color")
+
+                If Trim(nombre_color) = "" Then GoTo SiguienteColor
+
                 lblProgreso.Text = "Importando color ... " & nombre_color
                 Application.DoEvents()
 
@@ -131,6 +134,7 @@ Partial Public Class EntradaAlbaranes
                     dbCommand.CommandText = "INSERT INTO tpv_atributos_enlace SET id_atributo=" & mMaxValue & ",id_atributos_grupos=" & grupo_id
                     dbCommand.ExecuteNonQuery()
                 End If
+SiguienteColor:
             Next
         End If
 
@@ -380,7 +384,7 @@ SiguienteGradoNicotina:
                 cantidad = myRow.Item("cantidad")
                 coste = myRow.Item("coste")
                 color = Trim(myRow.Item("color"))
-                talla = myRow.Item("talla")
+                talla = Trim(myRow.Item("talla"))
 
                 If precio = 0 Then
                     puntos = 0
@@ -517,7 +521,7 @@ SiguienteGradoNicotina:
                     Application.DoEvents()
                 Else
 
-                    EAN13Aux = Format(Now, "HHmmssfffffff").ToString
+                    EAN13Aux = GenerarCodigoBarras("HHmmssfffffff")
 
                     dbCommand.CommandText = "INSERT INTO tpv_productos SET ean13='" & SqlTexto(EAN13Aux) & "',id= " & CStr(mProductoID) & ",nombre='" & SqlTexto(Nombre) & "',precio=" & MySqlNumero(CStr(precio)) & ",categoria=" & categoria & ",proveedor=" & proveedor & ",IVA=1,cantidad=1,coste=" & MySqlNumero(CStr(coste)) & ",puntos=" & CStr(puntos) & ",observaciones='',descripcion='" & SqlTexto(Nombre) & "',etiquetas='" & SqlTexto(Nombre) & "',prestashop=1,referencia='" & SqlTexto(Referencia) & "',temporada='" & SqlTexto(TemporadaActual) & "',titulo='" & SqlTexto(titulo) & "',descripcion_corta='" & SqlTexto(descripcion_corta) & "',meta_titulo='" & SqlTexto(meta_titulo) & "',meta_descripcion='" & SqlTexto(meta_descripcion) & "',fotos='" & SqlTexto(fotos) & "',marca=" & marca
                     dbCommand.ExecuteNonQuery()
@@ -643,7 +647,7 @@ CrearProducto:
                 If color = "" And talla = "" And grado_nicotina = "" And pgvg = "" And tamanyo = "" And sabor = "" Then
                     EAN13Aux = ean13
                 Else
-                    EAN13Aux = Format(Now, "HHmmssfffffff").ToString
+                    EAN13Aux = GenerarCodigoBarras("HHmmssfffffff")
 
                 End If
 
