@@ -60,6 +60,7 @@ Partial Public Class EntradaAlbaranes
         If tsProductos.Tables(0).Rows.Count > 0 Then
             For Each rowProductos In tsProductos.Tables(0).Rows
                 nombreColor = rowProductos.Item("color")
+                If Trim(nombreColor) = "" Then GoTo Siguiente_Color
                 lblProgreso.Text = "Importando color ... " & nombreColor
                 Application.DoEvents()
                 ' Only attributes linked to this group count as existing. The same name under
@@ -84,6 +85,7 @@ Partial Public Class EntradaAlbaranes
                                             ",id_atributos_grupos=" & IdGrupoColor
                     dbCommand.ExecuteNonQuery()
                 End If
+Siguiente_Color:
             Next
         End If
         'LIBERAMOS RECURSOS
@@ -213,7 +215,7 @@ Siguiente_2:
                 cantidadProducto = rowProductos.Item("cantidad")
                 Coste = rowProductos.Item("coste")
                 nombreColor = Trim(rowProductos.Item("color"))
-                nombreTalla = rowProductos.Item("talla")
+                nombreTalla = Trim(rowProductos.Item("talla"))
                 ' Points are the whole part of the price. 12.99 gives 12, and 0 gives 0.
                 If NuevoPvp = 0 Then
                     puntos = 0
@@ -278,7 +280,7 @@ Siguiente_2:
                         ' Products with variants get a 13-character code from the time of day, and
                         ' the delivery EAN goes on the combination instead. For example,
                         ' 14:05:09.1234567 gives "1405091234567".
-                        EanHijo = Format(Now(), "HHmmssfffffff").ToString
+                        EanHijo = GenerarCodigoBarras("HHmmssfffffff")
                     End If
                     'Creamos un nuevo producto
                     producto = New clsProductos(EanHijo, 0, True)
@@ -392,9 +394,9 @@ ControlError:
                 u = u + 1
                 lblProgreso.Text = "Comprobando producto ... " & referencia
                 Application.DoEvents()
-                ' The join starts from the combination table, so only products with at least one
-                ' combination row are matched.
-                sqlCadena = "UPDATE tpv_productos_atributos LEFT JOIN tpv_productos ON tpv_productos.id = tpv_productos_atributos.id_producto" & _
+                ' The join starts from the product table, so products without combination rows
+                ' are matched too.
+                sqlCadena = "UPDATE tpv_productos LEFT JOIN tpv_productos_atributos ON tpv_productos.id = tpv_productos_atributos.id_producto" & _
                         " SET tpv_productos.precio= " & MySqlNumero(nuevoPvp) & _
                         ", tpv_productos_atributos.precio= " & MySqlNumero(nuevoPvp) & _
                         " WHERE tpv_productos.referencia= '" & TextoSql(referencia) & "'"
