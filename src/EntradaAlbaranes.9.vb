@@ -47,7 +47,7 @@ Partial Public Class EntradaAlbaranes
         Dim Nombre, Ean13, refProveedor, cat, categoria, Color, Talla, Cadena, Stocks, strCoste, sqlInsertar As String
         Dim Coste, PVPcat, PrecioVenta As Double
         Dim categorias As clsCategorias
-        Dim numCat As Integer
+        Dim numCat, enteroLeido As Integer
         Dim RegCategoria As DataRow
 
         ' This is the file name without folder or extension: "C:\in\MAYORAL.txt" gives start 7 and
@@ -81,6 +81,9 @@ Partial Public Class EntradaAlbaranes
             cat = Trim(Mid(Cadena, 6, 3))
             Talla = Trim(Mid(Cadena, 9, 3))
             categoria = Trim(Mid(Cadena, 12, 1))
+            ' A line whose colour code, cost or quantity cannot be read is skipped.
+            If Not IsNumeric(cat) OrElse Not Integer.TryParse(Trim(Mid(Cadena, 54, 5)), enteroLeido) _
+                OrElse (Len(Cadena) >= 74 AndAlso Not Double.TryParse(Trim(Mid(Cadena, 74, 5)), PVPcat)) Then Continue For
             ' The one-character code at column 12 picks the category name. Any other code,
             ' including a blank, falls back to "General".
             Select Case categoria
@@ -221,16 +224,9 @@ Partial Public Class EntradaAlbaranes
 
 Err_DISMAY:
 
-        ' A type mismatch (error 13) is treated as the end of the file. This covers a blank or
-        ' short trailing line whose reference, colour code or cost fails to convert. The routine
-        ' reports success and stops, and rows already inserted stay in tpv_albaranes. Any other
-        ' error shows its message and number.
-        If Err.Number = 13 Then
-            lblProgreso.Text = "Artículos preparados correctamente"
-            Application.DoEvents()
-            Exit Sub
-        End If
-
+        ' Lines whose colour code, cost or quantity cannot be read are skipped in the loop. Any
+        ' other error ends the import and shows its message and number; rows already inserted
+        ' stay in tpv_albaranes.
         MsgBox(Err.Description & " " & Err.Number)
 
 
@@ -242,6 +238,7 @@ Err_DISMAY:
 
         Dim refProveedor, Proveedor As String
         Dim PVP As Double
+        Dim centimos As Integer
 
         Proveedor = Mid(rutaFile, InStrRev(rutaFile, "\", -1) + 1, InStrRev(rutaFile, ".") - InStrRev(rutaFile, "\") - 1)
 
@@ -256,7 +253,9 @@ Err_DISMAY:
             End If
 
             ' The price is the last 7 characters, in hundredths: "0001995" gives 19.95.
-            PVP = Format(Integer.Parse(Strings.Right(Linea, 7)) / 100, "#0.#0")
+            ' A line whose price cannot be read is skipped.
+            If Not Integer.TryParse(Strings.Right(Linea, 7), centimos) Then Continue For
+            PVP = Format(centimos / 100, "#0.#0")
 
 
             lblProgreso.Text = "Preparando los precios ... producto " & refProveedor & " con un precio de " & Format(PVP, Formato2mil)
@@ -273,12 +272,6 @@ Err_DISMAY:
         Exit Sub
 
 Err_DISMAY:
-
-        If Err.Number = 13 Then
-            lblProgreso.Text = "Precios preparados correctamente"
-            Application.DoEvents()
-            Exit Sub
-        End If
 
         MsgBox(Err.Description & " " & Err.Number)
 
@@ -336,7 +329,7 @@ Err_DISMAY:
 
         Catch ex As OutOfMemoryException
 
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & fila)
 
         Catch ex As Exception
 
@@ -346,7 +339,7 @@ Err_DISMAY:
 
             ' This runs on every path, errors included, so the hidden Excel instance is closed
             ' after the import.
-            objapp.Quit()
+            If objapp IsNot Nothing Then objapp.Quit()
             CerrarCOM(objapp)
             objworkbook = Nothing
             objworksheet = Nothing
@@ -411,7 +404,7 @@ Err_DISMAY:
 
         Catch ex As OutOfMemoryException
 
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & fila)
 
         Catch ex As Exception
 
@@ -419,7 +412,7 @@ Err_DISMAY:
 
         Finally
 
-            objapp.Quit()
+            If objapp IsNot Nothing Then objapp.Quit()
             CerrarCOM(objapp)
             objworkbook = Nothing
             objworksheet = Nothing
