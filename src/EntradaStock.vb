@@ -31,9 +31,9 @@ Public Class EntradaStock
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         Try
-            ' On the first selection lwItemActual is Nothing, and when the selection clears
-            ' SelectedItems is empty. Either case throws, and the empty Catch ignores it.
-            lwItemActual.StateImageIndex = 1
+            ' On the first selection lwItemActual is Nothing and is skipped. When the selection
+            ' clears SelectedItems is empty, which throws, and the empty Catch ignores it.
+            If lwItemActual IsNot Nothing Then lwItemActual.StateImageIndex = 1
             lwItemActual = ListView1.SelectedItems(0)
             lwItemActual.StateImageIndex = 0
         Catch ex As Exception
@@ -65,9 +65,12 @@ Public Class EntradaStock
 
     Private Sub TextBoxExt_00_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxExt_00.Leave
         If TextBoxExt_00.Text <> "" Then
-            ' Integer.Parse throws on non-numeric text or on values beyond the Integer range,
-            ' which twelve digits can reach.
-            lblNombreProveedor.Text = NOMBRE_PROVEEDOR(Integer.Parse(TextBoxExt_00.Text))
+            ' Non-numeric text or values beyond the Integer range, which twelve digits can reach,
+            ' leave the supplier name unset.
+            Dim idProveedor As Integer
+            If Integer.TryParse(TextBoxExt_00.Text, idProveedor) Then
+                lblNombreProveedor.Text = NOMBRE_PROVEEDOR(idProveedor)
+            End If
         End If
     End Sub
 
@@ -113,7 +116,7 @@ Public Class EntradaStock
             CurrencyTextBox_12.DecimalValue = cProducto.Precio
 
             ' Both values must be nonzero, or the division below would be by zero. Otherwise
-            ' PercentTextBox_01 keeps its previous value.
+            ' PercentTextBox_01 is reset to 0.
             If CurrencyTextBox_04.DecimalValue <> 0 And CurrencyTextBox_05.DecimalValue <> 0 Then
                 ' The stored price includes VAT, so dividing by 1 + rate gives the net price.
                 ' Price 12.10 at 21% gives 10.00. With cost 8.00, m = 2.00 and the margin is 2 *
@@ -122,6 +125,8 @@ Public Class EntradaStock
                 Dim m As Double = iva - Convert.ToDouble(CurrencyTextBox_04.DecimalValue)
 
                 PercentTextBox_01.PercentValue = (m * 100) / Convert.ToDouble(CurrencyTextBox_04.DecimalValue)
+            Else
+                PercentTextBox_01.PercentValue = 0
             End If
             ' The read-only current margin becomes the starting value of the editable margin.
             PercentTextBox_03.PercentValue = PercentTextBox_01.PercentValue
@@ -218,6 +223,11 @@ Public Class EntradaStock
             Exit Sub
         End If
 
+        If lblNombreArticulo.Text = "..." Then
+            MessageBox.Show("Seleccione articulo", "Faltan datos", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+
         ' An empty supplier is stored as 0 so Integer.Parse below succeeds.
         If TextBoxExt_00.Text = "" Then
             TextBoxExt_00.Text = 0
@@ -260,6 +270,7 @@ Public Class EntradaStock
             ",cantidad=" & MySqlNumero(CurrencyTextBox_06.DecimalValue) & _
             ",categoria=" & c.Categoria & _
             ",tienda='" & TextoSQL(cbTiendas.Text) & "'"
+            dbCommand.ExecuteNonQuery()
 
         Else
             With dsSet.Tables(0).Rows(0)
@@ -270,8 +281,6 @@ Public Class EntradaStock
             End With
         End If
         dsSet = Nothing
-
-        dbCommand.ExecuteNonQuery()
 
         ':::ACTUALIZAR PVP SI HAY VARIACION
         If CurrencyTextBox_05.DecimalValue <> CurrencyTextBox_12.DecimalValue Then
