@@ -66,13 +66,19 @@ Public Class Familias
 
     Private Sub ListView1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.Click
         Try
-            lwItemActual = ListView1.SelectedItems.Item(0)
-            lwItemActual.StateImageIndex = 0
+            Dim lwItemNuevo As ListViewItem = ListView1.SelectedItems.Item(0)
             ' The prompt runs before ResetCampos so that the pending edits are still in the boxes
             ' when Grabar reads them.
             If blnHayCambios Then
+                If Not IsNothing(cCategoria) Then
+                    For Each lwItem As ListViewItem In ListView1.Items
+                        If lwItem.Text = CStr(cCategoria.Id) Then lwItemActual = lwItem
+                    Next
+                End If
                 ControlCambios()
             End If
+            lwItemActual = lwItemNuevo
+            lwItemActual.StateImageIndex = 0
             ResetCampos(Me)
             Leer_Registro(CInt(lwItemActual.Text), lwItemActual.SubItems(1).Text)
         Catch ex As Exception
@@ -88,13 +94,12 @@ Public Class Familias
     End Sub
 
     ''' <summary>
-    ''' On the first selection lwItemActual is still Nothing and the first line throws. When the
-    ''' selection is cleared, SelectedItems is empty and Item(0) throws. In both cases the empty
-    ''' Catch ends the handler without changing the flags.
+    ''' When the selection is cleared, SelectedItems is empty and Item(0) throws; the empty Catch
+    ''' then ends the handler with lwItemActual on the previous row.
     ''' </summary>
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
         Try
-            lwItemActual.StateImageIndex = 1
+            If lwItemActual IsNot Nothing Then lwItemActual.StateImageIndex = 1
             If blnHayCambios Then
                 ControlCambios()
             End If
@@ -137,6 +142,7 @@ Public Class Familias
                 lsItems.SubItems.Add(TextBoxExt_01.Text)
                 If ckPrestashop.Checked Then lsItems.SubItems.Add("x") Else lsItems.SubItems.Add(" ")
                 ListView1.Items.Add(lsItems)
+                lwItemActual = lsItems
             Else
                 lwItemActual.SubItems(1).Text = TextBoxExt_01.Text
                 If ckPrestashop.Checked Then lwItemActual.SubItems(2).Text = "x" Else lwItemActual.SubItems(2).Text = " "
@@ -200,6 +206,8 @@ Public Class Familias
         res = MessageBox.Show(strMensaje, strTitulo, Botones)
         If res = Windows.Forms.DialogResult.Yes Then
             Grabar()
+        Else
+            blnHayCambios = False
         End If
     End Sub
 
@@ -235,6 +243,9 @@ Public Class Familias
         Dim rw As DataRow
         Dim cMaximoCodigo As Integer
         Try
+            If blnHayCambios Then
+                ControlCambios()
+            End If
             ResetCampos(Me)
             blnNuevoRegistro = True
             TextBoxExt_00.ReadOnly = False
@@ -265,12 +276,14 @@ Public Class Familias
 
     Private Sub btnEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminar.Click
         If MessageBox.Show("¿Desea ELIMINAR el registro ?", "Borrar", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
-            ' This check runs only after the user confirms; with no current row nothing is
-            ' deleted.
-            If (lwItemActual Is Nothing) Then Exit Sub
+            ' This check runs only after the user confirms; with no current row, or while a new
+            ' record is being entered, nothing is deleted.
+            If (lwItemActual Is Nothing) OrElse blnNuevoRegistro Then Exit Sub
             Try
                 cCategoria.Eliminar()
                 lwItemActual.Remove()
+                lwItemActual = Nothing
+                cCategoria = Nothing
                 ResetCampos(Me)
                 blnHayCambios = False
             Catch ex As Exception
