@@ -19,9 +19,9 @@ Public Class Gestion_Tiendas
         FileClose(Fichero)
         ' lo siguiente es para los ficheros INI transferidos de Visual Basic 4/5/6 a .NET
         Posicion = InStr(txtTienda.Text, "]")
-        ' Shows the session shop in nTienda, not the name read from the file, so a shop assigned
-        ' with btnAsignar appears here.
-        txtTienda.Text = nTienda
+        ' Shows the shop name read from the file, not the session shop in nTienda, so a shop assigned
+        ' with btnAsignar is not saved permanently.
+        txtTienda.Text = Mid(txtTienda.Text, Posicion + 2, Len(txtTienda.Text) - Posicion)
 
         Posicion = InStr(txtCaja.Text, "]")
         ' Skips "]" and the following space. For "[caja] 3", "]" is at 6, so Mid starts at 8 and
