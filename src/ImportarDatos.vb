@@ -24,7 +24,7 @@ Public Class ImportarDatos
 
     ''' <summary>
     ''' Set by the stop button and read once per article in the full import. It is cleared when
-    ''' acted on.
+    ''' acted on and when the full import starts.
     ''' </summary>
     Private FlagParar As Boolean
 
@@ -67,6 +67,7 @@ Public Class ImportarDatos
             dbCommand.ExecuteNonQuery()
 
             Call Guardar_PVPMayoral(lblRutaPrecios.Text)
+            If lblProgreso.Text <> "Precios preparados correctamente" Then Exit Sub
         End If
         '-->
 
@@ -77,6 +78,7 @@ Public Class ImportarDatos
         dbCommand.ExecuteNonQuery()
 
         Call Guardar_ArticulosMayoral(lblRutaProductos.Text)
+        If lblProgreso.Text <> "Artículos preparados correctamente" Then Exit Sub
         Call ImportarMayoral()
 
         lblProgreso.Text = "Todas las operaciones han sido realizadas con éxito"
@@ -113,20 +115,20 @@ Public Class ImportarDatos
         ' Products are exported first, then categories, then combinations. The three checks run
         ' independently, so only the option that is checked produces output.
         If rdTodos.Checked Then Call CrearCSVProductos(0, ckFotosPS.Checked)
-        If rdCategoria.Checked And Trim(rdCategoria.Text) <> "" Then Call CrearCSVProductos(ID_CATEGORIA(cbCategorias.Text), ckFotosPS.Checked)
-        If rdAlbaran.Checked And Trim(rdAlbaran.Text) <> "" Then Call CrearCSVProductosDesdeAlbaran(ckFotosPS.Checked, True, cbAlbaranes.Text)
+        If rdCategoria.Checked And Trim(cbCategorias.Text) <> "" Then Call CrearCSVProductos(ID_CATEGORIA(cbCategorias.Text), ckFotosPS.Checked)
+        If rdAlbaran.Checked And Trim(cbAlbaranes.Text) <> "" Then Call CrearCSVProductosDesdeAlbaran(ckFotosPS.Checked, True, cbAlbaranes.Text)
 
         lblProgreso.Text = "Exportando CATEGORÍAS, (paso 2 de 3). Espere ..."
         Application.DoEvents()
         ' The category-only option writes no category file in this step.
         If rdTodos.Checked Then Call CrearCSVCategorias()
-        If rdAlbaran.Checked And Trim(rdAlbaran.Text) <> "" Then CrearCSVCategoriasDesdeAlbaran(cbAlbaranes.Text)
+        If rdAlbaran.Checked And Trim(cbAlbaranes.Text) <> "" Then CrearCSVCategoriasDesdeAlbaran(cbAlbaranes.Text)
 
         lblProgreso.Text = "Exportando COMBINACIONES, (paso 3 de 3). Espere ..."
         Application.DoEvents()
         If rdTodos.Checked Then Call CrearCSVCombinaciones(0, ckFotosPS.Checked)
-        If rdCategoria.Checked And Trim(rdCategoria.Text) <> "" Then Call CrearCSVCombinaciones(ID_CATEGORIA(cbCategorias.Text), ckFotosPS.Checked)
-        If rdAlbaran.Checked And Trim(rdAlbaran.Text) <> "" Then Call CrearCSVCombinacionesDesdeAlbaran(cbAlbaranes.Text, ckFotosPS.Checked)
+        If rdCategoria.Checked And Trim(cbCategorias.Text) <> "" Then Call CrearCSVCombinaciones(ID_CATEGORIA(cbCategorias.Text), ckFotosPS.Checked)
+        If rdAlbaran.Checked And Trim(cbAlbaranes.Text) <> "" Then Call CrearCSVCombinacionesDesdeAlbaran(cbAlbaranes.Text, ckFotosPS.Checked)
 
         lblProgreso.Text = "OPERACIÓN CONCLUIDA ..."
         Application.DoEvents()
@@ -190,6 +192,7 @@ Public Class ImportarDatos
         End If
 
         lblProgreso.Visible = True
+        FlagParar = False
 
         lblProgreso.Text = "Preparando operaciones de importación ..."
         Application.DoEvents()
@@ -455,6 +458,7 @@ Public Class ImportarDatos
         If losDatos.Tables(0).Rows.Count > 0 Then
             For Each filaAct In losDatos.Tables(0).Rows
                 vColor = filaAct("COLOR")
+                If Trim(vColor) = "" Then GoTo 2222
                 lblProgreso.Text = "Importando color ... " & vColor
                 Application.DoEvents()
 
@@ -767,6 +771,13 @@ Public Class ImportarDatos
         lblProgreso.Text = "Preparando operaciones de importación de clientes y tarjetas"
         Application.DoEvents()
 
+        Dim eParamPuntos As New clsParametros
+        If eParamPuntos.EurosPuntos = 0 Then
+            MessageBox.Show("El porcentaje para la conversión de puntos de las tarjetas de cliente es 0. Cámbielo desde parámetros", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        eParamPuntos = Nothing
+
         ' This routine always clears the clients, without asking, before reloading them.
         dbCommand.CommandText = "DELETE FROM tpv_clientes"
         dbCommand.ExecuteNonQuery()
@@ -816,8 +827,8 @@ Public Class ImportarDatos
                     registrosTotal = myFila("TARJETA")
                     ' EurosPuntos was multiplied by 100 above and ACUMULADO is multiplied by 100
                     ' here, so points come out as ACUMULADO / EurosPuntos. For example, 25
-                    ' accumulated with EurosPuntos 0.5 gives 2500 / 50 = 50 points. Unlike the
-                    ' full import, this routine has no check for a zero rate before dividing.
+                    ' accumulated with EurosPuntos 0.5 gives 2500 / 50 = 50 points. A zero rate
+                    ' is rejected before the clients are cleared.
                     vPuntos = (myFila("ACUMULADO") * 100) / vEurosPuntos
                     vPuntos = CInt(vPuntos)
                 Else
@@ -1031,6 +1042,7 @@ Public Class ImportarDatos
 
         For Each vLineaArchivo In File.ReadLines(rutaFile)
             'Cada línea será un artículo.
+            If Trim(vLineaArchivo) = "" Then Continue For
             vCodigoArticulo = Strings.Left(vLineaArchivo, 5)
             ' The price is the last seven characters read as cents. For example, a line ending in
             ' "0001995" gives 1995 / 100 = 19.95. The first five characters are the article code
@@ -1049,14 +1061,8 @@ Public Class ImportarDatos
         Application.DoEvents()
         Exit Sub
 9999:
-        ' Error 13 is Visual Basic's type mismatch. A line whose last seven characters do not
-        ' parse as an integer, such as a blank trailing line, ends the loop and is reported as
-        ' success. Rows inserted before that line stay in the table.
-        If Err.Number = 13 Then
-            lblProgreso.Text = "Precios preparados correctamente"
-            Application.DoEvents()
-            Exit Sub
-        End If
+        ' Blank lines are skipped. A line whose last seven characters do not parse as an integer
+        ' is reported as an error. Rows inserted before that line stay in the table.
         MsgBox(Err.Description & " " & Err.Number)
         Exit Sub
     End Sub
@@ -1089,6 +1095,7 @@ Public Class ImportarDatos
 
         For Each vLineaArchivo In File.ReadLines(rutaFile)
             'Cada línea será un artículo.
+            If Trim(vLineaArchivo) = "" Then Continue For
             vCodigoArticulo = Mid(vLineaArchivo, 1, 5)
             vDescripcion = Trim(Mid(vLineaArchivo, 6, 3))
             vTalla = Trim(Mid(vLineaArchivo, 9, 3))
@@ -1191,7 +1198,7 @@ Public Class ImportarDatos
             vFamilia = Trim(Mid(vLineaArchivo, 25, 29))
             vCosteTexto = Trim(Mid(vLineaArchivo, 54, 5))
             ' The cost is five digits of cents. For example, "01250" gives 12.50. Blanks in this
-            ' field do not parse and stop the file through the error-13 branch.
+            ' field do not parse and stop the file at that line.
             vCoste = Format(Integer.Parse(vCosteTexto) / 100, "#0.#0")
             vCodigoEan13 = Trim(Mid(vLineaArchivo, 59, 13))
             vProveedor = Trim(Mid(vLineaArchivo, 72, 2))
@@ -1229,14 +1236,8 @@ Public Class ImportarDatos
         Application.DoEvents()
         Exit Sub
 9999:
-        ' Any line whose cost or quantity field fails to parse raises error 13. That stops the
-        ' loop at that line and is reported as success. Every line before it is already in
-        ' tpv_mayoral_productos.
-        If Err.Number = 13 Then
-            lblProgreso.Text = "Artículos preparados correctamente"
-            Application.DoEvents()
-            Exit Sub
-        End If
+        ' Blank lines are skipped. A line whose cost or quantity field fails to parse is
+        ' reported as an error. Every line before it is already in tpv_mayoral_productos.
         MsgBox(Err.Description & " " & Err.Number)
         Exit Sub
     End Sub
@@ -1287,6 +1288,7 @@ Public Class ImportarDatos
         If losDatos.Tables(0).Rows.Count > 0 Then
             For Each filaAct In losDatos.Tables(0).Rows
                 vColor = filaAct("color")
+                If Trim(vColor) = "" Then GoTo 999
                 lblProgreso.Text = "Importando color ... " & vColor
                 Application.DoEvents()
 
