@@ -258,7 +258,7 @@ ERROR_:
         ' and 5 here and in the delete loop.
         NuevaCantidad = InputBox("Introduzca la nueva cantidad:", "Cambio de cantidad", Me.lvInventario.SelectedItems(0).SubItems(5).Text)
 
-        If IsNumeric(NuevaCantidad) Then
+        If IsNumeric(NuevaCantidad) AndAlso Math.Round(CDbl(NuevaCantidad)) >= Integer.MinValue AndAlso Math.Round(CDbl(NuevaCantidad)) <= Integer.MaxValue Then
             EanProducto = Me.lvInventario.SelectedItems(0).SubItems(3).Text
             ' CInt rounds half to even, so 2.5 is stored as 2 and 2.6 as 3.
             CantidadProducto = CInt(NuevaCantidad)
@@ -418,6 +418,9 @@ ERROR_:
             ' The search filters on P.nombre but sorts by PT.nombre. Rows without a tpv_productos
             ' match drop out. Any % or _ typed by the user still acts as a LIKE wildcard.
             labusqueda = Me.txtDescrip.Text
+
+            ' Clears any stop requested while nothing was loading.
+            Me.FlagDetenerCarga = False
 
             Me.lvInventario.Items.Clear()
 
