@@ -90,7 +90,9 @@ Public Class Marcas
     Try
       ' The previous item's mark is reset before the new item is taken. When nothing is selected,
       ' SelectedItems(0) throws and the handler stops silently.
-      lwItemActual.StateImageIndex = 1
+      If Not IsNothing(lwItemActual) Then
+        lwItemActual.StateImageIndex = 1
+      End If
       If blnHayCambios = True Then
         ControlCambios()
       End If
@@ -124,6 +126,7 @@ Public Class Marcas
         lItem = New ListViewItem(Me.TextBoxExt_00.Text)
         lItem.SubItems.Add(Me.TextBoxExt_01.Text)
         ListView1.Items.Add(lItem)
+        lwItemActual = lItem
       Else
         lwItemActual.SubItems(1).Text = TextBoxExt_01.Text
       End If
@@ -172,6 +175,8 @@ Public Class Marcas
   Private Sub ControlCambios()
     If MessageBox.Show("Desea guardar los cambios?", "Datos modificados", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
       Grabar()
+    Else
+      blnHayCambios = False
     End If
   End Sub
 
@@ -202,6 +207,9 @@ Public Class Marcas
     Dim resultado As Integer
     Dim drRow As DataRow
     Try
+      If blnHayCambios = True Then
+        ControlCambios()
+      End If
       ResetCampos(Me)
       blnNuevoRegistro = True
       Me.TextBoxExt_00.ReadOnly = False
@@ -232,12 +240,14 @@ Public Class Marcas
   Private Sub btnEliminar_Click(sender As System.Object, _
                             e As System.EventArgs) Handles btnEliminar.Click
     If MessageBox.Show("¿Desea ELIMINAR el registro ?", "Borrar", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
-      If IsNothing(lwItemActual) Then
+      If IsNothing(lwItemActual) OrElse blnNuevoRegistro Then
         Exit Sub
       End If
       Try
         cMarcas.Eliminar()
         lwItemActual.Remove()
+        lwItemActual = Nothing
+        cMarcas = Nothing
         ResetCampos(Me)
         blnHayCambios = False
       Catch ex As Exception
