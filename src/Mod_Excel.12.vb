@@ -94,9 +94,9 @@ Partial Module Mod_Excel
             x_Hoja.Range("A:F").Columns.AutoFit()
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
-            ' Other errors show the sheet row being written when they happened. An
-            ' OutOfMemoryException is caught first and ends the export with no message.
+            ' Other errors show the sheet row being written when they happened.
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
             ' Finally runs on success and on error. Excel stays visible, so the user keeps the
@@ -152,7 +152,7 @@ Partial Module Mod_Excel
                     Else
                         ' Lines whose description contains any of these texts are left out of the
                         ' restocking list. InStr returns 0 when the text is not found.
-                        If InStr(Datos("Descripcion"), "Entrega pendiente") <> 0 Or InStr(Datos("Descripcion"), "Puntos por Euros") <> 0 Or InStr(Datos("Descripcion"), "T.Regalo") <> 0 Then
+                        If Not IsDBNull(Datos("Descripcion")) AndAlso (InStr(Datos("Descripcion"), "Entrega pendiente") <> 0 Or InStr(Datos("Descripcion"), "Puntos por Euros") <> 0 Or InStr(Datos("Descripcion"), "T.Regalo") <> 0) Then
                             'No hacemos nada
                         Else
                             'Añadimos las líneas del Ticket
@@ -185,6 +185,7 @@ Partial Module Mod_Excel
             x_Hoja.Range("A:F").Columns.AutoFit()
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
@@ -253,6 +254,7 @@ Partial Module Mod_Excel
             x_Hoja.Range("A:F").Columns.AutoFit()
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
