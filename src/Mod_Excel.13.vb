@@ -78,7 +78,7 @@ Partial Module Mod_Excel
             Tickets.Cursor = Cursors.Default
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch MIEXCEPTION As Exception
             MessageBox.Show(MIEXCEPTION.Message & " fila :" & nFila)
         Finally
@@ -210,7 +210,7 @@ Partial Module Mod_Excel
             Tickets.Cursor = Cursors.Default
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch MIEXCEPTION As Exception
             ' nFila is the row being written when the error occurred.
             MessageBox.Show(MIEXCEPTION.Message & " fila :" & nFila)
