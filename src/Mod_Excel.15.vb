@@ -118,16 +118,18 @@ Partial Module Mod_Excel
         x_Excel = Nothing
         GC.Collect()
         ClearMemory()
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
         Exit Sub
-' Error 13 (type mismatch) is dropped without a message, but the cleanup below still runs.
-EEH:    If Err.Number <> 13 Then MsgBox(Err.Description & " " & Err.Number, MsgBoxStyle.OkOnly)
+' Any error is reported with a message, and the cleanup below still runs.
+EEH:    MsgBox(Err.Description & " " & Err.Number, MsgBoxStyle.OkOnly)
+        If x_Libro IsNot Nothing Then x_Libro.Close(False)
+        If x_Excel IsNot Nothing Then x_Excel.Quit()
         CerrarCOM(x_Excel)
         x_Libro = Nothing
         x_Hoja = Nothing
         x_Excel = Nothing
         GC.Collect()
         ClearMemory()
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
     End Sub
 End Module
