@@ -61,11 +61,8 @@ Partial Module Mod_Excel
         ImportarDatos.Cursor = Cursors.Default
         Exit Sub
 vberr:
-        ' Error 13 ends the export without a message. The writer is still closed, so the partial
-        ' file is released.
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
-        End If
+        ' Any error is shown. The writer is still closed, so the partial file is released.
+        MsgBox(Err.Description & " " & Err.Number)
         If sw IsNot Nothing Then sw.Close()
         sw = Nothing
         ImportarDatos.Cursor = Cursors.Default
@@ -141,8 +138,10 @@ vberr:
         ImportarDatos.Cursor = Cursors.Default
         Exit Sub
 vberr:
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
+        MsgBox(Err.Description & " " & Err.Number)
+        If x_Excel IsNot Nothing Then
+            x_Excel.DisplayAlerts = False
+            x_Excel.Quit()
         End If
         CerrarCOM(x_Excel)
         x_Libro = Nothing

@@ -23,6 +23,8 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public ReadOnly Property Workbooks As Workbooks
         Public Property WindowState As XlWindowState
+        ' Whether Excel would ask before closing a workbook with changes; the stand-in never asks.
+        Public Property DisplayAlerts As Boolean = True
 
         Public Property Visible As Boolean
             Get
