@@ -48,23 +48,20 @@ Partial Module Mod_Excel
             Next
         End If
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
         vFichero.Close()
         vFichero = Nothing
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
         Exit Sub
 
 Err_Cat:
-        ' Error 13 (type mismatch) ends the export silently. Any other error is shown, and the
-        ' file is still closed.
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
-        End If
-        vFichero.Close()
+        ' Any error is shown, and the file is still closed.
+        MsgBox(Err.Description & " " & Err.Number)
+        If vFichero IsNot Nothing Then vFichero.Close()
         vFichero = Nothing
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
     End Sub
 
@@ -116,21 +113,19 @@ Err_Cat:
             Next
         End If
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
         vFichero.Close()
         vFichero = Nothing
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
         Exit Sub
 
 Err_CatAlb:
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
-        End If
-        vFichero.Close()
+        MsgBox(Err.Description & " " & Err.Number)
+        If vFichero IsNot Nothing Then vFichero.Close()
         vFichero = Nothing
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
     End Sub
 
@@ -151,10 +146,11 @@ Err_CatAlb:
 
         ImportarDatos.Cursor = Cursors.WaitCursor
 
-        ' The text format keeps the values in columns B and E as typed, rather than letting Excel
+        ' The text format keeps the values in columns B, E and G as typed, rather than letting Excel
         ' convert them to numbers.
         x_Hoja.Columns("B").numberformat = "@"
         x_Hoja.Columns("E").numberformat = "@"
+        x_Hoja.Columns("G").numberformat = "@"
 
         'Crear encabezados columnas:
         nFila = 1
@@ -228,7 +224,7 @@ Err_CatAlb:
         ' The xlCSV format writes only this one worksheet.
         x_Libro.SaveAs("C:\EvvoLin\LorroRex\Prestashop\combinaciones.csv", Excel.XlFileFormat.xlCSV)
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
         ' Excel is quit before its COM reference is released and collected, so the Excel process
         ' can end.
@@ -239,12 +235,14 @@ Err_CatAlb:
         x_Excel = Nothing
         GC.Collect()
         ClearMemory()
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
         Exit Sub
 
 Err_CatAlb:
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
+        MsgBox(Err.Description & " " & Err.Number)
+        If x_Excel IsNot Nothing Then
+            x_Excel.DisplayAlerts = False
+            x_Excel.Quit()
         End If
         CerrarCOM(x_Excel)
         x_Libro = Nothing
@@ -252,7 +250,7 @@ Err_CatAlb:
         x_Excel = Nothing
         GC.Collect()
         ClearMemory()
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
     End Sub
 
