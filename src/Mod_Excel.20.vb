@@ -105,19 +105,18 @@ NextDatos1:
 
         End If
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
         DatosCSV.Close()
         DatosCSV = Nothing
         Exit Sub
 
 Err_:
-        ' Any error stops the whole export, and the files written so far are kept. Error 13 closes
-        ' the file without a message.
-        If Err.Number <> 13 Then MsgBox(Err.Description & " " & Err.Number)
-        DatosCSV.Close()
+        ' Any error stops the whole export, and the files written so far are kept.
+        MsgBox(Err.Description & " " & Err.Number)
+        If DatosCSV IsNot Nothing Then DatosCSV.Close()
         DatosCSV = Nothing
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
     End Sub
 
@@ -221,17 +220,17 @@ NextDatos1:
 
         End If
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
         DatosCSV.Close()
         DatosCSV = Nothing
         Exit Sub
 
 Err_:
-        If Err.Number <> 13 Then MsgBox(Err.Description & " " & Err.Number)
-        DatosCSV.Close()
+        MsgBox(Err.Description & " " & Err.Number)
+        If DatosCSV IsNot Nothing Then DatosCSV.Close()
         DatosCSV = Nothing
 
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
     End Sub
 
