@@ -71,7 +71,7 @@ Partial Module Mod_Excel
                     Valores = Left(Valores, Len(Valores) - 1)
 
                     If FotosPorURL = True Then
-                        RutaFoto = REG("FOTOS")
+                        RutaFoto = If(IsDBNull(REG("FOTOS")), "", REG("FOTOS").ToString())
                     Else
                         RutaFoto = DominioTienda & "/imagenes/" & REG("EAN13") & ".jpg"
                     End If
@@ -105,7 +105,7 @@ SIGUIENTE:
 
         End If
 
-        Tickets.Cursor = System.Windows.Forms.Cursors.Default
+        ImportarDatos.Cursor = System.Windows.Forms.Cursors.Default
 
         streamwriter.Close()
         streamwriter = Nothing
@@ -113,16 +113,13 @@ SIGUIENTE:
         Exit Sub
 
 L0:
-        ' VB error 13 (type mismatch) ends the export without a message. Lines already written
-        ' stay in the current part.
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
-        End If
+        ' Any error is shown. Lines already written stay in the current part.
+        MsgBox(Err.Description & " " & Err.Number)
 
-        streamwriter.Close()
+        If streamwriter IsNot Nothing Then streamwriter.Close()
         streamwriter = Nothing
 
-        Tickets.Cursor = System.Windows.Forms.Cursors.Default
+        ImportarDatos.Cursor = System.Windows.Forms.Cursors.Default
 
     End Sub
 
@@ -180,6 +177,8 @@ L0:
                     Next
                 End If
 
+                If Grupos = "" Then GoTo SIGUIENTE
+
                 Grupos = Left(Grupos, Len(Grupos) - 1)
                 Valores = Left(Valores, Len(Valores) - 1)
 
@@ -205,7 +204,7 @@ SIGUIENTE:
 
         End If
 
-        Tickets.Cursor = System.Windows.Forms.Cursors.Default
+        ImportarDatos.Cursor = System.Windows.Forms.Cursors.Default
 
         streamwriter.Close()
         streamwriter = Nothing
@@ -213,14 +212,12 @@ SIGUIENTE:
         Exit Sub
 
 L0:
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
-        End If
+        MsgBox(Err.Description & " " & Err.Number)
 
-        streamwriter.Close()
+        If streamwriter IsNot Nothing Then streamwriter.Close()
         streamwriter = Nothing
 
-        Tickets.Cursor = System.Windows.Forms.Cursors.Default
+        ImportarDatos.Cursor = System.Windows.Forms.Cursors.Default
 
     End Sub
 
