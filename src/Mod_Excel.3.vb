@@ -105,6 +105,7 @@ Partial Module Mod_Excel
 
         Catch ex As OutOfMemoryException
             ' tratamos la excepcion OutOfMemoryException
+            System.Windows.Forms.MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             ' capturamos cualquier error
             System.Windows.Forms.MessageBox.Show(ex.Message & " fila :" & nFila)
@@ -189,6 +190,7 @@ Partial Module Mod_Excel
 
         Catch ex As OutOfMemoryException
             ' tratamos la excepcion OutOfMemoryException
+            System.Windows.Forms.MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             ' capturamos cualquier error
             System.Windows.Forms.MessageBox.Show(ex.Message & " fila :" & nFila)
