@@ -216,6 +216,7 @@ Partial Module Mod_Excel
             Process.Start("explorer.exe", lDirFichero)
 
         Catch ex As OutOfMemoryException
+            MessageBox.Show("" & ex.Message & " fila :" & CStr(nFila))
 
         Catch ex As Exception
             ' The row number shows where writing stopped.
@@ -225,7 +226,7 @@ Partial Module Mod_Excel
             ' Excel is closed and quit on every path, including after a successful save. Only the
             ' saved file remains.
             If x_Libro IsNot Nothing Then
-                x_Libro.Close()
+                x_Libro.Close(False)
             End If
             If x_Excel IsNot Nothing Then
                 x_Excel.Quit()
