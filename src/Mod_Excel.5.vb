@@ -73,12 +73,13 @@ Module Mod_Excel
             x_Libro.SaveAs(Archivo)
             MessageBox.Show("Creación de hoja excel concluida. Guardado en Documentos/EvvoLin", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
             ' Cerrar el libro, salir de Excel, y liberar los objetos COM que hemos usado.
-            x_Libro.Close()
-            x_Excel.Quit()
+            If x_Libro IsNot Nothing Then x_Libro.Close(False)
+            If x_Excel IsNot Nothing Then x_Excel.Quit()
             CerrarCOM(x_Excel)
             x_Libro = Nothing
             x_Hoja = Nothing
@@ -140,6 +141,7 @@ Module Mod_Excel
             ' Unlike the cash-movement export, this neither saves nor closes the workbook.
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
@@ -187,6 +189,7 @@ Module Mod_Excel
             Tickets.Cursor = Cursors.Default
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
