@@ -90,6 +90,7 @@ Partial Module Mod_Excel
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
@@ -155,7 +156,7 @@ Partial Module Mod_Excel
                     x_Hoja.Range(nFila.ToString & ":" & nFila.ToString).Interior.Color = Color.LightGray
                     x_Hoja.Cells(nFila, 1) = nombre
                     nFila += 1
-                    nota = DATOS_TABLA("SELECT * FROM tpv_tickets WHERE Tienda= '" & Replace(Replace(TiendaActiva, "\", "\\"), "'", "''") & "' AND Cliente='" & elCliente("Cliente") & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Ticket DESC")
+                    nota = DATOS_TABLA("SELECT * FROM tpv_tickets WHERE Tienda= '" & Replace(Replace(TiendaActiva, "\", "\\"), "'", "''") & "' AND Cliente='" & Replace(Replace(elCliente("Cliente").ToString, "\", "\\"), "'", "''") & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Ticket DESC")
                     If nota.Tables(0).Rows.Count > 0 Then
                         For Each fila In nota.Tables(0).Rows
                             ' The ticket total is Tarjeta plus Paypal, plus Efectivo minus
@@ -188,6 +189,7 @@ Partial Module Mod_Excel
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
