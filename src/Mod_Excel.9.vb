@@ -106,6 +106,7 @@ Partial Module Mod_Excel
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch oex As OutOfMemoryException
+            MessageBox.Show(oex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
@@ -171,9 +172,9 @@ Partial Module Mod_Excel
                     nFila += 1
 
                 Case 2 ' Añadir Línea
-                    ' Both quote kinds are doubled so a description containing them still matches
+                    ' Single quotes are doubled so a description containing them still matches
                     ' in the Access query.
-                    STR_SQL = Replace(Replace(Descrip, """", """"""), "'", "''")
+                    STR_SQL = Replace(Descrip, "'", "''")
                     oDataSet = ImportarDatos.DATOS_TABLA_mdb("SELECT * FROM ARTICULOS WHERE DESCRIPCION= '" & STR_SQL & "'")
 
                     If oDataSet.Tables(0).Rows.Count > 0 Then
@@ -225,6 +226,7 @@ Partial Module Mod_Excel
             End Select
 
         Catch oex As OutOfMemoryException
+            MessageBox.Show(oex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
