@@ -146,9 +146,9 @@ Partial Module Mod_Funciones
 
         mPuntos = PUNTOS_CLIENTE(IdCli, mEurosPuntos)
 
-        ' The new balance is computed here from the value just read. For example, 120 points held
-        ' and 30 redeemed stores Puntos=90.
-        sqlCadena = "UPDATE tpv_clientes FIELDS SET Puntos=" & mPuntos - nPuntos & " WHERE Codigo=" & IdCli
+        ' The new balance is computed by the database from the stored value. For example, 120 points
+        ' held and 30 redeemed stores Puntos=90.
+        sqlCadena = "UPDATE tpv_clientes FIELDS SET Puntos=Puntos-" & nPuntos & " WHERE Codigo=" & IdCli
         dbCommand.CommandText = sqlCadena
 
         dbCommand.ExecuteNonQuery()
