@@ -135,10 +135,10 @@ Partial Module Mod_Funciones
 
         Dim elDialogo As PrintDialog
         elDialogo = New PrintDialog
-        ' The port is only checked for presence. The bytes go to the printer named in a new
-        ' PrintDialog's settings. ESC p with pin 0 and pulse times 40, 40 is the ESC/POS
+        ' The port is only checked for presence. The bytes go to the active printer whose port
+        ' was checked. ESC p with pin 0 and pulse times 40, 40 is the ESC/POS
         ' drawer-kick command.
-        RawPrinterHelper.SendStringToPrinter(elDialogo.PrinterSettings.PrinterName, Chr(27) & "p" & Chr(0) & Chr(40) & Chr(40))
+        RawPrinterHelper.SendStringToPrinter(ImpresoraActiva, Chr(27) & "p" & Chr(0) & Chr(40) & Chr(40))
 
     End Sub
 
@@ -151,6 +151,7 @@ Partial Module Mod_Funciones
             Reg = Reg.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Print\Printers", False)
             Dim Instala() As String
             Instala = Reg.GetSubKeyNames
+            Reg.Close()
             Dim I As Long
             For I = 0 To UBound(Instala)
                 If UCase(Instala(I).ToString) = UCase(NombreImpresora) Then
@@ -159,6 +160,7 @@ Partial Module Mod_Funciones
                     Reg2 = Reg2.OpenSubKey("SOFTWARE\Microsoft\Windows NT\CurrentVersion\Print\Printers\" & Instala(I).ToString, False)
                     Dim AA As String
                     AA = Reg2.GetValue("port", "")
+                    Reg2.Close()
                     If AA = "" Then
                         MsgBox("No se ha encontrado la clave PORT de la impresora seleccionada", MsgBoxStyle.Critical)
                         Obtener_Puerto_Impresora = ""
