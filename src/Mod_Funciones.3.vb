@@ -86,6 +86,11 @@ Partial Module Mod_Funciones
                     vCatTicket(nLinea, 2) = "0"
                     nLinea = nLinea + 1
                 Next
+            Else
+                ReDim vCatTicket(0, 2)
+                vCatTicket(0, 0) = ""
+                vCatTicket(0, 1) = "0"
+                vCatTicket(0, 2) = "0"
             End If
 
             RsTemp = Nothing
@@ -273,9 +278,9 @@ Partial Module Mod_Funciones
             Ticket.AnadirTotal("", "")
 
             Ticket.AnadirTotal("EFECTIVO", Format(vSumaEfectivo, Formato2mil))
-            ' vEfectivo is the amount recorded in the cash movement. Cash returned is only taken
-            ' off when returns are shown and vTotalTef is above zero.
-            vEfectivo = vSumaEfectivo
+            ' vEfectivo is the amount recorded in the cash movement. Cash returned is taken off
+            ' whether or not the returns are shown.
+            vEfectivo = vSumaEfectivo - vTotalTef
 
             Ticket.AnadirTotal("TARJETA", Format(vSumaTarjeta, Formato2mil))
             If vSumaPaypal <> 0 Then Ticket.AnadirTotal("PAYPAL", Format(vSumaPaypal, Formato2mil))
