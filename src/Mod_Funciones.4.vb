@@ -186,7 +186,7 @@ Partial Module Mod_Funciones
 
 
             MiTicket.AnadirTotal("EFECTIVO", Format(TotalEfectivo, Formato2mil))
-            Dim ElEfectivo As Double = TotalEfectivo
+            Dim ElEfectivo As Double = TotalEfectivo - TotalDevEfectivo
             MiTicket.AnadirTotal("TARJETA", Format(TotalTarjeta, Formato2mil))
             If TotalPayPal <> 0 Then
                 MiTicket.AnadirTotal("PAYPAL", Format(TotalPayPal, Formato2mil))
@@ -202,7 +202,7 @@ Partial Module Mod_Funciones
                     MiTicket.AnadirTotal("EFECTIVO", Format(TotalDevEfectivo, Formato2mil))
                     MiTicket.AnadirTotal("DIF.EFE.", Format(TotalEfectivo - TotalDevEfectivo, Formato2mil))
                     ' ElEfectivo is the amount later recorded as the cash movement. Cash refunds
-                    ' are deducted only inside this block.
+                    ' are deducted from it whether or not this block runs.
                     ElEfectivo = TotalEfectivo - TotalDevEfectivo
                 End If
                 If TotalDevTarjeta > 0 Then
