@@ -235,9 +235,9 @@ Partial Module Mod_Funciones
             fich.writeline(" ")
 
             fich.writeline("EFECTIVO       " & Format(TotalEfectivo, Formato2mil))
-            ' The cash difference starts as the cash taken. It is reduced only when cash refunds
-            ' exist and is the amount stored in the cash movement.
-            DifEfectivo = TotalEfectivo
+            ' The cash difference is the cash taken minus cash refunds, whether or not the refund
+            ' block is printed. It is the amount stored in the cash movement.
+            DifEfectivo = TotalEfectivo - SumEf
 
             fich.writeline("TARJETA        " & Format(TotalTarjeta, Formato2mil))
             If TotalPayPal <> 0 Then
@@ -318,6 +318,8 @@ Partial Module Mod_Funciones
             End If
 
 
+            fich.Close()
+            fich = Nothing
             Process.Start(mififo)
 
         Catch ex As Exception
@@ -325,8 +327,8 @@ Partial Module Mod_Funciones
         Finally
             CDatos = Nothing
             Rs = Nothing
-            ' The file is created before the Try, so fich is always set when Finally runs.
-            fich.Close()
+            ' The file is created before the Try, so fich is set when Finally runs unless it was already closed.
+            If fich IsNot Nothing Then fich.Close()
         End Try
 
     End Sub
