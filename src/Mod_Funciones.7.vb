@@ -165,9 +165,9 @@ Partial Module Mod_Funciones
 
             ' A summary row is written only when the day has at least one ticket.
             If nTickets > 0 Then
-                ' Voucher payments are not part of TotalVentas. The net figure divides by 1.21,
-                ' e.g. 121 becomes 100.
-                dbCommand.CommandText = "INSERT INTO tpv_diarios SET Fecha= '" & Mod_Inicial.FechaMySQL(vFecha) & "',Tienda= '" & EscaparValorSQL(LaTienda) & "',VentasEfectivo= " & MySqlNumero(VentasEfectivoReales) & ",VentasTarjetas= " & MySqlNumero(VentasTarjetas) & ",TotalVentas= " & MySqlNumero(VentasEfectivoReales + VentasTarjetas + VentasPaypal) & ",NTicketInicial= " & MinTicket & ",NTicketFinal= " & MaxTicket & ",NTickets= " & nTickets & ",TotalVentasNetas= " & MySqlNumero((VentasEfectivoReales + VentasTarjetas + VentasPaypal) / 1.21)
+                ' Voucher payments are not part of TotalVentas. The net figure is the sum of the
+                ' per-rate bases of the sale lines.
+                dbCommand.CommandText = "INSERT INTO tpv_diarios SET Fecha= '" & Mod_Inicial.FechaMySQL(vFecha) & "',Tienda= '" & EscaparValorSQL(LaTienda) & "',VentasEfectivo= " & MySqlNumero(VentasEfectivoReales) & ",VentasTarjetas= " & MySqlNumero(VentasTarjetas) & ",TotalVentas= " & MySqlNumero(VentasEfectivoReales + VentasTarjetas + VentasPaypal) & ",NTicketInicial= " & MinTicket & ",NTicketFinal= " & MaxTicket & ",NTickets= " & nTickets & ",TotalVentasNetas= " & MySqlNumero(totalBaseGeneral.Sum())
                 dbCommand.ExecuteNonQuery()
             End If
         Catch ex As Exception
