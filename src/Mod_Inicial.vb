@@ -103,11 +103,11 @@ ControlError:
         ' forces the local fallback off, and resumes at ESTABLECER.
         If Err.Number = 62 Then
             ConexionLocalActiva = False
-            GoTo ESTABLECER
+            Resume ESTABLECER
         ElseIf Err.Number = 91 Then
             MessageBox.Show("Conexión remota NO establecida. Acceda al menú Ficheros - Parámetros y configúrela", "Error de conexión", MessageBoxButtons.OK, MessageBoxIcon.Error)
             FlagErrorConexion = True
-            GoTo OBTENER_DATOSBDA
+            Resume OBTENER_DATOSBDA
         End If
 
         Dim Descripcion As String
