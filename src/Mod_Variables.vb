@@ -55,7 +55,7 @@ Module Mod_Variables
     Friend IdiomaTicket As String
     Friend Formato2 As String = "#0.#0"
     Friend Formato2mil As String = "#,0.#0"
-    Friend Formato3 As String = "#0.#0"
+    Friend Formato3 As String = "#0.##0"
     Friend PrefijoBDAPS As String
     Friend NumLicencia As String
     Friend MarcaTienda As String
