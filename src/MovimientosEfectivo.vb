@@ -1,5 +1,6 @@
 Public Class MovimientosEfectivo
     Dim FlagDetenerCarga As Boolean
+    Dim TiendaCargada As String
 
     Private Sub MovimientosEfectivo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Users of type 4 cannot delete movements.
@@ -37,6 +38,7 @@ Public Class MovimientosEfectivo
         btnVerTienda.Enabled = False
 
         lvMovimientos.Items.Clear()
+        TiendaCargada = cbTiendas.Text
         Dim Datos As DataSet
         Dim dts As DataTable
         Dim dtw As DataRow
@@ -185,9 +187,10 @@ errores:
         dbCommand.Parameters.Clear()
         dbCommand.Parameters.AddWithValue("Hora", lvMovimientos.SelectedItems.Item(0).SubItems.Item(1).Text)
         dbCommand.Parameters.AddWithValue("Motivo", lvMovimientos.SelectedItems.Item(0).SubItems.Item(2).Text)
-        dbCommand.Parameters.AddWithValue("Tienda", cbTiendas.Text)
+        dbCommand.Parameters.AddWithValue("Tienda", TiendaCargada)
         dbCommand.ExecuteNonQuery()
         dbCommand.Parameters.Clear()
+        lblTotal.Text = Format(CDbl(lblTotal.Text) - CDbl(lvMovimientos.SelectedItems.Item(0).SubItems.Item(3).Text), Formato2mil)
         lvMovimientos.SelectedItems.Item(0).Remove()
         colorearListView(lvMovimientos)
         Exit Sub
