@@ -51,6 +51,7 @@ Partial Public Class Parametros
 
 
         IntegerTextBox_00.IntegerValue = P.NumeroTicket
+        IntegerTextBox_03.IntegerValue = P.NumeroCaja
         IntegerTextBox_01.IntegerValue = P.NumeroCliente
         IntegerTextBox_02.IntegerValue = P.NumeroProveedor
 
