@@ -60,6 +60,7 @@ Public Class PendientesPago
             ElseIf miSelector = "Empiece" Then
                 Dim miCampo As String = cbCampo.Text
                 Dim miValorABuscar As String = TextBoxExt_00.Text
+                If miCampo = "fecha" AndAlso IsDate(miValorABuscar) Then miValorABuscar = FechaMySQL(CDate(miValorABuscar))
 
                 sqlCadena = "SELECT * FROM tpv_pendientes " & _
                                 "WHERE tienda= '" & nTienda & "' " & _
@@ -219,17 +220,17 @@ Public Class PendientesPago
         COMPROBAR_CONEXION()
 
         Dim Resta As Double
-        Resta = Double.Parse(Replace(ListView1.SelectedItems(0).SubItems(6).Text, ".", ","))
+        Resta = Double.Parse(ListView1.SelectedItems(0).SubItems(6).Text)
         ' Rounding to two decimals lets a full payment reach exactly 0. For example, 50,00 pending
         ' minus 20,00 paid updates pendiente to 30. Paying 50,00 or more deletes the ticket.
         Resta = CDbl(Format(Resta - Double.Parse(cifra), Formato2))
         'Añadimos pago
 
         If Resta <= 0.0! Then
-            dbCommand.CommandText = "DELETE FROM tpv_pendientes WHERE cod_barras='" & EscaparSql(lblnBarras.Text) & "'"
+            dbCommand.CommandText = "DELETE FROM tpv_pendientes WHERE cod_barras='" & EscaparSql(ListView1.SelectedItems(0).Text) & "'"
             dbCommand.ExecuteNonQuery()
         Else
-            dbCommand.CommandText = "UPDATE tpv_pendientes FIELDS SET pendiente= " & MySqlNumero(CStr(Resta)) & " WHERE cod_barras='" & EscaparSql(lblnBarras.Text) & "'"
+            dbCommand.CommandText = "UPDATE tpv_pendientes FIELDS SET pendiente= " & MySqlNumero(CStr(Resta)) & " WHERE cod_barras='" & EscaparSql(ListView1.SelectedItems(0).Text) & "'"
             dbCommand.ExecuteNonQuery()
         End If
         ' The form closes after a payment, so the list never shows the old pending amount.
@@ -241,7 +242,7 @@ Salir:
     End Sub
 
     Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminar.Click
-        If lblnBarras.Text = "." Then
+        If lblnBarras.Text = "." OrElse ListView1.SelectedItems.Count = 0 Then
             MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
@@ -260,7 +261,7 @@ Salir:
     End Sub
 
     Private Sub btnAnyadirCliente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCliente.Click
-        If lblnBarras.Text = "." Then
+        If lblnBarras.Text = "." OrElse ListView1.SelectedItems.Count = 0 Then
             MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
