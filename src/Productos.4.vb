@@ -4,6 +4,8 @@ Imports System.Data.Odbc
 Partial Public Class Productos
     Inherits System.Windows.Forms.Form
 
+    Private Shared UltimoEan13 As String = ""
+
     Private Sub Cargar_Articulos()
         Try
             Dim Campo, Selector As String
@@ -241,7 +243,7 @@ Partial Public Class Productos
         ' dbCommand is used directly, so the connection is checked first.
         COMPROBAR_CONEXION()
         Try
-            dbCommand.CommandText = ("DELETE FROM tpv_productos_atributos WHERE id_combinacion=" & lblnCombi.Text)
+            dbCommand.CommandText = ("DELETE FROM tpv_productos_atributos WHERE id_combinacion=" & lblnCombi.Text & " AND id_producto=" & cProducto.Id)
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(Err.Description)
@@ -332,8 +334,12 @@ Partial Public Class Productos
                         sFila = New ListViewItem(nDato)
                         sFila.SubItems.Add(Combinacion)
                         ' yyMMdd plus seven fraction-of-second digits gives 13 characters, the
-                        ' length of an EAN-13 code.
-                        sFila.SubItems.Add(Format(Now, "yyMMddfffffff"))
+                        ' length of an EAN-13 code. A code not above the last one made is raised
+                        ' past it, so combinations made within one clock tick get different codes.
+                        Dim sEan13 As String = Format(Now, "yyMMddfffffff")
+                        If sEan13 <= UltimoEan13 Then sEan13 = Format(CLng(UltimoEan13) + 1, "0000000000000")
+                        UltimoEan13 = sEan13
+                        sFila.SubItems.Add(sEan13)
                         sFila.SubItems.Add(cProducto.Precio)
                         lvAtributos.Items.Add(sFila)
                         colorearListView(lvAtributos)
@@ -352,7 +358,7 @@ Partial Public Class Productos
                         Next
                         ' Each new combination starts with quantity 1 and the product's current
                         ' price.
-                        dbCommand.CommandText = ("INSERT INTO tpv_productos_atributos SET id_producto=" & cProducto.Id & "," & "id_combinacion=" & nDato & "," & "descripcion='" & Replace(Replace(Combinacion, "\", "\\"), "'", "''") & "'," & "ean13='xxxx'," & "cantidad=" & 1 & "," & "precio=" & MySqlNumero(cProducto.Precio))
+                        dbCommand.CommandText = ("INSERT INTO tpv_productos_atributos SET id_producto=" & cProducto.Id & "," & "id_combinacion=" & nDato & "," & "descripcion='" & Replace(Replace(Combinacion, "\", "\\"), "'", "''") & "'," & "ean13='" & sEan13 & "'," & "cantidad=" & 1 & "," & "precio=" & MySqlNumero(cProducto.Precio))
                         dbCommand.ExecuteNonQuery()
 
 
