@@ -22,6 +22,7 @@ Partial Public Class Productos
 		Dim vAccionCombi As String
 		Dim hr1 As DataRow
 		Dim sv As Integer
+		Dim nAtr_ant As Integer
 		Dim lvLista As DataSet
 
 		vAccionCombi = ""
@@ -51,6 +52,7 @@ ANTIG:
 
 				' Kept so vCadena can be restored once this value's combinations are done.
 				vCadena_ant = vCadena
+				nAtr_ant = LosAtributos.GetLength(0)
 				vCadena = vCadena & vTexto & ": " & lvGenerador.Items(Pos).SubItems(1).Text & " | "
 
 				'Si ya existe el atributo no lo incluyo
@@ -156,16 +158,18 @@ atras:
 				dbCommand.Parameters.Clear()
 			End If
 
-			' Shrinks both arrays to a single element, dropping the ids collected for the
-			' combination just written.
-			ReDim Preserve LosAtributos(0)
-			ReDim Preserve LosGAtributos(0)
+			' Shrinks both arrays back to their length before this value, keeping the ids of the
+			' outer groups.
+			ReDim Preserve LosAtributos(nAtr_ant - 1)
+			ReDim Preserve LosGAtributos(nAtr_ant - 1)
 
 		End If
 		' Restores the prefix from before this value and sets YaExiste. The jump back then scans
 		' the same group from Pos (already advanced) for the next selected value, which yields the
 		' next combination.
 		vCadena = vCadena_ant
+		ReDim Preserve LosAtributos(nAtr_ant - 1)
+		ReDim Preserve LosGAtributos(nAtr_ant - 1)
 		EsFinal = False
 		YaExiste = True
 		GoTo ANTIG
@@ -227,9 +231,9 @@ LLL:
 		Dim MyResultado As DialogResult
 		MyResultado = MessageBox.Show("¿Desea eliminar este atributo?", "Eliminar", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 		If MyResultado = System.Windows.Forms.DialogResult.No Then Exit Sub
-		' Matches on id_combinacion alone, so rows with that id are removed whatever their
-		' id_producto. Int32.Parse raises if the label is empty or not numeric.
-		dbCommand.CommandText = "DELETE FROM tpv_productos_atributos " & "WHERE id_combinacion= " & Int32.Parse(lblnCombi.Text)
+		' Matches on id_combinacion and on the current product, so other products' rows with that
+		' id stay. Int32.Parse raises if the label is empty or not numeric.
+		dbCommand.CommandText = "DELETE FROM tpv_productos_atributos " & "WHERE id_combinacion= " & Int32.Parse(lblnCombi.Text) & " AND id_producto= " & cProducto.Id
 		dbCommand.ExecuteNonQuery()
 		Application.DoEvents()
 		lblDescripcion.Text = ""
@@ -313,34 +317,42 @@ LLL:
 
 
 		'INSERTAR ATRIBUTOS
-		lvLista = DATOS_TABLA("SELECT PA.id_combinacion AS ID_COMBI, PA.descripcion AS DESCRIP, PA.ean13 AS EAN13, PA.cantidad AS CANTIDAD, PA.precio AS PRECIO, PC.id_atributo AS ID_ATR, PC.id_gatributo AS ID_GATR FROM tpv_productos_atributos PA INNER JOIN tpv_productos_combinacion PC ON PA.id_combinacion = PC.id_combinacion WHERE PA.id_producto= " & cProducto.Id)
+		lvLista = DATOS_TABLA("SELECT PA.id_combinacion AS ID_COMBI, PA.descripcion AS DESCRIP, PA.ean13 AS EAN13, PA.cantidad AS CANTIDAD, PA.precio AS PRECIO, PC.id_atributo AS ID_ATR, PC.id_gatributo AS ID_GATR FROM tpv_productos_atributos PA INNER JOIN tpv_productos_combinacion PC ON PA.id_combinacion = PC.id_combinacion WHERE PA.id_producto= " & cProducto.Id & " ORDER BY PA.id_combinacion, PA.ean13")
 
-		' The join gives one row per attribute of each combination. Each row gets its own new
-		' combination id, one combination row and one product-attribute row carrying the original
-		' barcode.
+		' The join gives one row per attribute of each combination. Each original combination gets
+		' one new combination id, one combination row per attribute and one product-attribute row
+		' carrying the original barcode.
 		If lvLista.Tables(0).Rows.Count > 0 Then
 			Dim hr As DataRow
+			Dim combiAnt As String = ""
+			Dim esNueva As Boolean
 			For Each hr In lvLista.Tables(0).Rows
 
-				' Re-read on every row because the previous insert raised the maximum.
-				lvCombi = DATOS_TABLA("SELECT MAX(id_combinacion) AS MAXIMO FROM tpv_productos_combinacion")
-				If lvCombi.Tables(0).Rows.Count > 0 Then
-					hr1 = lvCombi.Tables(0).Rows(0)
-					combi = hr1.Item("MAXIMO") + 1
+				esNueva = (Convert.ToString(hr.Item("ID_COMBI")) & "|" & Convert.ToString(hr.Item("EAN13")) <> combiAnt)
+				If esNueva Then
+					combiAnt = Convert.ToString(hr.Item("ID_COMBI")) & "|" & Convert.ToString(hr.Item("EAN13"))
+					' Re-read for each new combination because the previous insert raised the maximum.
+					lvCombi = DATOS_TABLA("SELECT MAX(id_combinacion) AS MAXIMO FROM tpv_productos_combinacion")
+					If lvCombi.Tables(0).Rows.Count > 0 Then
+						hr1 = lvCombi.Tables(0).Rows(0)
+						combi = hr1.Item("MAXIMO") + 1
+					End If
+					lvCombi = Nothing
 				End If
-				lvCombi = Nothing
 
 				dbCommand.CommandText = "INSERT INTO tpv_productos_combinacion SET " & "id_combinacion=" & combi & "," & "id_atributo=" & hr.Item("ID_ATR") & "," & "id_gatributo=" & hr.Item("ID_GATR")
 				dbCommand.ExecuteNonQuery()
 				Application.DoEvents()
 
-				dbCommand.CommandText = "INSERT INTO tpv_productos_atributos SET " & "id_producto=" & Nprod & "," & "id_combinacion=" & combi & "," & "descripcion=?," & "ean13=?," & "cantidad=" & hr.Item("CANTIDAD") & "," & "precio=" & MySqlNumero(hr.Item("PRECIO"))
-				dbCommand.Parameters.Clear()
-				dbCommand.Parameters.AddWithValue("descripcion", hr.Item("DESCRIP"))
-				dbCommand.Parameters.AddWithValue("ean13", hr.Item("EAN13"))
-				dbCommand.ExecuteNonQuery()
-				dbCommand.Parameters.Clear()
-				Application.DoEvents()
+				If esNueva Then
+					dbCommand.CommandText = "INSERT INTO tpv_productos_atributos SET " & "id_producto=" & Nprod & "," & "id_combinacion=" & combi & "," & "descripcion=?," & "ean13=?," & "cantidad=" & hr.Item("CANTIDAD") & "," & "precio=" & MySqlNumero(hr.Item("PRECIO"))
+					dbCommand.Parameters.Clear()
+					dbCommand.Parameters.AddWithValue("descripcion", hr.Item("DESCRIP"))
+					dbCommand.Parameters.AddWithValue("ean13", hr.Item("EAN13"))
+					dbCommand.ExecuteNonQuery()
+					dbCommand.Parameters.Clear()
+					Application.DoEvents()
+				End If
 			Next
 		End If
 		lvLista = Nothing
@@ -364,7 +376,7 @@ LLL:
 		' greater name.
 		lvLista = DATOS_TABLA("SELECT ean13 FROM tpv_productos WHERE nombre>='" & MySqlHelper.EscapeString(Me.TextBoxExt_01.Text) & "' ORDER BY nombre, referencia")
 		Select Case lvLista.Tables(0).Rows.Count
-			Case 0, 1
+			Case 1
 				hr1 = lvLista.Tables(0).Rows(0)
 				Leer_Registro(hr1.Item("ean13"))
 			Case Is > 1
@@ -374,8 +386,10 @@ LLL:
 					Leer_Registro(hr1.Item("ean13"))
 				Else
 					lvLista = DATOS_TABLA("SELECT ean13 FROM tpv_productos WHERE nombre>'" & MySqlHelper.EscapeString(Me.TextBoxExt_01.Text) & "' ORDER BY nombre, referencia")
-					hr1 = lvLista.Tables(0).Rows(0)
-					Leer_Registro(hr1.Item("ean13"))
+					If lvLista.Tables(0).Rows.Count > 0 Then
+						hr1 = lvLista.Tables(0).Rows(0)
+						Leer_Registro(hr1.Item("ean13"))
+					End If
 				End If
 		End Select
 		lvLista = Nothing
@@ -472,13 +486,13 @@ LLL:
 					dbCommand.Parameters.AddWithValue("ean13", txBarras.Item("ean13"))
 					dbCommand.Parameters.AddWithValue("nombre", txBarras.Item("nombre"))
 					dbCommand.Parameters.AddWithValue("tienda", rTiendas.Item("nombre"))
+					dbCommand.ExecuteNonQuery()
 				Else
 					rStock = lstock.Tables(0).Rows(0)
 					StockAntes = rStock.Item("cantidad")
 					ACTUALIZAR_STOCK(txBarras.Item("ean13"), -rStock.Item("cantidad"), False, rTiendas.Item("nombre"))
 				End If
 				lstock = Nothing
-				dbCommand.ExecuteNonQuery()
 				dbCommand.Parameters.Clear()
 			Next
 		Else
@@ -496,13 +510,13 @@ LLL:
 						dbCommand.Parameters.AddWithValue("ean13", txBarras.Item("BARRAS"))
 						dbCommand.Parameters.AddWithValue("nombre", txBarras.Item("NOMBRE_PROD"))
 						dbCommand.Parameters.AddWithValue("tienda", rTiendas.Item("nombre"))
+						dbCommand.ExecuteNonQuery()
 					Else
 						rStock = lstock.Tables(0).Rows(0)
 						StockAntes = rStock.Item("cantidad")
 						ACTUALIZAR_STOCK(txBarras.Item("BARRAS"), -rStock.Item("cantidad"), False, rTiendas.Item("nombre"))
 					End If
 					lstock = Nothing
-					dbCommand.ExecuteNonQuery()
 					dbCommand.Parameters.Clear()
 				Next
 
