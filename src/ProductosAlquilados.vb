@@ -56,6 +56,7 @@ Public Class ProductosAlquilados
                 Case "Empiece"
                     Campo = Me.cbCampo.Text
                     Buscar = Me.TextBoxExt_00.Text
+                    If Campo = "Fecha" AndAlso IsDate(Buscar) Then Buscar = FechaMySQL(CDate(Buscar))
                     sqlCadena = "SELECT * FROM " & _
                                 "tpv_productos_alquilados " & _
                                 "WHERE Tienda= '" & nTienda & "' AND " & _
@@ -159,7 +160,7 @@ Public Class ProductosAlquilados
     End Sub
 
     Private Sub btnVer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVer.Click
-        If lblnBarras.Text = "." Then
+        If lblnBarras.Text = "." OrElse ListView1.SelectedItems.Count = 0 Then
             MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -186,7 +187,7 @@ Public Class ProductosAlquilados
     End Sub
 
     Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDevolver.Click
-        If lblnBarras.Text = "." Then
+        If lblnBarras.Text = "." OrElse ListView1.SelectedItems.Count = 0 Then
             MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -194,7 +195,7 @@ Public Class ProductosAlquilados
             Exit Sub
         End If
         ACTUALIZAR_STOCK(ListView1.SelectedItems(0).SubItems(8).Text, -1, False, nTienda)
-        dbCommand.CommandText = "DELETE FROM tpv_productos_alquilados WHERE BarrasTicket= '" & MySqlHelper.EscapeString(lblnBarras.Text) & "'"
+        dbCommand.CommandText = "DELETE FROM tpv_productos_alquilados WHERE BarrasTicket= '" & MySqlHelper.EscapeString(ListView1.SelectedItems(0).Text) & "'"
         dbCommand.ExecuteNonQuery()
         Call Actualizar()
     End Sub
@@ -215,7 +216,7 @@ Public Class ProductosAlquilados
     End Sub
 
     Private Sub btnAnyadirCliente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnyadirCliente.Click
-        If lblnBarras.Text = "." Then
+        If lblnBarras.Text = "." OrElse ListView1.SelectedItems.Count = 0 Then
             MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
