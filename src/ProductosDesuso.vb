@@ -10,9 +10,9 @@ Imports MySql.Data.MySqlClient
 Public Class ProductosDesuso
 
     ''' <summary>
-    ''' Set by btnDetener and cleared by whichever loop next checks it. If it is set while no loop
-    ''' is running, it stays set and stops the next loop on its first pass. Borrar_Productos never
-    ''' checks it.
+    ''' Set by btnDetener and cleared by whichever loop next checks it. Each loop also clears it
+    ''' when it starts, so a stop pressed while nothing was loading is dropped. Borrar_Productos
+    ''' never checks it.
     ''' </summary>
     Private FlagParar As Boolean 'booleana para parar la carga larga
 
@@ -64,6 +64,7 @@ Public Class ProductosDesuso
         Dim item As ListViewItem
 
         ListView1.Items.Clear()
+        FlagParar = False
         lblAviso.Text = "Espere. Cargando datos ..."
         Application.DoEvents()
 
@@ -126,6 +127,7 @@ Public Class ProductosDesuso
         Dim datos As DataSet
 
         ListView1.Items.Clear()
+        FlagParar = False
         lblAviso.Text = "Espere. Cargando datos ..."
         Application.DoEvents()
 
@@ -189,6 +191,7 @@ Public Class ProductosDesuso
         Dim item As ListViewItem
 
         ListView1.Items.Clear()
+        FlagParar = False
         lblAviso.Text = "Espere. Cargando datos ..."
         Application.DoEvents()
 
@@ -242,7 +245,7 @@ Public Class ProductosDesuso
         If datos.Tables(0).Rows.Count > 0 Then
             For Each registro In datos.Tables(0).Rows
 
-                datos_e = DATOS_TABLA("SELECT PA.descripcion AS DESCRIP_ATR, P.nombre AS NOMBRE, P.referencia AS REF, CAT.nombre" & _
+                datos_e = DATOS_TABLA("SELECT PA.id_producto AS ID_PROD, PA.descripcion AS DESCRIP_ATR, P.nombre AS NOMBRE, P.referencia AS REF, CAT.nombre" & _
                                       " AS NOMBRE_CAT" & _
                                       " FROM tpv_productos_atributos PA" & _
                                       " LEFT JOIN tpv_productos P ON PA.id_producto = P.id" & _
@@ -255,7 +258,7 @@ Public Class ProductosDesuso
                     Else
                         item = New ListViewItem
                         item = New ListViewItem("")
-                        item.SubItems.Add(registro("id_producto"))
+                        item.SubItems.Add(registro_e("ID_PROD"))
                         item.SubItems.Add(registro_e("REF") & " (" & registro("ean13") & ")")
                         ' The attribute description is appended to the name to tell variants of
                         ' one product apart.
@@ -278,7 +281,7 @@ Public Class ProductosDesuso
             Next
         End If
         'lista de tienda
-        datos = DATOS_TABLA("SELECT ean13 FROM tpv_productos_tienda" & _
+        datos = DATOS_TABLA("SELECT ean13, tienda FROM tpv_productos_tienda" & _
                                            " GROUP BY ean13, tienda " & _
                                            " HAVING COUNT(ean13) > 1 AND COUNT(tienda) > 1" & _
                                            " ORDER BY nombre")
@@ -290,7 +293,7 @@ Public Class ProductosDesuso
                                       " FROM tpv_productos_tienda PT" & _
                                       " LEFT JOIN tpv_productos P ON PT.id = P.id" & _
                                       " LEFT JOIN tpv_categorias CAT ON PT.categoria = CAT.id" & _
-                                      " WHERE PT.ean13 = '" & TextoSql(registro("ean13")) & "' " & _
+                                      " WHERE PT.ean13 = '" & TextoSql(registro("ean13")) & "' AND PT.tienda = '" & TextoSql(registro("tienda")) & "' " & _
                                       "ORDER BY P.nombre")
                 For Each registro_p In datos_e.Tables(0).Rows
                     If IsDBNull("NOMBRE_CAT") Then
@@ -334,8 +337,11 @@ Public Class ProductosDesuso
         End If
 
         ' The stop button is disabled for the whole run, so a deletion cannot be interrupted
-        ' partway.
+        ' partway; the delete button and ckTodos too, so DoEvents cannot start a second deletion
+        ' or change the selection.
         btnDetener.Enabled = False
+        btnBorrar.Enabled = False
+        ckTodos.Enabled = False
 
         ' Walks backwards because Remove shifts the indexes of the following items.
         For i = ListView1.Items.Count - 1 To 0 Step -1
@@ -356,6 +362,8 @@ Public Class ProductosDesuso
 
         colorearListView(ListView1)
         btnDetener.Enabled = True
+        btnBorrar.Enabled = True
+        ckTodos.Enabled = True
     End Sub
     ''' <summary>
     ''' Filters the current list down to items that exist in some store with the same name and
@@ -370,6 +378,7 @@ Public Class ProductosDesuso
             MessageBox.Show("Cargue primero productos en desuso", "ATENCIÓN", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
+        FlagParar = False
 
         ' Backwards for the same reason as in Borrar_Productos: removals must not shift items
         ' still to visit.
@@ -426,6 +435,7 @@ Public Class ProductosDesuso
 
     Private Sub btnMarcar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMarcar.Click
         Dim i As Integer
+        FlagParar = False
 
         For i = 0 To ListView1.Items.Count - 1
             ' Exact text match against the combo text. Rows whose category was missing hold "" in
@@ -450,6 +460,7 @@ Public Class ProductosDesuso
 
     Private Sub btnDesmarcar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDesmarcar.Click
         Dim i As Integer
+        FlagParar = False
 
         For i = 0 To ListView1.Items.Count - 1
             If ListView1.Items(i).SubItems(4).Text = cbCategoria.Text Then
@@ -584,6 +595,7 @@ Public Class ProductosDesuso
 
         Dim datos As DataSet
         Dim fecha_sal As String
+        Dim textoExcel As String = btnExcel.Text
 
 
         If System.Windows.Forms.MessageBox.Show("¿Desea generar un excel listo para importar desde entrada de albaranes con los productos que tienen el ean13 duplicado en alguna tienda?", "Crear Excel", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
@@ -732,11 +744,22 @@ Public Class ProductosDesuso
             Process.Start("C:\EvvoLin\LorroRex\ErroresImportacion" & fecha_sal & ".xlsx")
         End If
 
+        btnExcel.Text = textoExcel
         btnExcel.Visible = False
         ' Keeps the normal path from falling into the error handler.
         Exit Sub
 Err_Excel:
         MsgBox(Err.Description & " " & Err.Number)
+        If objetoExcel IsNot Nothing Then
+            objetoExcel.DisplayAlerts = False
+            objetoExcel.Quit()
+            CerrarCOM(objetoExcel)
+            oWb = Nothing
+            oHoja = Nothing
+            objetoExcel = Nothing
+            GC.Collect()
+        End If
+        btnExcel.Text = textoExcel
         btnExcel.Visible = False
     End Sub
 End Class
