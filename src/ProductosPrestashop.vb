@@ -1,6 +1,7 @@
 Public Class ProductosPrestashop
     Dim FlagUnidades As String
     Dim FlagParar As Boolean
+    Dim CargaActual As Integer
 
     Private Sub ProductosPrestashop_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
@@ -12,6 +13,10 @@ Public Class ProductosPrestashop
     Private Sub Cargar_Productos()
 
         Dim numero As Integer
+
+        FlagParar = False
+        CargaActual = CargaActual + 1
+        Dim miCarga As Integer = CargaActual
 
         ' Clearing first keeps a reload from adding every product a second time.
         ListView1.Items.Clear()
@@ -42,6 +47,11 @@ Public Class ProductosPrestashop
                 ' DoEvents lets a click on btnDetener run mid-load; without it FlagParar could
                 ' never be set before the loop ends.
                 Application.DoEvents()
+
+                ' A newer load started during DoEvents owns the list now.
+                If miCarga <> CargaActual Then
+                    Exit Sub
+                End If
 
                 ' Stopping resets the flag so the next load is not cut short, and returns before
                 ' colorearListView, leaving the partial list uncoloured.
