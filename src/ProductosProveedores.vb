@@ -108,6 +108,8 @@ Public Class ProductosProveedores
         End If
         Dim i As Integer
 
+        btnBorrar.Enabled = False
+        ckTodos.Enabled = False
         ' Walk backwards because checked rows are removed inside the loop; going forward would
         ' shift the indexes and skip the row after each removed one.
         For i = ListView1.Items.Count - 1 To 0 Step -1
@@ -123,6 +125,8 @@ Public Class ProductosProveedores
             lblAviso.Text = i
             Application.DoEvents()
         Next
+        btnBorrar.Enabled = True
+        ckTodos.Enabled = True
         colorearListView(ListView1)
     End Sub
 
