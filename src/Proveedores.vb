@@ -127,7 +127,7 @@ Public Class Proveedores
     End Sub
 
     Private Sub cbFormasPago_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbFormasPago.SelectedIndexChanged
-        If Not blnIgnora Then
+        If Not blnIgnora AndAlso cbFormasPago.SelectedItem IsNot Nothing Then
             cbTiposIva.Focus()
             ClaveFormaPago = CLAVE_FORMAPAGO(cbFormasPago.SelectedItem.ToString)
         End If
@@ -316,6 +316,8 @@ Public Class Proveedores
                 'Forma de pago
                 If IsNothing(cProveedor.NombreFormaPago) Then
                     MessageBox.Show("Forma de pago NO definida", "Error", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    ClaveFormaPago = ""
+                    cbFormasPago.SelectedIndex = 0
                 Else
                     ClaveFormaPago = cProveedor.FormaPago
                     cbFormasPago.SelectedIndex = cbFormasPago.Items.IndexOf(cProveedor.NombreFormaPago)
