@@ -127,11 +127,13 @@ siguiente:
             End If
             .Dispose()
         End With
-' Reached both after the last file and after a stop, so the same message appears either way. A
-' cancelled dialog also lands here.
+' Reached after the last file, after a stop and after a cancelled dialog; the message appears only
+' after the last file.
 Detener:
 
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        If resul = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        End If
 
         lblSync.Text = "Operación concluida"
         System.Windows.Forms.Application.DoEvents()
@@ -234,7 +236,9 @@ err_:
         End With
 Detener:
 
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        If resul = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        End If
 
         lblSync.Text = "Operación concluida"
         System.Windows.Forms.Application.DoEvents()
@@ -349,7 +353,9 @@ err_:
         End With
 Detener:
 
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        If resul = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        End If
 
         lblSync.Text = "Operación concluida"
         System.Windows.Forms.Application.DoEvents()
@@ -421,7 +427,7 @@ err_:
                 precioss = Format(row!precio, Formato2).ToString
                 ' Prices whose formatted text already ends in "99" are left alone, so running this
                 ' again changes nothing for them.
-                If Microsoft.VisualBasic.Right(precioss, 2) <> "99" Then
+                If Microsoft.VisualBasic.Right(precioss, 2) <> "99" AndAlso row!precio >= 1 Then
                     preciototal = Math.Truncate(row!precio)
                     ' Builds the text "<whole-1>,99" and converts it to Double. The conversion
                     ' needs a culture that uses a comma as the decimal separator. Example: 10.50
@@ -443,7 +449,7 @@ err_:
                 System.Windows.Forms.Application.DoEvents()
 
                 precioss = Format(row!precio, Formato2).ToString
-                If Microsoft.VisualBasic.Right(precioss, 2) <> "99" Then
+                If Microsoft.VisualBasic.Right(precioss, 2) <> "99" AndAlso row!precio >= 1 Then
                     preciototal = Math.Truncate(row!precio)
                     precio = ((preciototal - 1) & ",99")
 
