@@ -426,7 +426,7 @@ Partial Public Class Sincronizar
             oCmd1.Parameters.AddWithValue("Hora", Fila("Hora"))
             oCmd1.Parameters.AddWithValue("Tienda", Fila("Tienda"))
             oCmd1.ExecuteNonQuery()
-            lblDetalle.Text = "Copiando contador aperturas cajón " & Fila("nombre")
+            lblDetalle.Text = "Copiando contador aperturas cajón " & Fila("Fecha")
             Application.DoEvents()
         Next Fila
         ds = Nothing
@@ -660,7 +660,7 @@ Partial Public Class Sincronizar
             oCmd1.Parameters.AddWithValue("color", Fila("color"))
             oCmd1.Parameters.AddWithValue("talla", Fila("talla"))
             oCmd1.ExecuteNonQuery()
-            lblDetalle.Text = "Copiando productos de mayoral " & Fila("nombre")
+            lblDetalle.Text = "Copiando productos de mayoral " & Fila("descripcion")
             Application.DoEvents()
         Next Fila
         ds = Nothing
@@ -1355,6 +1355,8 @@ Partial Public Class Sincronizar
         Timer1.Interval = 2000
         Timer1.Enabled = True
 
+        oConn.Close()
+
         ' Without this exit, the success path would fall through into Error1 and show a message
         ' box with an empty description and number 0.
         Exit Sub
@@ -1365,6 +1367,7 @@ Error1:
         ' Shows the error description followed by its number. Processing does not resume
         ' afterwards, so the remaining tables are not copied.
         MsgBox(Err.Description & " " & Err.Number, MsgBoxStyle.Critical)
+        If oConn IsNot Nothing Then oConn.Close()
         ' Matches the three lines at the end of the success path. Keep both sets in step if either
         ' one changes.
         FlagReloj = 2
