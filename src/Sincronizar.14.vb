@@ -41,15 +41,14 @@ SigProducto:
         ' id_category_default values.
         DS = DATOS_TABLA("SELECT id_product, id_category_default FROM " & PrefijoBDAPS & "_product ORDER BY id_product DESC")
         If DS.Tables(0).Rows.Count > 0 Then
-            ' Every link in _category_product is deleted before it is rebuilt. If the user stops
-            ' during this phase, products not yet reached are left with no category rows.
-            dbCommand.CommandText = "DELETE FROM " & PrefijoBDAPS & "_category_product"
-            dbCommand.ExecuteNonQuery()
+            ' Each product's links in _category_product are deleted just before they are rebuilt.
+            ' If the user stops during this phase, products not yet reached keep their category rows.
             Dim Producto As DataRow
             For Each Producto In DS.Tables(0).Rows
 
                 lblSync.Text = "Fase 2 de 3. Comprobando " & Producto.Item("id_product")
                 Application.DoEvents()
+                EjecutarConParametros("DELETE FROM " & PrefijoBDAPS & "_category_product WHERE id_product=?", Producto.Item("id_product"))
                 dbCommand.CommandText = "INSERT INTO " & PrefijoBDAPS & "_category_product SET id_category=" & Producto.Item("id_category_default") & ",id_product=" & Producto.Item("id_product")
                 dbCommand.ExecuteNonQuery()
 
@@ -57,11 +56,11 @@ SigProducto:
                 Dim Padre As DataRow
 
                 Dim Ultima_Categoria As Integer = Producto.Item("id_category_default")
-' This adds every ancestor of the default category. The walk ends only when the looked-up id has
-' no row in _category.
+' This adds every ancestor of the default category. The walk ends when the looked-up id has
+' no row in _category or its parent id is zero.
 Repetir:
                 DSAUX = DATOS_TABLA("SELECT id_parent FROM " & PrefijoBDAPS & "_category WHERE id_category=" & Ultima_Categoria)
-                If DSAUX.Tables(0).Rows.Count > 0 Then
+                If DSAUX.Tables(0).Rows.Count > 0 AndAlso CInt(DSAUX.Tables(0).Rows(0).Item("id_parent")) <> 0 Then
                     Padre = DSAUX.Tables(0).Rows(0)
                     dbCommand.CommandText = "INSERT INTO " & PrefijoBDAPS & "_category_product SET id_category=" & Padre.Item("id_parent") & ",id_product=" & Producto.Item("id_product")
                     dbCommand.ExecuteNonQuery()
@@ -186,7 +185,7 @@ Err_:
 
         ' There is no id_lang filter, so each UPDATE below overwrites every language row of the
         ' product. Products with an empty title are not selected.
-        Dim DSProductos As DataSet = DATOS_TABLA("SELECT DISTINCT(P.id) AS ID_PROD, P.descripcion AS DESCRIP, P.descripcion_corta AS DESCRIP_CORTA, P.meta_descripcion AS META_DESCRIP, P.etiquetas AS ETIQ, P.meta_titulo AS META_TIT, P.titulo AS TIT FROM tpv_productos P INNER JOIN " & PrefijoBDAPS & "_product_lang PS_L ON P.id = PS_L.id_product WHERE P.titulo<>''" & "ORDER BY P.nombre")
+        Dim DSProductos As DataSet = DATOS_TABLA("SELECT DISTINCT(P.id) AS ID_PROD, COALESCE(P.descripcion,'') AS DESCRIP, COALESCE(P.descripcion_corta,'') AS DESCRIP_CORTA, COALESCE(P.meta_descripcion,'') AS META_DESCRIP, COALESCE(P.etiquetas,'') AS ETIQ, COALESCE(P.meta_titulo,'') AS META_TIT, P.titulo AS TIT FROM tpv_productos P INNER JOIN " & PrefijoBDAPS & "_product_lang PS_L ON P.id = PS_L.id_product WHERE P.titulo<>''" & "ORDER BY P.nombre")
         If DSProductos.Tables(0).Rows.Count > 0 Then
             Dim Producto As Object
             Dim MetaDescripcion As String
