@@ -139,13 +139,17 @@ Malgl:
         Select Case Err.Number
             Case 57
                 fErrores.WriteLine("ERROR FATAL: Error al intentar copiar la siguiente ruta: " & rFinal & vbCrLf)
+                fErrores.Close()
                 System.Diagnostics.Process.Start(Application.StartupPath & "\errores.txt")
             Case 5
                 fErrores.WriteLine("ERROR FATAL: Ruta demasiado larga para copiarla: " & rFinal & vbCrLf)
+                fErrores.Close()
                 System.Diagnostics.Process.Start(Application.StartupPath & "\errores.txt")
             Case Else
                 MsgBox(Err.Description & " " & Err.Number & vbCrLf & vbCrLf & "Ruta grabada: " & rFinal, MsgBoxStyle.OkOnly)
         End Select
+        If fErrores IsNot Nothing Then fErrores.Close()
+        fErrores = Nothing
         FlagReloj = 2
         Timer1.Interval = 2000
         Timer1.Enabled = True
@@ -182,6 +186,7 @@ Malgl:
         Dim j As String
         Dim Directorio As DirectoryInfo
         Dim DirectorioInterno As DirectoryInfo
+        Dim Copiado, SinCopia As Boolean
         RutaBase = Directori.Parent.FullName.ToString
         NombreCarpetaPró = Directori.Parent.Name
         Directorio = New DirectoryInfo(Directori.FullName.ToString & "\Device")
@@ -189,6 +194,7 @@ Malgl:
         For Each j In My.Computer.FileSystem.GetDirectories(Directorio.ToString, FileIO.SearchOption.SearchAllSubDirectories, "Harddisk*")
             Directorio = New DirectoryInfo(j)
             RutaInterna = Directorio.FullName
+            Copiado = False
 Rei:
             Do While True
                 ' Only the first subfolder whose name differs from the parent folder's name is
@@ -209,6 +215,8 @@ Rei:
                         lblSync.Text = "Borrando " & RutaInterna
                         Application.DoEvents()
                         My.Computer.FileSystem.DeleteDirectory(RutaInterna, FileIO.DeleteDirectoryOption.DeleteAllContents)
+                        Copiado = True
+                        Exit For
                     Else
                         Directorio = DirectorioInterno
                         GoTo Rei
@@ -216,10 +224,15 @@ Rei:
                 Next
                 Exit Do
             Loop
+            If Not Copiado Then
+                SinCopia = True
+            End If
         Next
+        ' GLOBALROOT stays on disk when some Harddisk folder gave no copy.
+        If SinCopia Then Exit Sub
         lblSync.Text = "Borrando " & Directori.FullName.ToString
         Application.DoEvents()
-        ' This is reached only when every copy succeeded. An error jumps to the handler and leaves
+        ' This is reached only when every Harddisk folder gave a copy and every copy succeeded. An error jumps to the handler and leaves
         ' GLOBALROOT on disk.
         My.Computer.FileSystem.DeleteDirectory(Directori.FullName.ToString, FileIO.DeleteDirectoryOption.DeleteAllContents)
         Exit Sub
