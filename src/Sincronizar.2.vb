@@ -6,10 +6,11 @@ Partial Public Class Sincronizar
         Dim i, n1, n2, m, el_i As Integer
         Dim t_IVA1, t_IVA2, t_IVA3 As Double
         Dim i_Tax As Integer
+        Dim bCompleta, bFallo As Boolean
 
 
-        ' With no connection every step is skipped. Exit_All still writes the sync date and starts
-        ' the timer.
+        ' With no connection every step is skipped. Exit_All starts the timer without writing
+        ' the sync date.
         If FlagErrorConexion = True Then GoTo Exit_All
 
         'Array que contiene los IVA's definidos en Prestashop (5 valores)
@@ -94,12 +95,13 @@ Partial Public Class Sincronizar
                     lblDetalle.Text = ft_Producto("name")
                     Application.DoEvents()
                     ' Stopping here leaves this table partly filled and skips every later step,
-                    ' but Exit_All still records the sync date.
+                    ' and Exit_All then does not record the sync date.
                     If flagDETENER = True Then GoTo Exit_All
                 Next ft_Producto
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -133,6 +135,7 @@ Partial Public Class Sincronizar
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -166,6 +169,7 @@ Partial Public Class Sincronizar
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -200,6 +204,7 @@ Partial Public Class Sincronizar
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -310,9 +315,11 @@ Partial Public Class Sincronizar
 
 
                             'Obtine el ID del IVA
+                            i_Tax = 0
+                            t_IVA1 = 0
                             t_Result_paso2 = DATOS_TABLA("SELECT id_tax FROM " & PrefijoBDAPS & "_tax_rule WHERE id_tax_rules_group= " & ds_Producto("id_tax_rules_group"))
                             ' If the group has several rules, the last id_tax wins. If there are
-                            ' none, i_Tax and then t_IVA1 keep the previous product's values.
+                            ' none, i_Tax and then t_IVA1 stay 0.
                             If t_Result_paso2.Tables.Item(0).Rows.Count > 0 Then
                                 For Each ff_Producto In t_Result_paso2.Tables.Item(0).Rows
                                     i_Tax = ff_Producto("id_tax")
@@ -335,9 +342,11 @@ Partial Public Class Sincronizar
                                 dr_Precio = t_Result_paso2.Tables.Item(0).Rows(0)
                                 ' Format returns a string that is converted back to Double. A base
                                 ' price of 10 at a rate of 21 gives 10 * 1.21 = 12.1 before
-                                ' formatting. With no product_shop row, t_IVA2 keeps the previous
-                                ' product's price.
+                                ' formatting. With no product_shop row, the price from the product
+                                ' row is used.
                                 t_IVA2 = Format(dr_Precio("price") * (1 + (t_IVA1 / 100)), Formato2)
+                            Else
+                                t_IVA2 = Format(ds_Producto("price") * (1 + (t_IVA1 / 100)), Formato2)
                             End If
 
                             'Cargar el ID correspondiente en PRESTASHOP
@@ -367,6 +376,7 @@ Encontrado:
                                     'No hay referencia
                                     c_Bar = Format(Now, "HHmmssfffffff").ToString
                                     ref_Producto = c_Bar
+                                    EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", c_Bar, i_Producto)
                                 Else
                                     'A veces de la REFERENCIA al generar el EAN13, se exceden los 13 números permitidos
                                     'Si ocurre, se toman los números de la izquierda hasta completar los 13 números permitidos.
@@ -395,6 +405,7 @@ Encontrado:
                                         'No hay referencia
                                         c_Bar = Format(Now, "HHmmssfffffff").ToString
                                         ref_Producto = c_Bar
+                                        EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", c_Bar, i_Producto)
                                     Else
                                         'A veces de la REFERENCIA al generar el EAN13, se exceden los 13 números permitidos
                                         'Si ocurre, se toman los números de la izquierda hasta completar los 13 números permitidos.
@@ -428,13 +439,15 @@ Encontrado:
                             'Obtiene la información del STOCK | CANTIDAD ACTUAL | del Producto o Artículo
                             t_Result_paso2 = DATOS_TABLA("SELECT quantity, id_stock_available FROM " & PrefijoBDAPS & "_stock_available WHERE id_product= " & i_Producto & " AND id_product_attribute= 0")
                             ' id_product_attribute = 0 is the product-level stock row. Negative
-                            ' stock is stored as 0. With no row, n1 and n2 keep the values from
-                            ' the previous product or variant.
+                            ' stock is stored as 0. With no row, n1 and n2 are set to 0.
                             If t_Result_paso2.Tables.Item(0).Rows.Count > 0 Then
                                 dr_Stock = t_Result_paso2.Tables.Item(0).Rows(0)
                                 n1 = dr_Stock("quantity")
                                 If n1 < 0 Then n1 = 0
                                 n2 = dr_Stock("id_stock_available")
+                            Else
+                                n1 = 0
+                                n2 = 0
                             End If
 
                             '===============================================================
@@ -464,8 +477,7 @@ Encontrado:
                                     If t_Result_paso3.Tables.Item(0).Rows.Count > 0 Then
                                         dr_StockAtributo = t_Result_paso3.Tables.Item(0).Rows(0)
                                         ' A null variant quantity counts as 0. With no stock row,
-                                        ' n1 and n2 keep the product's or the previous variant's
-                                        ' values.
+                                        ' n1 and n2 are set to 0.
                                         If IsDBNull(dr_StockAtributo("quantity")) Then
                                             n1 = 0
                                         Else
@@ -473,6 +485,9 @@ Encontrado:
                                         End If
                                         If n1 < 0 Then n1 = 0
                                         n2 = dr_StockAtributo("id_stock_available")
+                                    Else
+                                        n1 = 0
+                                        n2 = 0
                                     End If
                                     t_Result_paso3 = Nothing
 
@@ -497,7 +512,7 @@ Encontrado:
                                     'Por ahora no uso este dato: reference
 
                                     'Obtener el Precio, porque si se emplea la calculadora, hacía falta
-                                    t_IVA3 = Format(ff_Producto("price") * (1 + (t_IVA1 / 100)), Formato2)
+                                    t_IVA3 = Format(t_IVA2 + ff_Producto("price") * (1 + (t_IVA1 / 100)), Formato2)
                                     If t_IVA3 = 0 Then t_IVA3 = t_IVA2
                                     desc_Combinacion = ""
                                     i_Atributo = 0
@@ -567,6 +582,7 @@ Encontrado:
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -602,6 +618,7 @@ Encontrado:
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -636,6 +653,7 @@ Encontrado:
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -669,6 +687,7 @@ Encontrado:
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            bFallo = True
         End Try
         lblDetalle.Text = ""
         Application.DoEvents()
@@ -676,10 +695,13 @@ Encontrado:
         '=================================================================================
         '===========================   FIN DE LA SINCRONIZACIÓN   ========================
         '=================================================================================
+        bCompleta = Not bFallo
 Exit_All:
         'Actualizar la última fecha de actualización
-        dbCommand.CommandText = "UPDATE tpv_parametros FIELDS SET fecha_sincronizacion= '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "'"
-        dbCommand.ExecuteNonQuery()
+        If bCompleta Then
+            dbCommand.CommandText = "UPDATE tpv_parametros FIELDS SET fecha_sincronizacion= '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "'"
+            dbCommand.ExecuteNonQuery()
+        End If
 
         lblSync.Text = "Sincronización finalizada"
         Application.DoEvents()
