@@ -184,9 +184,8 @@ Partial Public Class Sincronizar
                                     & " ORDER BY name")
             If Query_Tabla.Tables(0).Rows.Count > 0 Then
 
-                'ACTUALIZAMOS LA FECHA_SINCRONIZACION EN TPV_PARAMETROS
-                dbCommand.CommandText = "UPDATE tpv_parametros FIELDS SET fecha_sincronizacion= '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "'"
-                dbCommand.ExecuteNonQuery()
+                'FECHA DE INICIO, SE GUARDA EN TPV_PARAMETROS AL TERMINAR
+                Dim F_Sincronizacion As String = Format(Now, "yyyy-MM-dd HH:mm:ss")
 
                 Dim REC As Integer = Query_Tabla.Tables(0).Rows.Count
 
@@ -236,6 +235,7 @@ Partial Public Class Sincronizar
 
                                 Proveedor = fila2("id_supplier")
                                 Categoria = fila2("id_category_default")
+                                Control_IVA = 0 : porc_iva = 0
                                 Query_Tabla_3 = DATOS_TABLA("SELECT id_tax " _
                                                           & "FROM " & PrefijoBDAPS & "_tax_rule " _
                                                           & "WHERE id_tax_rules_group= " & fila2("id_tax_rules_group"))
@@ -272,22 +272,24 @@ Partial Public Class Sincronizar
 Siguiente:
                                 If IsDBNull(fila2("ean13")) Then
                                     If IsDBNull(fila2("reference")) Then
-                                        Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                        Ean13 = Nuevo_Ean13()
                                         C_Ean13 = Ean13
+                                        EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                     Else
                                         C_Ean13 = fila2("reference")
-                                        Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                        Ean13 = Nuevo_Ean13()
                                         dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                         dbCommand.ExecuteNonQuery()
                                     End If
                                 Else
                                     If fila2("ean13") = "" Then
                                         If IsDBNull(fila2("reference")) Then
-                                            Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                            Ean13 = Nuevo_Ean13()
                                             C_Ean13 = Ean13
+                                            EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                         Else
                                             C_Ean13 = fila2("reference")
-                                            Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                            Ean13 = Nuevo_Ean13()
                                             dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                             dbCommand.ExecuteNonQuery()
                                         End If
@@ -298,6 +300,7 @@ Siguiente:
                                 End If
 
                                 'SI NO TIENE COMBINACIONES 
+                                Cantidad = 0 : id_stock_prestashop = 0
                                 Query_Tabla_3 = DATOS_TABLA("SELECT quantity, id_stock_available " _
                                                           & "FROM " & PrefijoBDAPS & "_stock_available " _
                                                           & "WHERE id_product= " & id_producto & " AND id_product_attribute= 0")
@@ -350,6 +353,7 @@ Siguiente:
                                 If Query_Tabla_3.Tables(0).Rows.Count > 0 Then
                                     For Each fila3 As DataRow In Query_Tabla_3.Tables(0).Rows
                                         Combinacion = fila3("id_product_attribute")
+                                        Cantidad = 0 : id_stock_prestashop = 0
 
                                         Query_Tabla_4 = DATOS_TABLA("SELECT quantity, id_stock_available " _
                                                                   & "FROM " & PrefijoBDAPS & "_stock_available " _
@@ -363,12 +367,12 @@ Siguiente:
                                         Query_Tabla_4 = Nothing
 
                                         If IsDBNull(fila3("ean13")) Then
-                                            Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                            Ean13 = Nuevo_Ean13()
                                             dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                             dbCommand.ExecuteNonQuery()
                                         Else
                                             If fila3("ean13") = "" Then
-                                                Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                                Ean13 = Nuevo_Ean13()
                                                 dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                                 dbCommand.ExecuteNonQuery()
 
@@ -377,7 +381,7 @@ Siguiente:
                                             End If
                                         End If
 
-                                        Total_PVP = Format(fila3("price") * (1 + porc_iva / 100), Formato2)
+                                        Total_PVP = Format(Control_PVP + fila3("price") * (1 + porc_iva / 100), Formato2)
                                         If Total_PVP = 0 Then Total_PVP = Control_PVP
 
                                         Descripcion = ""
@@ -406,7 +410,7 @@ Siguiente:
                                                 dbCommand.ExecuteNonQuery()
                                             Next
                                         End If
-                                        Descripcion = Strings.Left(Descripcion, Len(Descripcion) - 3)
+                                        If Descripcion <> "" Then Descripcion = Strings.Left(Descripcion, Len(Descripcion) - 3)
 
                                         dbCommand.Parameters.Clear()
                                         dbCommand.CommandText = "INSERT INTO tpv_productos_atributos SET id_producto=" & id_producto & ",id_combinacion=" & Combinacion & ",descripcion=?,ean13='" & Ean13 & "',cantidad=" & Cantidad & ",precio=" & MySqlNumero(Total_PVP) & ",id_stock_prestashop=" & id_stock_prestashop
@@ -444,6 +448,10 @@ Siguiente:
                         Next
                     End If
                 Next
+
+                'ACTUALIZAMOS LA FECHA_SINCRONIZACION EN TPV_PARAMETROS
+                dbCommand.CommandText = "UPDATE tpv_parametros FIELDS SET fecha_sincronizacion= '" & F_Sincronizacion & "'"
+                dbCommand.ExecuteNonQuery()
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -468,15 +476,16 @@ Siguiente:
                 Query_Tabla_2 = DATOS_TABLA("SELECT id_product, id_supplier, id_category_default, price, ean13, reference, id_tax_rules_group, date_upd " _
                                           & "FROM " & PrefijoBDAPS & "_product WHERE actualizar= 1")
                 If Query_Tabla_2.Tables(0).Rows.Count > 0 Then
+                    Dim REC As Integer = Query_Tabla_2.Tables(0).Rows.Count
+
+                    lblSync.Text = "Sincronizando PRODUCTOS ..."
+                    Application.DoEvents()
+
+                    For r = 1 To 5
+                        a(r) = -1
+                    Next
+
                     For Each fila2 As DataRow In Query_Tabla_2.Tables(0).Rows
-                        Dim REC As Integer = Query_Tabla_2.Tables(0).Rows.Count
-
-                        lblSync.Text = "Sincronizando PRODUCTOS ..."
-                        Application.DoEvents()
-
-                        For r = 1 To 5
-                            a(r) = -1
-                        Next
 
                         Query_Tabla = DATOS_TABLA("SELECT id_product, name, description, meta_keywords " _
                                                 & "FROM " & PrefijoBDAPS & "_product_lang " _
@@ -516,6 +525,7 @@ Siguiente:
 
                             Proveedor = fila2("id_supplier")
                             Categoria = fila2("id_category_default")
+                            Control_IVA = 0 : porc_iva = 0
                             Query_Tabla_3 = DATOS_TABLA("SELECT id_tax " _
                                                       & "FROM " & PrefijoBDAPS & "_tax_rule " _
                                                       & "WHERE id_tax_rules_group= " & fila2("id_tax_rules_group"))
@@ -552,22 +562,24 @@ Siguiente:
 Siguiente1:
                             If IsDBNull(fila2("ean13")) Then
                                 If IsDBNull(fila2("reference")) Then
-                                    Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                    Ean13 = Nuevo_Ean13()
                                     C_Ean13 = Ean13
+                                    EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                 Else
                                     C_Ean13 = fila2("reference")
-                                    Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                    Ean13 = Nuevo_Ean13()
                                     dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                     dbCommand.ExecuteNonQuery()
                                 End If
                             Else
                                 If fila2("ean13") = "" Then
                                     If IsDBNull(fila2("reference")) Then
-                                        Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                        Ean13 = Nuevo_Ean13()
                                         C_Ean13 = Ean13
+                                        EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                     Else
                                         C_Ean13 = fila2("reference")
-                                        Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                        Ean13 = Nuevo_Ean13()
                                         dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                         dbCommand.ExecuteNonQuery()
                                     End If
@@ -578,6 +590,7 @@ Siguiente1:
                             End If
 
                             'SI NO TIENE COMBINACIONES 
+                            Cantidad = 0 : id_stock_prestashop = 0
                             Query_Tabla_3 = DATOS_TABLA("SELECT quantity, id_stock_available " _
                                                       & "FROM " & PrefijoBDAPS & "_stock_available " _
                                                       & "WHERE id_product= " & id_producto & " AND id_product_attribute= 0")
@@ -630,6 +643,7 @@ Siguiente1:
                             If Query_Tabla_3.Tables(0).Rows.Count > 0 Then
                                 For Each fila3 As DataRow In Query_Tabla_3.Tables(0).Rows
                                     Combinacion = fila3("id_product_attribute")
+                                    Cantidad = 0 : id_stock_prestashop = 0
 
                                     Query_Tabla_4 = DATOS_TABLA("SELECT quantity, id_stock_available " _
                                                           & "FROM " & PrefijoBDAPS & "_stock_available " _
@@ -643,12 +657,12 @@ Siguiente1:
                                     Query_Tabla_4 = Nothing
 
                                     If IsDBNull(fila3("ean13")) Then
-                                        Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                        Ean13 = Nuevo_Ean13()
                                         dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                         dbCommand.ExecuteNonQuery()
                                     Else
                                         If fila3("ean13") = "" Then
-                                            Ean13 = Format(Now, "ddMMyyHHmmssf").ToString
+                                            Ean13 = Nuevo_Ean13()
                                             dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                             dbCommand.ExecuteNonQuery()
 
@@ -657,7 +671,7 @@ Siguiente1:
                                         End If
                                     End If
 
-                                    Total_PVP = Format(fila3("price") * (1 + porc_iva / 100), Formato2)
+                                    Total_PVP = Format(Control_PVP + fila3("price") * (1 + porc_iva / 100), Formato2)
                                     If Total_PVP = 0 Then Total_PVP = Control_PVP
 
                                     Descripcion = ""
@@ -686,7 +700,7 @@ Siguiente1:
                                             dbCommand.ExecuteNonQuery()
                                         Next
                                     End If
-                                    Descripcion = Strings.Left(Descripcion, Len(Descripcion) - 3)
+                                    If Descripcion <> "" Then Descripcion = Strings.Left(Descripcion, Len(Descripcion) - 3)
 
                                     dbCommand.Parameters.Clear()
                                     dbCommand.CommandText = "INSERT INTO tpv_productos_atributos SET id_producto=" & id_producto & ",id_combinacion=" & Combinacion & ",descripcion=?,ean13='" & Ean13 & "',cantidad=" & Cantidad & ",precio=" & MySqlNumero(Total_PVP) & ",id_stock_prestashop=" & id_stock_prestashop
@@ -812,5 +826,17 @@ Seguir:
 
 
     End Sub
+
+    Private Ultimo_Ean13_Generado As String = ""
+
+    Private Function Nuevo_Ean13() As String
+        Dim Codigo As String = Format(Now, "ddMMyyHHmmssf")
+        Do While Codigo = Ultimo_Ean13_Generado
+            System.Threading.Thread.Sleep(10)
+            Codigo = Format(Now, "ddMMyyHHmmssf")
+        Loop
+        Ultimo_Ean13_Generado = Codigo
+        Return Codigo
+    End Function
 
 End Class
