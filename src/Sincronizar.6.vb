@@ -133,6 +133,7 @@ error_handler:
             DS3 = DATOS_TABLA("SELECT id_combinacion FROM tpv_productos_combinacion GROUP BY id_combinacion HAVING COUNT(id_atributo)>1 AND COUNT(DISTINCT(id_gatributo))=1 ORDER BY id_combinacion DESC")
             For Each DR3 In DS3.Tables(0).Rows
                 DS1 = DATOS_TABLA("SELECT descripcion FROM tpv_productos_atributos WHERE id_combinacion= " & DR3.Item("id_combinacion"))
+                If DS1.Tables(0).Rows.Count = 0 Then GoTo siguienteCombinacion
                 For Each DR1 In DS1.Tables(0).Rows
                     lblSync.Text = "Comprobando combinacion " & DR3.Item("id_combinacion")
                     Application.DoEvents()
