@@ -44,9 +44,9 @@ Partial Public Class Sincronizar
             ' Talla: M" gives ':' at 6 and '|' at 13, so Mid(s, 8, 5) = "Rojo " and Trim leaves
             ' "Rojo".
             numero_var = InStr(RowVariante.Item("descripcion"), "Color")
-            If numero_var Then
-                ' If "Color" has no ':' after it, numero_var becomes 0 and the next InStr with
-                ' start 0 raises an error, which ends the whole rebuild through err_.
+            If numero_var > 0 AndAlso InStr(numero_var, RowVariante.Item("descripcion"), ":") > 0 Then
+                ' The block is entered only when a ':' follows "Color", so numero_var stays above
+                ' 0 for the next InStr.
                 numero_var = InStr(numero_var, RowVariante.Item("descripcion"), ":")
                 dÓnde = InStr(numero_var, RowVariante.Item("descripcion"), "|")
 
@@ -64,7 +64,7 @@ Partial Public Class Sincronizar
             ' This finds the first "Talla" anywhere in the description. The same colon and '|'
             ' rules as for Color apply.
             numero_var = InStr(RowVariante.Item("descripcion"), "Talla")
-            If numero_var Then
+            If numero_var > 0 AndAlso InStr(numero_var, RowVariante.Item("descripcion"), ":") > 0 Then
                 numero_var = InStr(numero_var, RowVariante.Item("descripcion"), ":")
                 dÓnde = InStr(numero_var, RowVariante.Item("descripcion"), "|")
 
@@ -250,12 +250,12 @@ err_:
             lblSync.Text = "Borrando producto: " & RowGeneral.Item("nombre")
             Application.DoEvents()
             dbCommand.CommandText = "DELETE FROM tpv_productos_tienda" _
-                                    & " WHERE ean13=" & RowGeneral.Item("ean13")
+                                    & " WHERE ean13='" & Replace(RowGeneral.Item("ean13").ToString(), "'", "''") & "'"
             dbCommand.ExecuteNonQuery()
             ' The variant row goes with its barcode, so the check below only sees variants still
             ' in use.
             dbCommand.CommandText = "DELETE FROM tpv_productos_atributos" _
-                                    & " WHERE ean13=" & RowGeneral.Item("ean13")
+                                    & " WHERE ean13='" & Replace(RowGeneral.Item("ean13").ToString(), "'", "''") & "'"
             dbCommand.ExecuteNonQuery()
 
             ' The product record is deleted only when this id has no shop rows and no variant rows
@@ -347,9 +347,11 @@ err_:
         End With
 
 Salir:
-        ' This is also reached when the folder dialog is cancelled or the run is stopped, so the
-        ' message appears even when nothing was copied.
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        ' This is also reached when the folder dialog is cancelled or the run is stopped; the
+        ' message appears only when the run went through every file.
+        If respuesta = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        End If
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
 
@@ -442,7 +444,9 @@ SIGUIENTE:
         End With
 
 Salir:
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        If respuesta = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        End If
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
 
