@@ -124,10 +124,12 @@ Partial Public Class Sincronizar
             ' Reached on a normal end and when the dialog is cancelled. A stop jumps past it.
             .Dispose()
         End With
-' Also reached after cancelling the dialog or stopping, so the completion message appears in those
-' cases too.
+' Also reached after cancelling the dialog or stopping; the completion message is shown only when
+' the run was neither cancelled nor stopped.
 done_:
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If result = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
         ' The normal exit and the error exit both arm Timer1 with FlagReloj = 2 and a 2000 ms
@@ -241,7 +243,9 @@ siguiente:
             .Dispose()
         End With
 done_:
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If result = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
         FlagReloj = 2
@@ -339,7 +343,9 @@ siguiente:
             .Dispose()
         End With
 done_:
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If result = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
         FlagReloj = 2
@@ -439,7 +445,9 @@ siguiente:
             .Dispose()
         End With
 done_:
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If result = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
         FlagReloj = 2
