@@ -80,7 +80,7 @@ Err_:
 
     Private Sub lvStocks_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvStocks.Click
         'cuando se hace click en un item de la lista, agarro el articulo
-        If Not IsNothing(lvStocks.SelectedItems.Item(0).SubItems(2).Text) Then
+        If lvStocks.SelectedItems.Count > 0 AndAlso Not IsNothing(lvStocks.SelectedItems.Item(0).SubItems(2).Text) Then
             ' This fills the barcode box, which btnEntradaAlb requires to be non-empty.
             txtBarras.Text = lvStocks.SelectedItems.Item(0).SubItems(2).Text
         End If
@@ -183,7 +183,7 @@ Err_:
     Private Sub lvStocks_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvStocks.DoubleClick
         ' A hidden btnEntradaAlb means the form was opened from Ventas. The DirectCast throws if
         ' Owner is anything else.
-        If btnEntradaAlb.Visible = False Then   'si estoy en modo seleccion de producto
+        If btnEntradaAlb.Visible = False AndAlso lvStocks.SelectedItems.Count > 0 Then   'si estoy en modo seleccion de producto
             ' The EAN13 is handed to the sales barcode box and looked up there before this form
             ' closes.
             DirectCast(Owner, Ventas).TextBoxExt_00.Text = lvStocks.SelectedItems.Item(0).SubItems(2).Text   'inserto el codigo
