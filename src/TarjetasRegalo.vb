@@ -139,9 +139,9 @@ Public Class TarjetasRegalo
             dbCommand.Parameters.Clear()
             dbCommand.CommandText = "DELETE FROM tpv_tarjetas_regalo " & _
                                     "WHERE codigo= ?"
-            ' The delete uses the code in the text box, which ListView1_Click fills from the
-            ' clicked row.
-            dbCommand.Parameters.AddWithValue("codigo", TextBoxExt_00.Text)
+            ' The delete uses the code of the selected row, the same one named in the
+            ' confirmation.
+            dbCommand.Parameters.AddWithValue("codigo", ListView1.SelectedItems(0).Text)
             Try
                 dbCommand.ExecuteNonQuery()
             Finally
