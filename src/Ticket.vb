@@ -168,17 +168,20 @@ Public Class ticket
         DocumentoAImprimir.PrinterSettings.PrinterName = impresora
         ' Print raises PrintPage on this thread before returning.
         DocumentoAImprimir.Print()
+        FuenteImpresa.Dispose()
     End Sub
     Public Sub ImprimeCierreCaja(ByVal impresora As String)
         FuenteImpresa = New System.Drawing.Font(NombreLetra, TamanoLetra, FontStyle.Regular)
         DocumentoAImprimirCierreCaja.PrinterSettings.PrinterName = impresora
         DocumentoAImprimirCierreCaja.Print()
+        FuenteImpresa.Dispose()
     End Sub
     Public Sub ImprimeVale(ByVal impresora As String, ByVal nBarras As String)
         Me.CodBarrasTicket = nBarras
         FuenteImpresa = New System.Drawing.Font(NombreLetra, TamanoLetra, FontStyle.Regular)
         DocumentoAImprimirVale.PrinterSettings.PrinterName = impresora
         DocumentoAImprimirVale.Print()
+        FuenteImpresa.Dispose()
     End Sub
     ''' <summary>
     ''' HasMorePages is never set, so each printout is a single page, which fits a receipt roll. The
@@ -506,8 +509,10 @@ Public Class ticket
                 'Cantidad
                 CadenaPorEscribirEnLinea = "   " & obj.ObtenerTotalNombre(product)
 
+                FuenteNegrita.Dispose()
                 FuenteNegrita = New System.Drawing.Font(NombreLetra, TamanoLetra, FontStyle.Bold)
                 gfx.DrawString(CadenaPorEscribirEnLinea, FuenteNegrita, ColorDeLaFuente, MargenIzquierdo, Renglon, New StringFormat)
+                FuenteNegrita.Dispose()
 
 
             Else
@@ -578,7 +583,9 @@ Public Class ticket
             MargenIzquierdo = 2
             ' The asterisks are the Code 39 start and stop characters the barcode font needs. The
             ' "3 of 9 Barcode" font must be installed on the printing machine.
-            gfx.DrawString("*" & CodBarrasTicket & "*", New Font("3 of 9 Barcode", 16), ColorDeLaFuente, MargenIzquierdo, Renglon, New StringFormat)
+            Using FuenteBarras As New Font("3 of 9 Barcode", 16)
+                gfx.DrawString("*" & CodBarrasTicket & "*", FuenteBarras, ColorDeLaFuente, MargenIzquierdo, Renglon, New StringFormat)
+            End Using
             ' Two blank rows advance past the barcode, which is taller than one text row at 16 pt.
             DibujaEspacio()
             DibujaEspacio()
