@@ -142,6 +142,7 @@ Public Class Tickets
                 sValor = TextBoxExt_00.Text
 
                 ' This is a prefix match: "12" finds "123" but not "512".
+                If sCampo = "Fecha" AndAlso IsDate(sValor) Then sValor = FechaMySQL(CDate(sValor))
                 sqlCadena = "SELECT * FROM tpv_tickets WHERE Tienda= '" & nTienda & "' AND " & sCampo & " LIKE '" & EscaparSQL(sValor) & "%'" & " ORDER BY " & sCampo
 
                 'si el selector es ver todos
@@ -380,7 +381,7 @@ L0:
     End Sub
 
     Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelar.Click
-        If lblnBarras.Text = "." Then
+        If lblnBarras.Text = "." OrElse ListView1.SelectedItems.Count = 0 Then
             MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -394,6 +395,7 @@ L0:
 
         ' Only the row is removed here, without reloading the whole list.
         ListView1.SelectedItems(0).Remove()
+        lblnBarras.Text = "."
         colorearListView(ListView1)
 
     End Sub
@@ -405,7 +407,7 @@ L0:
     End Sub
 
     Private Sub btnAnyadirCliente_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnyadirCliente.Click
-        If lblnBarras.Text = "." Then
+        If lblnBarras.Text = "." OrElse ListView1.SelectedItems.Count = 0 Then
             MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
@@ -440,6 +442,10 @@ L0:
     End Sub
 
     Private Sub Abrir_Panel_Cambio_Pago()
+        If ListView1.SelectedItems.Count = 0 Then
+            MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
         'llevamos los datos al panel
         cEfectivo.DecimalValue = ListView1.SelectedItems(0).SubItems(Columna_Efectivo).Text
         cTarjeta.DecimalValue = ListView1.SelectedItems(0).SubItems(Columna_Tarjeta).Text
@@ -454,12 +460,17 @@ L0:
     End Sub
 
     Private Sub btnGuardarCambios_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGuardarCambios.Click
+        If ListView1.SelectedItems.Count = 0 Then
+            MessageBox.Show("Seleccione ticket", "Aviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
         'comprobamos que la suma de las cantidades sea igual al total del pago
         If Not CDbl(cEfectivo.DecimalValue + _
                     cTarjeta.DecimalValue + _
                     cVale.DecimalValue + _
                     cPaypal.DecimalValue + _
-                    cAmex.DecimalValue) = ListView1.SelectedItems(0).SubItems(Columna_Total).Text Then
+                    cAmex.DecimalValue + _
+                    CDec(ListView1.SelectedItems(0).SubItems(Columna_TarjetaTienda).Text)) = ListView1.SelectedItems(0).SubItems(Columna_Total).Text Then
 
             MessageBox.Show("La suma de las cantidades no coincide con el total", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
