@@ -60,6 +60,7 @@ Public Class TicketsCancelados
             ElseIf sSelector = "Empiece" Then
                 sCampoSeleccionado = cbCampo.Text
                 sCadena = Me.TextBoxExt_00.Text
+                If sCampoSeleccionado = "Fecha" AndAlso IsDate(sCadena) Then sCadena = FechaMySQL(CDate(sCadena))
                 sCadena = sCadena.Replace("\", "\\").Replace("'", "''")
                 sqlCadena = "SELECT * FROM tpv_tickets_cancelados WHERE Tienda= '" & nTienda & "' AND " & _
                              sCampoSeleccionado & " LIKE '" & sCadena & "%' ORDER BY " & sCampoSeleccionado
