@@ -77,10 +77,9 @@ Public Class Traspaso_Stock
                 ' DR now holds the destination row. The origin values are no longer needed on this
                 ' branch.
                 DR = DS.Tables(0).Rows(0)
-                ' CInt rounds to the nearest whole number, with halves going to the even number. A
-                ' stored stock of 2.750 is read as 3, and 4 is written back. Any fraction in the
-                ' quantity is lost.
-                Dim cantidad As Integer = CInt(DR.Item("cantidad"))
+                ' The stored quantity is read as a Decimal, so any fraction in it is kept when one
+                ' unit is added.
+                Dim cantidad As Decimal = CDec(DR.Item("cantidad"))
                 dbCommand.CommandText = "UPDATE tpv_productos_tienda FIELDS SET " & _
                "Cantidad= " & MySqlNumero(cantidad + 1) & _
                " WHERE ean13= '" & SqlTexto(txtBarras.Text) & "' AND tienda='" & SqlTexto(cbAtienda.Text) & "'"
@@ -95,7 +94,7 @@ Public Class Traspaso_Stock
             If DS.Tables(0).Rows.Count > 0 Then
                 DR = DS.Tables(0).Rows(0)
                 ' The origin quantity has no lower bound here. A stock of 0 is written back as -1.
-                Dim cantidad As Integer = CInt(DR.Item("cantidad"))
+                Dim cantidad As Decimal = CDec(DR.Item("cantidad"))
                 dbCommand.CommandText = "UPDATE tpv_productos_tienda FIELDS SET " & _
            "Cantidad= " & MySqlNumero(cantidad - 1) & _
            " WHERE ean13= '" & SqlTexto(txtBarras.Text) & "' AND tienda='" & SqlTexto(cbDetienda.Text) & "'"
@@ -179,7 +178,7 @@ Err_de_tecla:
                         ",tienda='" & SqlTexto(cbTiendas.Text) & "'"
                     Else
                         Dim DR As DataRow = DS3.Tables(0).Rows(0)
-                        Dim cantidad As Integer = CInt(DR.Item("cantidad"))
+                        Dim cantidad As Decimal = CDec(DR.Item("cantidad"))
                         dbCommand.CommandText = "UPDATE tpv_productos_tienda FIELDS SET " & _
                        "Cantidad= " & MySqlNumero(cantidad + Producto.Cantidad) & _
                        " WHERE ean13= '" & SqlTexto(Producto.EAN13) & "' AND tienda='" & SqlTexto(cbTiendas.Text) & "'"
@@ -209,7 +208,7 @@ Err_de_tecla:
                     ",tienda='" & SqlTexto(cbTiendas.Text) & "'"
                 Else
                     Dim DR As DataRow = DS3.Tables(0).Rows(0)
-                    Dim cantidad As Integer = CInt(DR.Item("cantidad"))
+                    Dim cantidad As Decimal = CDec(DR.Item("cantidad"))
                     dbCommand.CommandText = "UPDATE tpv_productos_tienda FIELDS SET " & _
                    "Cantidad= " & MySqlNumero(cantidad + Producto.Cantidad) & _
                    " WHERE ean13= '" & SqlTexto(Producto.EAN13) & "' AND tienda='" & SqlTexto(cbTiendas.Text) & "'"
@@ -284,6 +283,7 @@ Err_de_tecla:
             Producto = Nothing
         Else
             MessageBox.Show("Producto inexistente en " & cbTiendasGestion.Text, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End If
         lblNombreArticuloGestion.Text = "ACTUALIZACIÓN CORRECTA     " & lblNombreArticuloGestion.Text
     End Sub
@@ -310,6 +310,10 @@ Err_de_tecla:
             Exit Sub
         End If
         Dim Producto As New clsProductos(txtBarrasGestion.Text, 0, False)
+        If Not Producto.ProductosExistente Then
+            MessageBox.Show("Producto inexistente", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         dbCommand.CommandText = "INSERT INTO tpv_productos_tienda SET id=" & Producto.Id & ",ean13='" & SqlTexto(txtBarrasGestion.Text) & "'" & _
         ",nombre='" & SqlTexto(Producto.Nombre) & "',cantidad=" & MySqlNumero(cCantidadGestion.DecimalValue) & ",categoria=" & Producto.Categoria & _
     ",tienda='" & SqlTexto(cbTiendasGestion.Text) & "'"
