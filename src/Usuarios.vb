@@ -86,7 +86,7 @@ Public Class Usuarios
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListView1.SelectedIndexChanged
         Try
-            lwItemActual.StateImageIndex = 1
+            If lwItemActual IsNot Nothing Then lwItemActual.StateImageIndex = 1
             If blnHayCambios Then Call ControlCambios()
             blnNuevoRegistro = False
             lwItemActual = Me.ListView1.SelectedItems(0)
@@ -97,6 +97,10 @@ Public Class Usuarios
 
     Private Sub Grabar()
         Try
+            If cbTipo.SelectedIndex < 0 Then
+                MsgBox("Seleccione un tipo de usuario")
+                Exit Sub
+            End If
             If blnNuevoRegistro Then
                 If Not IsNothing(cUsuario) Then
                     cUsuario = Nothing
@@ -119,6 +123,7 @@ Public Class Usuarios
                 lwItem = New ListViewItem(TextBoxExt_00.Text)
                 lwItem.SubItems.Add(cbTipo.Text)
                 ListView1.Items.Add(lwItem)
+                lwItemActual = lwItem
             Else
                 lwItemActual.Text = TextBoxExt_00.Text
                 lwItemActual.SubItems(1).Text = cbTipo.Text
@@ -170,6 +175,8 @@ Public Class Usuarios
     Private Sub ControlCambios()
         If MessageBox.Show("Desea guardar los cambios?", "Datos modificados", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.Yes Then
             Call Grabar()
+        Else
+            blnHayCambios = False
         End If
     End Sub
 
@@ -199,6 +206,7 @@ Public Class Usuarios
 
     Private Sub btnNueva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNueva.Click
         Try
+            If blnHayCambios Then Call ControlCambios()
             Call ResetCampos(Me)
             blnNuevoRegistro = True
 
@@ -224,12 +232,14 @@ Public Class Usuarios
 
     Private Sub btnEliminar_Click(sender As Object, e As EventArgs) Handles btnEliminar.Click
         If MessageBox.Show("¿Desea ELIMINAR el registro ?", "Borrar", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
-            If lwItemActual Is Nothing Then
+            If lwItemActual Is Nothing OrElse blnNuevoRegistro Then
                 Exit Sub
             Else
                 Try
                     cUsuario.Eliminar()
                     lwItemActual.Remove()
+                    lwItemActual = Nothing
+                    cUsuario = Nothing
                     Call ResetCampos(Me)
                     blnHayCambios = False
                 Catch ex As Exception
