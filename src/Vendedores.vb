@@ -87,7 +87,7 @@ Public Class Vendedores
         Try
             ' The old item gets its marker back before the switch. When the selection is cleared,
             ' SelectedItems(0) throws and the empty Catch keeps lwItemActual on the previous item.
-            lwItemActual.StateImageIndex = 1
+            If lwItemActual IsNot Nothing Then lwItemActual.StateImageIndex = 1
             If blnHayCambios Then Call ControlCambios()
             blnNuevoRegistro = False
             lwItemActual = ListView1.SelectedItems(0)
@@ -119,6 +119,7 @@ Public Class Vendedores
                 linea.SubItems.Add(nTienda)
                 linea.SubItems.Add(cVariable.DecimalValue)
                 Me.ListView1.Items.Add(linea)
+                lwItemActual = linea
             Else
                 lwItemActual.SubItems(1).Text = Me.TextBoxExt_01.Text
                 lwItemActual.SubItems(2).Text = nTienda
@@ -170,7 +171,7 @@ Public Class Vendedores
                 If Trim(m_TextBoxExt(n).Text) = "" Then Exit Sub
                 ' While editing, typing an existing code loads that record. For a new record the
                 ' typed code is kept for saving.
-                If Not blnNuevoRegistro Then Call Leer_Registro(TextBoxExt_00.Text)
+                If Not blnNuevoRegistro AndAlso Not TextBoxExt_00.ReadOnly Then Call Leer_Registro(TextBoxExt_00.Text)
 
         End Select
     End Sub
@@ -181,7 +182,11 @@ Public Class Vendedores
         sTitulo = "Datos modificados"
         Dim sBoton As MessageBoxButtons = MessageBoxButtons.YesNo
         sResp = MessageBox.Show(sMensaje, sTitulo, sBoton)
-        If sResp = System.Windows.Forms.DialogResult.Yes Then Call Grabar()
+        If sResp = System.Windows.Forms.DialogResult.Yes Then
+            Call Grabar()
+        Else
+            blnHayCambios = False
+        End If
     End Sub
 
     Private Sub Leer_Registro(ByVal vClave As String)
@@ -211,6 +216,7 @@ Public Class Vendedores
         Dim MiEntero As Integer
         Try
 
+            If blnHayCambios Then Call ControlCambios()
             Call Mod_Inicial.ResetCampos(Me)
 
             ' This must be True before the code box loses focus, or TextBoxExt_Leave would try to
@@ -242,12 +248,13 @@ Public Class Vendedores
     Private Sub btnEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminar.Click
         If MessageBox.Show("¿Desea ELIMINAR el registro ?", "Borrar", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
 
-            If lwItemActual Is Nothing Then Exit Sub
+            If lwItemActual Is Nothing OrElse blnNuevoRegistro Then Exit Sub
             Try
                 ' This deletes the record held in cVendedor, which is the one last read into the
                 ' fields.
                 cVendedor.Eliminar()
                 lwItemActual.Remove()
+                lwItemActual = Nothing
                 Mod_Inicial.ResetCampos(Me)
                 blnHayCambios = False
             Catch ex As Exception
