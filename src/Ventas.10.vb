@@ -134,12 +134,14 @@ Err_btnVerContenidoLista_Click:
         ' SQL.
         Mod_Variables.dbCommand.Parameters.Clear()
         ' A count of 1 means the double-clicked item is the last one left, so the whole list is
-        ' deleted by Identificador alone rather than row by row.
+        ' deleted by Tienda and Identificador rather than row by row.
         If lvListaContenido.Items.Count = 1 Then
-            Mod_Variables.dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Identificador= ?"
+            Mod_Variables.dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Tienda= ? AND Identificador= ?"
+            Mod_Variables.dbCommand.Parameters.AddWithValue("Tienda", CStr(Mod_Variables.nTienda))
             Mod_Variables.dbCommand.Parameters.AddWithValue("Identificador", lvListaReservas.SelectedItems(0).Text)
         Else
-            Mod_Variables.dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Identificador= ? AND Grid1= ?"
+            Mod_Variables.dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Tienda= ? AND Identificador= ? AND Grid1= ?"
+            Mod_Variables.dbCommand.Parameters.AddWithValue("Tienda", CStr(Mod_Variables.nTienda))
             Mod_Variables.dbCommand.Parameters.AddWithValue("Identificador", lvListaReservas.SelectedItems(0).Text)
             Mod_Variables.dbCommand.Parameters.AddWithValue("Grid1", lvListaContenido.SelectedItems(0).Text)
         End If
