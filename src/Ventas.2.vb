@@ -279,7 +279,7 @@ Partial Public Class Ventas
 
                         Else
                             'Devolución
-                            If (CurrencyTextBox_02.DecimalValue + CurrencyTextBox_03.DecimalValue + CurrencyTextBox_05.DecimalValue) <= CurrencyTextBox_00.DecimalValue Then
+                            If (CurrencyTextBox_02.DecimalValue + CurrencyTextBox_03.DecimalValue + CurrencyTextBox_04.DecimalValue + CurrencyTextBox_05.DecimalValue + CurrencyTextBox_06.DecimalValue) <= CurrencyTextBox_00.DecimalValue Then
                                 'venta-devolución
                                 If btnTicketNormal.Enabled = True Then
                                     Finalizar_Venta("NORMAL")
