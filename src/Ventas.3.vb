@@ -13,7 +13,7 @@ Partial Public Class Ventas
 
         If FlagSeguridadLocal = False Then
             'cerramos la conexión con la seguridad local y abrimos la conexión remota
-            If dbConnection.State = ConnectionState.Open Or ConnectionState.Broken Then
+            If dbConnection.State = ConnectionState.Open OrElse dbConnection.State = ConnectionState.Broken Then
                 dbConnection.Close()
             End If
             ' Without local security the command is rebuilt on the new connection, so later
