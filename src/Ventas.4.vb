@@ -344,7 +344,7 @@ Partial Public Class Ventas
                     ' The gift card code is the description text after "T.Regalo ".
                     Dim nValor As String = Replace(Me.GridControl1.Item(i, 2).Text, "T.Regalo ", "")
                     dbCommand.CommandText = "UPDATE tpv_tarjetas_regalo FIELDS SET " & _
-                        "valor= valor " & MySqlNumero(nPrecio) & _
+                        "valor= valor + " & MySqlNumero(nPrecio) & _
                         " WHERE codigo=?"
                     dbCommand.Parameters.Clear()
                     dbCommand.Parameters.AddWithValue("@codigo", nValor)
