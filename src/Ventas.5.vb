@@ -88,6 +88,7 @@ Partial Public Class Ventas
 
             ' Every button is reset first so that slots past the last product, and products
             ' without a photo, don't keep text or an image from the previous page.
+            Dim Viejas() As Image = {btnArticulo1.SideImage, btnArticulo2.SideImage, btnArticulo3.SideImage, btnArticulo4.SideImage, btnArticulo5.SideImage, btnArticulo6.SideImage, btnArticulo7.SideImage, btnArticulo8.SideImage, btnArticulo9.SideImage, btnArticulo10.SideImage, btnArticulo11.SideImage, btnArticulo12.SideImage, btnArticulo13.SideImage, btnArticulo14.SideImage, btnArticulo15.SideImage, btnArticulo16.SideImage}
             btnArticulo1.Text = ""
             btnArticulo2.Text = ""
             btnArticulo3.Text = ""
@@ -120,6 +121,9 @@ Partial Public Class Ventas
             btnArticulo14.SideImage = Nothing
             btnArticulo15.SideImage = Nothing
             btnArticulo16.SideImage = Nothing
+            For Each Vieja As Image In Viejas
+                If Vieja IsNot Nothing Then Vieja.Dispose()
+            Next
 
             ' RefEnVentas = 1 prefixes each name with the product reference. The two branches
             ' differ only in the button text.
