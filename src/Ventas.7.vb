@@ -80,10 +80,11 @@ ErrorHandler:
         End If
 
         Limpiar_Pantalla()
+        Dim Identificador As String = lvPantallas.SelectedItems.Item(0).Text
 
         ' Backslashes and quotes are doubled so the name can sit inside a MySQL string literal.
         ' ORDER BY Orden restores the rows in their saved order.
-        dsPantalla = DATOS_TABLA("SELECT * FROM tpv_pantallas WHERE Tienda= '" & nTienda & "' AND Identificador= '" & Replace(Replace(lvPantallas.SelectedItems.Item(0).Text, "\", "\\"), "'", "''") & "' ORDER BY Orden")
+        dsPantalla = DATOS_TABLA("SELECT * FROM tpv_pantallas WHERE Tienda= '" & nTienda & "' AND Identificador= '" & Replace(Replace(Identificador, "\", "\\"), "'", "''") & "' ORDER BY Orden")
 
         If dsPantalla.Tables.Item(0).Rows.Count > 0 Then
             For Each Linea In dsPantalla.Tables.Item(0).Rows
@@ -134,9 +135,10 @@ ErrorHandler:
         PanelPantallas.Visible = False
 
         ' The parked screen is deleted once restored, so it can be loaded only once.
-        dbCommand.CommandText = "DELETE FROM tpv_pantallas WHERE Identificador= ?"
+        dbCommand.CommandText = "DELETE FROM tpv_pantallas WHERE Tienda= ? AND Identificador= ?"
         dbCommand.Parameters.Clear()
-        dbCommand.Parameters.AddWithValue("Identificador", lvPantallas.SelectedItems.Item(0).Text)
+        dbCommand.Parameters.AddWithValue("Tienda", nTienda)
+        dbCommand.Parameters.AddWithValue("Identificador", Identificador)
         dbCommand.ExecuteNonQuery()
         dbCommand.Parameters.Clear()
 
@@ -186,7 +188,7 @@ ErrorHandler:
 
         ' Dots are turned into commas, which assumes the comma is the decimal separator, as in the
         ' default "0,00". For example, "3.50" becomes 3,50.
-        Precio = Double.Parse(Replace(Texto, ".", ","))
+        If Not Double.TryParse(Replace(Texto, ".", ","), Precio) Then Exit Sub
 
         GridControl1.RowCount = GridControl1.RowCount + 1
         ' Code 0 in the first two columns marks an ad-hoc product with no catalogue item behind
@@ -249,6 +251,7 @@ ErrorHandler:
 
         Timer1.Enabled = False
 
+        Try
         ' The keep-alive write is done only when nothing touched the connection since the last
         ' tick. Otherwise the flag is just cleared for the next round.
         If FlagOperacionRealizada Then
@@ -352,6 +355,12 @@ ErrorHandler:
                             Nombre = Replace(Trim(LineaPrestashop("firstname") & " " & LineaPrestashop("lastname")), "'", "´")
                             Mail = LineaPrestashop("email")
 
+                            Direccion = ""
+                            Direccion2 = ""
+                            CodigoPostal = ""
+                            Telefono1 = ""
+                            Telefono2 = ""
+                            Poblacion = ""
                             dsPrestashop = DATOS_TABLA("SELECT id_address, lastname, firstname, address1, address2, postcode, city, phone, phone_mobile, dni FROM " & PrefijoBDAPS & "_address WHERE id_customer= " & CodigoClienteAPS)
                             If dsPrestashop.Tables.Item(0).Rows.Count > 0 Then
 
@@ -409,6 +418,7 @@ ErrorHandler:
                         Continue For
                     End If
                 Next
+                lblPedidosPendientes.Text = TextoInicial
                 ' After the loop ends normally, i is one past NumeroPedidoPresta, so i - 1 stores
                 ' the highest order checked. For example, with 120 stored and a maximum of 123,
                 ' orders 120 to 123 are read and 123 is saved.
@@ -419,7 +429,9 @@ ErrorHandler:
 
         dsTablaPrestashop = Nothing
 
-        Timer1.Enabled = True
+        Finally
+            Timer1.Enabled = True
+        End Try
     End Sub
 
     Private Sub TextBoxExt_00_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxExt_00.TextChanged
