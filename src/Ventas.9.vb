@@ -266,8 +266,19 @@ L0:
         Dim ds As DataSet
         Dim fila As Object
         Dim Puntos As Integer
-        ds = DATOS_TABLA("SELECT * FROM tpv_listas WHERE Tienda= '" & TextoSQL(nTienda) & "' AND Identificador= '" & TextoSQL(lvListaReservas.SelectedItems(0).Text) & "' ORDER BY Orden")
+        Dim IdLista As String = lvListaReservas.SelectedItems(0).Text
+        Dim Comprobado As Double
+        ds = DATOS_TABLA("SELECT * FROM tpv_listas WHERE Tienda= '" & TextoSQL(nTienda) & "' AND Identificador= '" & TextoSQL(IdLista) & "' ORDER BY Orden")
         If ds.Tables(0).Rows.Count > 0 Then
+            ' Every stored number is parsed once before any row is added, so a bad row stops the
+            ' load before the grid or the stock is touched.
+            For Each fila In ds.Tables(0).Rows
+                Comprobado = CInt(-Double.Parse(CStr(fila("Grid3"))))
+                Comprobado = Double.Parse(CStr(fila("Grid4")))
+                Comprobado = Integer.Parse(CStr(fila("Grid5")))
+                Comprobado = Double.Parse(CStr(fila("Grid6")))
+                Comprobado = Integer.Parse(CStr(fila("CodCliente")))
+            Next
             For Each fila In ds.Tables(0).Rows
                 Foto_Venta(CStr(fila("Grid1")))
                 ' RowCount is raised first so the new line is written to the last row.
@@ -314,7 +325,7 @@ L0:
         TextBoxExt_00.Focus()
         ' The list is deleted only after every row has loaded, so a list can be loaded once. An
         ' error earlier in the loop skips this delete and the list stays stored.
-        dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Tienda= '" & TextoSQL(nTienda) & "' AND Identificador= '" & TextoSQL(lvListaReservas.SelectedItems(0).Text) & "'"
+        dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Tienda= '" & TextoSQL(nTienda) & "' AND Identificador= '" & TextoSQL(IdLista) & "'"
         dbCommand.ExecuteNonQuery()
         Exit Sub
 L0:
