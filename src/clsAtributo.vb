@@ -114,14 +114,15 @@ Public Class clsAtributo
       dbCommand.CommandText = "INSERT INTO tpv_atributos SET id=" & CStr(m_Id) & ",nombre='" & Replace(Replace(m_Nombre, "\", "\\"), "'", "''") & "'"
       dbCommand.ExecuteNonQuery()
     Catch ex As Exception
-      ' Nothing is rethrown, so the caller cannot tell the insert failed.
-      If Err.Number = 23000 Or Err.Number = 5 Then
+      ' The error is shown and then rethrown, so the caller knows the insert failed.
+      If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
         MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
       Else
         MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
       End If
+      Throw
     End Try
   End Sub
 End Class
