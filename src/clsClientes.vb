@@ -523,10 +523,12 @@ Public Class clsClientes
 
     Public Sub GrabarNuevo()
         COMPROBAR_CONEXION()
+        Dim TransaccionIniciada As Boolean = False
         Try
             ' The insert and the following update share this transaction; the commit comes only
             ' after both have run.
             dbTrans = dbConnection.BeginTransaction
+            TransaccionIniciada = True
             dbCommand = dbConnection.CreateCommand()
             dbCommand.Transaction = dbTrans
             dbCommand.CommandType = CommandType.Text
@@ -537,7 +539,13 @@ Public Class clsClientes
         Catch ex As Exception
             ' 23000 is taken as a duplicate code and reported as such; any other failure gets the
             ' generic message.
-            If Err.Number = 23000 Then
+            If TransaccionIniciada Then
+                Try
+                    dbTrans.Rollback()
+                Catch
+                End Try
+            End If
+            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
                 Throw New ArgumentException("Registro duplicado cliente : " & m_Codigo)
             Else
                 Throw New ArgumentException("Error de nuevo registro cliente : " & m_Codigo)
@@ -591,6 +599,10 @@ Public Class clsClientes
             'Efectuar commit
             dbTrans.Commit()
         Catch ex As Exception
+            Try
+                dbTrans.Rollback()
+            Catch
+            End Try
             Throw New ArgumentException("Error de grabación nuevo registro cliente : " & m_Codigo)
         End Try
     End Sub
@@ -708,7 +720,7 @@ Public Class clsClientes
     ''' </summary>
     Public Sub Acumular_Puntos(ByVal nPuntos As Integer)
         Try
-            sqlCadena = "UPDATE tpv_clientes FIELDS SET Puntos=" & m_Puntos + nPuntos & _
+            sqlCadena = "UPDATE tpv_clientes FIELDS SET Puntos=Puntos+" & nPuntos & _
                         " WHERE Codigo=@Codigo"
             ' Reuses the existing dbCommand without creating one or checking the connection, so a
             ' command on the open connection must already exist before this runs.
