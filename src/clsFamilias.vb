@@ -36,7 +36,7 @@ Public Class clsFamilias
 
         Try
 
-            losDATOS = DATOS_TABLA("SELECT * FROM tpv_familias WHERE Codigo = '" & m_Codigo & "'")
+            losDATOS = DATOS_TABLA("SELECT * FROM tpv_familias WHERE Codigo = '" & MySqlHelper.EscapeString(m_Codigo) & "'")
 
             If losDATOS.Tables(0).Rows.Count > 0 Then
                 ObjetoFila = losDATOS.Tables(0).Rows(0)
@@ -58,9 +58,11 @@ Public Class clsFamilias
 
         Try
             sqlCadena = "UPDATE tpv_familias" & _
-                        " FIELDS SET Descripcion ='" & m_Descripcion & "'" & _
-                        " WHERE Codigo='" & m_Codigo & "'"
+                        " FIELDS SET Descripcion = ?" & _
+                        " WHERE Codigo = ?"
             dbCommand = dbConnection.CreateCommand
+            dbCommand.Parameters.AddWithValue("@Descripcion", m_Descripcion)
+            dbCommand.Parameters.AddWithValue("@Codigo", m_Codigo)
             dbCommand.CommandText = sqlCadena
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
@@ -76,7 +78,8 @@ Public Class clsFamilias
             dbCommand = dbConnection.CreateCommand
             dbCommand.CommandType = CommandType.Text
             dbCommand.CommandText = "DELETE FROM tpv_familias WHERE " & _
-                                    "Codigo='" & m_Codigo & "'"
+                                    "Codigo = ?"
+            dbCommand.Parameters.AddWithValue("@Codigo", m_Codigo)
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
             Throw New ArgumentException("Error de eliminación de registro de familia : " & m_Codigo)
@@ -96,10 +99,11 @@ Public Class clsFamilias
             dbCommand.CommandType = CommandType.Text
 
             dbCommand.CommandText = "INSERT INTO tpv_familias SET " & _
-                                    "Codigo='" & m_Codigo & "'"
+                                    "Codigo = ?"
+            dbCommand.Parameters.AddWithValue("@Codigo", m_Codigo)
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
-            If Err.Number = 23000 Or Err.Number = 5 Then
+            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
                 System.Windows.Forms.MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Else
@@ -111,12 +115,16 @@ Public Class clsFamilias
 
         Try
             sqlCadena = "UPDATE tpv_familias" & _
-                        " FIELDS SET Descripcion ='" & m_Descripcion & "'" & _
-                        " WHERE Codigo='" & m_Codigo & "'"
+                        " FIELDS SET Descripcion = ?" & _
+                        " WHERE Codigo = ?"
             dbCommand.CommandText = sqlCadena
+            dbCommand.Parameters.Clear()
+            dbCommand.Parameters.AddWithValue("@Descripcion", m_Descripcion)
+            dbCommand.Parameters.AddWithValue("@Codigo", m_Codigo)
             dbCommand.ExecuteNonQuery()
             dbTrans.Commit()
         Catch ex As Exception
+            dbTrans.Rollback()
             Throw New ArgumentException("Error de grabación nuevo registro familia : " & m_Codigo)
         Finally
         End Try
