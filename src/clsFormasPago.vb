@@ -336,7 +336,7 @@ Public Class clsFormasPago
 
         Try
 
-            losDATOS = DATOS_TABLA("SELECT * FROM tpv_formaspago WHERE Clave = '" & m_Clave & "'")
+            losDATOS = DATOS_TABLA("SELECT * FROM tpv_formaspago WHERE Clave = '" & MySqlHelper.EscapeString(m_Clave) & "'")
             If losDATOS.Tables(0).Rows.Count > 0 Then
                 ObjetoFila = losDATOS.Tables(0).Rows(0)
                 m_Descripcion = ObjetoFila(1).ToString
@@ -368,7 +368,7 @@ Public Class clsFormasPago
 
 
         Catch ex As Exception
-            Throw New ArgumentException("Error de lectura formas de pago : " & m_Clave)
+            Throw New ArgumentException("Error de lectura formas de pago : " & m_Clave, ex)
         Finally
         End Try
     End Sub
@@ -378,6 +378,7 @@ Public Class clsFormasPago
         COMPROBAR_CONEXION()
 
         Try
+            dbTrans = Nothing
             dbTrans = dbConnection.BeginTransaction
             dbCommand = dbConnection.CreateCommand
 
@@ -385,18 +386,19 @@ Public Class clsFormasPago
             dbCommand.CommandType = CommandType.Text
 
             dbCommand.CommandText = "INSERT INTO tpv_formaspago SET " & _
-                                    "Clave='" & m_Clave & "'"
+                                    "Clave='" & MySqlHelper.EscapeString(m_Clave) & "'"
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
-            If Err.Number = 23000 Then
-                Throw New ArgumentException("Registro duplicado formas de pago : " & m_Clave)
+            If dbTrans IsNot Nothing Then dbTrans.Rollback()
+            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+                Throw New ArgumentException("Registro duplicado formas de pago : " & m_Clave, ex)
             Else
-                Throw New ArgumentException("Error de nuevo registro formas de pago : " & m_Clave)
+                Throw New ArgumentException("Error de nuevo registro formas de pago : " & m_Clave, ex)
             End If
         End Try
         Try
             sqlCadena = "UPDATE tpv_formaspago" & _
-                       " FIELDS SET Descripcion ='" & m_Descripcion & "'" & _
+                       " FIELDS SET Descripcion ='" & MySqlHelper.EscapeString(If(m_Descripcion, "")) & "'" & _
                        ",Plazo1 =" & MySqlNumero(m_Plazo1.ToString) & _
                        ",Plazo2 =" & MySqlNumero(m_Plazo2.ToString) & _
                        ",Plazo3 =" & MySqlNumero(m_Plazo3.ToString) & _
@@ -421,12 +423,13 @@ Public Class clsFormasPago
                        ",Dias10 =" & MySqlNumero(m_Dias10.ToString) & _
                        ",Dias11 =" & MySqlNumero(m_Dias11.ToString) & _
                        ",Dias12 =" & MySqlNumero(m_Dias12.ToString) & _
-                       " WHERE Clave='" & m_Clave & "'"
+                       " WHERE Clave='" & MySqlHelper.EscapeString(m_Clave) & "'"
             dbCommand.CommandText = sqlCadena
             dbCommand.ExecuteNonQuery()
             dbTrans.Commit()
         Catch ex As Exception
-            Throw New ArgumentException("Error de grabación nuevo registro formas de pago : " & m_Clave)
+            dbTrans.Rollback()
+            Throw New ArgumentException("Error de grabación nuevo registro formas de pago : " & m_Clave, ex)
         Finally
         End Try
     End Sub
@@ -437,7 +440,7 @@ Public Class clsFormasPago
 
         Try
             sqlCadena = "UPDATE tpv_formaspago" & _
-                       " FIELDS SET Descripcion ='" & m_Descripcion & "'" & _
+                       " FIELDS SET Descripcion ='" & MySqlHelper.EscapeString(If(m_Descripcion, "")) & "'" & _
                        ",Plazo1 =" & MySqlNumero(m_Plazo1.ToString) & _
                        ",Plazo2 =" & MySqlNumero(m_Plazo2.ToString) & _
                        ",Plazo3 =" & MySqlNumero(m_Plazo3.ToString) & _
@@ -462,12 +465,12 @@ Public Class clsFormasPago
                        ",Dias10 =" & MySqlNumero(m_Dias10.ToString) & _
                        ",Dias11 =" & MySqlNumero(m_Dias11.ToString) & _
                        ",Dias12 =" & MySqlNumero(m_Dias12.ToString) & _
-                       " WHERE Clave='" & m_Clave & "'"
+                       " WHERE Clave='" & MySqlHelper.EscapeString(m_Clave) & "'"
             dbCommand = dbConnection.CreateCommand
             dbCommand.CommandText = sqlCadena
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
-            Throw New ArgumentException("Error de actualización formas de pago : " & m_Clave)
+            Throw New ArgumentException("Error de actualización formas de pago : " & m_Clave, ex)
         End Try
     End Sub
 
@@ -478,10 +481,10 @@ Public Class clsFormasPago
         Try
             dbCommand = dbConnection.CreateCommand
             dbCommand.CommandType = CommandType.Text
-            dbCommand.CommandText = "DELETE FROM tpv_formaspago WHERE Clave='" & m_Clave & "'"
+            dbCommand.CommandText = "DELETE FROM tpv_formaspago WHERE Clave='" & MySqlHelper.EscapeString(m_Clave) & "'"
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
-            Throw New ArgumentException("Error de eliminación de registro de formas de pago : " & m_Clave)
+            Throw New ArgumentException("Error de eliminación de registro de formas de pago : " & m_Clave, ex)
         End Try
     End Sub
 End Class
