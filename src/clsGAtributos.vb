@@ -114,12 +114,13 @@ Public Class clsGAtributos
             dbCommand.ExecuteNonQuery()
             dbCommand.Parameters.Clear()
         Catch ex As Exception
-            ' Errors end in a message box instead of an exception, so callers carry on either way.
-            If Err.Number = 23000 Or Err.Number = 5 Then 'registro duplicado
+            ' Errors show a message box and are then passed on to the caller.
+            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then 'registro duplicado
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
+            Throw
         End Try
 
     End Sub
