@@ -116,13 +116,14 @@ Public Class clsMarcas
             dbCommand.ExecuteNonQuery()
             dbCommand.Parameters.Clear()
         Catch ex As Exception
-            ' Failures are not rethrown. The user sees a message, and the caller cannot tell
-            ' whether the row was inserted.
-            If Err.Number = 23000 Or Err.Number = 5 Then 'registro duplicado
+            ' The user sees a message, and the failure is then rethrown so the caller knows
+            ' the row was not inserted.
+            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then 'registro duplicado
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
+            Throw
         End Try
 
     End Sub
