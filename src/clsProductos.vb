@@ -40,6 +40,8 @@ Public Class clsProductos
     Private m_TxcIva As Double
     Private m_TxcRE As Double
     Private m_ConAtributos As Boolean
+    ' Parent product barcode when the barcode matched a variant row, else Nothing.
+    Private m_EAN13Producto As String
 
     ''' <summary>
     ''' With Nuevo True nothing is read and ProductosExistente stays False. Otherwise a non-zero vId
@@ -366,6 +368,7 @@ Public Class clsProductos
                 m_Fotos = fila("FOTOS")
                 m_Marca = fila("ID_MARCA")
                 m_ConAtributos = True
+                m_EAN13Producto = fila("EANPROD").ToString
                 m_ProductoExistente = True  'Hay algunos campos del ini del producto que no se leen.
                 Leer_TipoIva()
             Else
@@ -476,8 +479,8 @@ Public Class clsProductos
             'Leer si tiene combinaciones con precios
             sql = "SELECT * FROM tpv_productos_atributos WHERE id_producto= " & m_ID
             Rs = DATOS_TABLA(sql)
-            ' Any variant row marks the product as having variants, which sends later stock and
-            ' price updates to tpv_productos_atributos.
+            ' Any variant row marks the product as having variants. Stock and price updates still
+            ' go to the product row, since it was not loaded through a variant barcode.
             If Rs.Tables(0).Rows.Count = 0 Then
                 m_ConAtributos = False
             Else
@@ -497,14 +500,15 @@ Public Class clsProductos
         Try
             ' ODBC binds ? markers by position, not by name, so the Agregar_Parametro calls below
             ' must follow the order of the ? marks here. The names passed only label the
-            ' parameters. The row is found by ean13, and temporada is not written, so it keeps
-            ' what GrabarNuevo set.
+            ' parameters. The row is found by the product's own ean13, even when it was loaded
+            ' through a variant barcode; then price and quantity, which are the variant's, go to
+            ' the variant row. temporada is not written, so it keeps what GrabarNuevo set.
             sql = "UPDATE tpv_productos FIELDS SET nombre=?," & _
-                  "precio=" & MySqlNumero(m_Precio) & "," & _
+                  "precio=" & If(m_EAN13Producto Is Nothing, MySqlNumero(m_Precio), "precio") & "," & _
                   "categoria=" & m_Categoria & "," & _
                   "proveedor=" & m_Proveedor & "," & _
                   "IVA=" & m_IVA & "," & _
-                  "cantidad=" & m_Cantidad & "," & _
+                  "cantidad=" & If(m_EAN13Producto Is Nothing, CStr(m_Cantidad), "cantidad") & "," & _
                   "coste=" & MySqlNumero(m_Coste) & "," & _
                   "puntos=" & m_Puntos & "," & _
                   "puntos_gratuito=" & m_PuntosGratuito & "," & _
@@ -532,11 +536,15 @@ Public Class clsProductos
             Agregar_Parametro("meta_titulo", m_MetaTitulo)
             Agregar_Parametro("meta_descripcion", m_MetaDescripcion)
             Agregar_Parametro("fotos", m_Fotos)
-            Agregar_Parametro("ean13", m_EAN13)
+            Agregar_Parametro("ean13", If(m_EAN13Producto, m_EAN13))
             dbCommand.ExecuteNonQuery()
             ' dbCommand is shared, so its parameters are cleared before another statement reuses
             ' it.
             dbCommand.Parameters.Clear()
+            If m_EAN13Producto IsNot Nothing Then
+                Modificar_Precio(m_Precio)
+                Modificar_Stock(0)
+            End If
         Catch ex As Exception
             Throw New ArgumentException("Error de actualización : " & m_EAN13)
         End Try
@@ -605,6 +613,7 @@ Public Class clsProductos
             dbCommand.ExecuteNonQuery()
             dbCommand.Parameters.Clear()
         Catch ex As Exception
+            If dbTrans IsNot Nothing AndAlso dbTrans.Connection IsNot Nothing Then dbTrans.Rollback()
             If Err.Number = 23000 Then  'No puedo meter el EAN13 porque ya existe en la DB
                 Throw New ArgumentException(ex.Message)
             Else
@@ -656,6 +665,7 @@ Public Class clsProductos
             dbCommand.Parameters.Clear()
             dbTrans.Commit()
         Catch ex As Exception
+            If dbTrans IsNot Nothing AndAlso dbTrans.Connection IsNot Nothing Then dbTrans.Rollback()
             Throw New ArgumentException("Error de grabación nuevo registro : " & m_EAN13)
         End Try
 
@@ -741,14 +751,14 @@ Public Class clsProductos
     End Sub
 
     ''' <summary>
-    ''' Adds vCantidad, negative to take stock out. It goes to the variant row when the product has
-    ''' variants, else to the product row.
+    ''' Adds vCantidad, negative to take stock out. It goes to the variant row when the product was
+    ''' loaded through a variant barcode, else to the product row.
     ''' </summary>
     Friend Sub Modificar_Stock(ByVal vCantidad As Double)
 
         COMPROBAR_CONEXION() 'Comprueba que la conexión a la DB está abierta, si es necesario la crea.
         Try
-            If m_ConAtributos Then
+            If m_EAN13Producto IsNot Nothing Then
                 ' The new stock is computed from the cached m_Cantidad and written as a fixed
                 ' value, so it is right only while the cache matches the row. Example: cached 10
                 ' and vCantidad -3 write cantidad=7. A variant row is matched by its own barcode.
@@ -776,13 +786,13 @@ Public Class clsProductos
     End Sub
 
     ''' <summary>
-    ''' Uses the same target rule as Modificar_Stock: the variant row when ConAtributos is set, else
-    ''' the product row.
+    ''' Uses the same target rule as Modificar_Stock: the variant row when the product was loaded
+    ''' through a variant barcode, else the product row.
     ''' </summary>
     Friend Sub Modificar_Precio(ByVal NuevoPrecio As Double)
 
         Try
-            If m_ConAtributos Then
+            If m_EAN13Producto IsNot Nothing Then
                 sqlCadena = "UPDATE tpv_productos_atributos FIELDS SET precio=" & MySqlNumero(NuevoPrecio) & " WHERE ean13= ?"
                 dbCommand.CommandText = sqlCadena
                 dbCommand.Parameters.Clear()
