@@ -24,6 +24,7 @@ Partial Public Class Sincronizar
 
 
         ' obtenemos todos los archivos jpg de la carpeta que elija
+        Dim MiDialogo As DialogResult
         With FolderBrowserDialog1
             ' The dialog field is shared by every photo routine, so Reset clears the path and
             ' settings left by the previous run.
@@ -31,7 +32,6 @@ Partial Public Class Sincronizar
             .Description = "Seleccione la carpeta con las fotos"
             .ShowNewFolderButton = False
             .RootFolder = Environment.SpecialFolder.Desktop
-            Dim MiDialogo As New DialogResult
             MiDialogo = .ShowDialog
 
             If MiDialogo = DialogResult.OK Then
@@ -93,11 +93,13 @@ Partial Public Class Sincronizar
 
         End With
 
-' Fin is reached on completion, on cancelling the dialog and on a stop alike, so the message and
-' the closing timer always follow.
+' Fin is reached on completion, on cancelling the dialog and on a stop alike; the message appears
+' only on completion, and the closing timer always follows.
 Fin:
 
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If MiDialogo = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
 
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
@@ -161,12 +163,12 @@ HayError:
 
 
         ' obtenemos todos los archivos jpg de la carpeta que elija
+        Dim MiDialogo As DialogResult
         With FolderBrowserDialog1
             .Reset()
             .Description = "Seleccione la carpeta con las fotos"
             .ShowNewFolderButton = False
             .RootFolder = Environment.SpecialFolder.Desktop
-            Dim MiDialogo As New DialogResult
             MiDialogo = .ShowDialog
 
             If MiDialogo = DialogResult.OK Then
@@ -323,7 +325,9 @@ SkipIt:
 
 Fin:
 
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If MiDialogo = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
 
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
@@ -356,12 +360,12 @@ HayError:
 
 
         ' obtenemos todos los archivos jpg de la carpeta que elija
+        Dim MiDialogo As DialogResult
         With FolderBrowserDialog1
             .Reset()
             .Description = "Seleccione la carpeta con las fotos"
             .ShowNewFolderButton = False
             .RootFolder = Environment.SpecialFolder.Desktop
-            Dim MiDialogo As New DialogResult
             MiDialogo = .ShowDialog
 
             If MiDialogo = DialogResult.OK Then
@@ -453,7 +457,9 @@ SkipIt:
 
 Fin:
 
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If MiDialogo = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
 
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
@@ -485,12 +491,12 @@ HayError:
         On Error GoTo HayError
 
         ' obtenemos todos los archivos jpg de la carpeta que elija
+        Dim MiDialogo As DialogResult
         With FolderBrowserDialog1
             .Reset()
             .Description = "Seleccione la carpeta con las fotos"
             .ShowNewFolderButton = False
             .RootFolder = Environment.SpecialFolder.Desktop
-            Dim MiDialogo As New DialogResult
             MiDialogo = .ShowDialog
 
             If MiDialogo = DialogResult.OK Then
@@ -629,7 +635,9 @@ SkipIt:
 
 Fin:
 
-        MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        If MiDialogo = DialogResult.OK AndAlso Not flagDETENER Then
+            MessageBox.Show("Todos las fotos han sido renombradas y ubicadas en C:\EvvoLin\LorroRex\Imagenes", "Operación concluida", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End If
 
         lblSync.Text = "Operación concluida"
         Application.DoEvents()
