@@ -32,6 +32,7 @@ Public Class CSVPersonalizado
         ' With no rows the loop is skipped, but every item already on screen is still ticked
         ' below.
         If DSADO.Tables(0).Rows.Count > 0 Then
+            FlagParar = False
             For Each dataRow In DSADO.Tables(0).Rows
                 lvi = New ListViewItem()
 
@@ -134,6 +135,7 @@ Public Class CSVPersonalizado
         dbCommand.ExecuteNonQuery()
 
         Dim vCtd As Integer
+        FlagParar = False
         For vCtd = 0 To ListView1.Items.Count - 1
 
             lblAviso.Text = "Comprobando selección " & vCtd
@@ -219,8 +221,7 @@ Public Class CSVPersonalizado
     End Sub
 
     Private Sub btnDetener_Click(sender As System.Object, e As System.EventArgs) Handles btnDetener.Click
-        ' Only sets the flag; loops check it after DoEvents. If nothing is running, the next loop
-        ' stops after its first item.
+        ' Only sets the flag; loops check it after DoEvents and clear it when they start.
         FlagParar = True
     End Sub
     Friend Sub Etiquetar_Operacion(ByVal vTexto As String)
@@ -237,6 +238,7 @@ Public Class CSVPersonalizado
 
     Private Sub btnMarcar_Click(sender As System.Object, e As System.EventArgs) Handles btnMarcar.Click
         Dim vCtd As Integer
+        FlagParar = False
         For vCtd = 0 To ListView1.Items.Count - 1
 
             ' Exact text match against the supplier column; rows shown as "*** DESCONOCIDO ***"
@@ -261,6 +263,7 @@ Public Class CSVPersonalizado
 
     Private Sub btnDesmarcar_Click(sender As System.Object, e As System.EventArgs) Handles btnDesmarcar.Click
         Dim vCtd As Integer
+        FlagParar = False
         For vCtd = 0 To ListView1.Items.Count - 1
 
             If ListView1.Items(vCtd).SubItems(4).Text = cbProveedor.Text Then
@@ -304,6 +307,7 @@ Public Class CSVPersonalizado
         dbCommand.ExecuteNonQuery()
 
         Dim vCtd As Integer
+        FlagParar = False
         For vCtd = 0 To ListView1.Items.Count - 1
 
             lblAviso.Text = "Comprobando selección " & vCtd
