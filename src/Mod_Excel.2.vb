@@ -178,7 +178,7 @@ Partial Module Mod_Excel
 
 
         Catch ex1 As OutOfMemoryException
-
+            MessageBox.Show(ex1.Message & " fila :" & nFila)
         Catch ex As Exception
             ' nFila is the row being written when the error happened. Earlier rows stay in the
             ' visible workbook.
@@ -287,7 +287,7 @@ Partial Module Mod_Excel
 
 
         Catch ex1 As OutOfMemoryException
-
+            MessageBox.Show(ex1.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
