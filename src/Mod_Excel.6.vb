@@ -84,7 +84,7 @@ Partial Module Mod_Excel
 
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             ' The row number shows how far the sheet got before the failure.
             MessageBox.Show(ex.Message & " fila :" & nFila)
@@ -218,13 +218,13 @@ Partial Module Mod_Excel
             MessageBox.Show("Creación de hoja excel concluida. Guardado en la carpeta Documentos/EvvoLin", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Process.Start("explorer.exe", el_directorio)
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
             ' The workbook is closed and Excel quit here, so only the saved file, opened through
             ' Explorer, remains for the user.
-            If x_Libro IsNot Nothing Then x_Libro.Close()
+            If x_Libro IsNot Nothing Then x_Libro.Close(False)
             If x_Excel IsNot Nothing Then x_Excel.Quit()
             CerrarCOM(x_Excel)
             x_Libro = Nothing
