@@ -101,8 +101,7 @@ Partial Module Mod_Excel
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As OutOfMemoryException
-            ' Out of memory ends the export without a message, but Finally still runs.
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             ' nFila is the sheet row being written when the error happened.
             MessageBox.Show(ex.Message & " fila :" & nFila)
@@ -176,7 +175,7 @@ Partial Module Mod_Excel
             MessageBox.Show("Creación de hoja excel concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
