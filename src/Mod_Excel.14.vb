@@ -407,6 +407,7 @@ ExitForm:
             MessageBox.Show("Operación concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
             MsgBox(memoria)
         Catch ex1 As OutOfMemoryException
+            MessageBox.Show(ex1.Message & " Fila:" & I)
         Catch ex2 As Exception
             MessageBox.Show(ex2.Message & " Fila:" & I)
         Finally
