@@ -114,7 +114,7 @@ Partial Module Mod_Excel
             ' Finally still runs after Exit Sub, so the COM release happens on every path.
             Exit Sub
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & CStr(nFila))
         Catch ex As Exception
             ' The row number shows how far the sheet got before the error.
             MessageBox.Show(ex.Message & " fila :" & CStr(nFila))
