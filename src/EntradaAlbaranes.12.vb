@@ -202,8 +202,7 @@ fin:
             Application.DoEvents()
 
         Catch excepcionOOM As OutOfMemoryException
-            ' Out-of-memory leaves with no message. Finally still closes Excel.
-            Exit Sub
+            MessageBox.Show(excepcionOOM.Message & " fila :" & fila)
         Catch excepcion As Exception
             ' The sheet row number is added so the user can find the line that failed.
             MessageBox.Show(excepcion.Message & " fila :" & fila)
@@ -383,7 +382,7 @@ fin:
             Application.DoEvents()
 
         Catch excepcionOOM As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(excepcionOOM.Message & " fila :" & fila)
         Catch excepcion As Exception
             ' The sheet row is shown. Lines before it are already saved.
             MessageBox.Show(excepcion.Message & " fila :" & fila)
