@@ -94,7 +94,7 @@ Partial Public Class EntradaAlbaranes
                 ' A blank barcode gets 6 date digits plus 7 fractional-second digits, 13
                 ' characters in all.
                 If Trim(Serial) = "" Then
-                    Serial = Format(Now, "yyMMddfffffff")
+                    Serial = GenerarCodigoBarras()
                 End If
                 Cantidad = xlhoja.Cells(Fila, 10).value
 
@@ -156,8 +156,7 @@ Partial Public Class EntradaAlbaranes
 
 
         Catch ex As OutOfMemoryException
-            ' Out of memory ends the import with no message. The Finally block still runs.
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & Fila)
         Catch ex As Exception
             ' Fila names the spreadsheet row that failed, so the user knows where the import
             ' stopped.
@@ -166,7 +165,7 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' Excel is quit and its COM objects released on every exit path, so no hidden Excel
             ' process is left running.
-            xlApp.Quit()
+            If xlApp IsNot Nothing Then xlApp.Quit()
             CerrarCOM(xlApp)
             xlLibro = Nothing
             xlhoja = Nothing
@@ -262,7 +261,7 @@ Partial Public Class EntradaAlbaranes
                 ' A blank barcode gets a 13-character timestamp, 6 date digits plus 7
                 ' fractional-second digits.
                 If Trim(FechaL) = "" Then
-                    FechaL = Format(Now, "yyMMddfffffff")
+                    FechaL = GenerarCodigoBarras()
                 End If
                 Cantidad = xlhoja.Cells(Fila, 6).value
 
@@ -321,13 +320,13 @@ Partial Public Class EntradaAlbaranes
 
 
         Catch ex As OutOfMemoryException
-            Exit Sub
+            MessageBox.Show(ex.Message & " fila :" & Fila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Fila)
 
         Finally
             ' Releases Excel whether the import finished, failed or ran out of memory.
-            xlApp.Quit()
+            If xlApp IsNot Nothing Then xlApp.Quit()
             CerrarCOM(xlApp)
             xlLibro = Nothing
             xlhoja = Nothing
