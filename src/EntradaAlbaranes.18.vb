@@ -88,7 +88,7 @@ Partial Public Class EntradaAlbaranes
                 referencia = oHoja.Cells(i, 7).value
                 ' A blank reference is replaced by a timestamp: six date digits plus seven
                 ' fraction-of-second digits, 13 characters in all.
-                If Trim(referencia) = "" Then referencia = Format(Now, "yyMMddfffffff")
+                If Trim(referencia) = "" Then referencia = GenerarCodigoBarras()
 
                 ' Thousands commas are removed, CInt rounds, and Abs drops the sign. For example,
                 ' "-1,200" becomes 1200, which is written as cantidad.
@@ -150,7 +150,7 @@ Partial Public Class EntradaAlbaranes
 
         Catch ex1 As OutOfMemoryException
             'Control de Errores
-
+            MessageBox.Show(ex1.Message & " fila :" & i)
         Catch ex As Exception
             ' i is the sheet row that failed. Every row before it has already been saved and
             ' listed.
@@ -160,7 +160,7 @@ Partial Public Class EntradaAlbaranes
 
             ' Runs on success and on error, so the hidden Excel process is closed and its COM
             ' references released.
-            oExcel.Quit()
+            If oExcel IsNot Nothing Then oExcel.Quit()
             CerrarCOM(oExcel)
             oLibros = Nothing : oHoja = Nothing
             oExcel = Nothing
@@ -245,7 +245,7 @@ Partial Public Class EntradaAlbaranes
                 categoria_padre = Replace(categoria_padre, """", "´")
 
                 referencia = oHoja.Cells(i, 2).value
-                If Trim(referencia) = "" Then referencia = Format(Now, "yyMMddfffffff")
+                If Trim(referencia) = "" Then referencia = GenerarCodigoBarras()
 
                 ' Quantity is taken from column K as it stands, with no comma removal or sign
                 ' change.
@@ -301,13 +301,13 @@ Partial Public Class EntradaAlbaranes
 
         Catch ex1 As OutOfMemoryException
             'Control de Errores
-
+            MessageBox.Show(ex1.Message & " fila :" & i)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & i)
 
         Finally
 
-            oExcel.Quit()
+            If oExcel IsNot Nothing Then oExcel.Quit()
             CerrarCOM(oExcel)
             oLibros = Nothing : oHoja = Nothing
             oExcel = Nothing
