@@ -88,7 +88,7 @@ Partial Public Class EntradaAlbaranes
                 modelo = xlHoja.Cells(i, 10).value
                 ' An empty model gets a timestamp code of 2+2+2+7 = 13 digits (year, month, day,
                 ' fraction of second), the same length as an EAN-13.
-                If Trim(modelo) = "" Then modelo = Format(Now(), "yyMMddfffffff")
+                If Trim(modelo) = "" Then modelo = GenerarCodigoBarras()
                 'cantidad
                 cantidad = xlHoja.Cells(i, 7).value
                 'pvp
@@ -166,7 +166,7 @@ Partial Public Class EntradaAlbaranes
             lblProgreso.Text = "Productos preparados correctamente"
             System.Windows.Forms.Application.DoEvents()
         Catch ex1 As OutOfMemoryException
-            ' An out-of-memory error ends the import without any message.
+            MessageBox.Show(ex1.Message & " fila :" & CStr(i))
             Exit Sub
         Catch ex As Exception
             ' Any other failure stops the import at row i. Rows already inserted are not undone
@@ -176,7 +176,7 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' Runs after success and after either Catch, so Excel is quit and its references
             ' released whenever the import ends.
-            xlapp.Quit()
+            If xlapp IsNot Nothing Then xlapp.Quit()
             CerrarCOM(xlapp)
             xlDoc = Nothing
             xlHoja = Nothing
@@ -268,7 +268,7 @@ Partial Public Class EntradaAlbaranes
                 'codigo modelo
                 modelo = xlHoja.Cells(i, 4).value
                 ' An empty model becomes a 13-digit timestamp, as for Asics.
-                If Trim(modelo) = "" Then modelo = Format(Now(), "yyMMddfffffff")
+                If Trim(modelo) = "" Then modelo = GenerarCodigoBarras()
                 'cantidad
                 cantidad = xlHoja.Cells(i, 8).value
                 'pvp
@@ -344,12 +344,13 @@ SalirCiclo:
             lblProgreso.Text = "Productos preparados correctamente"
             System.Windows.Forms.Application.DoEvents()
         Catch ex1 As OutOfMemoryException
+            MessageBox.Show(ex1.Message & " fila :" & CStr(i))
             Exit Sub
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & CStr(i))
             Exit Sub
         Finally
-            xlapp.Quit()
+            If xlapp IsNot Nothing Then xlapp.Quit()
             CerrarCOM(xlapp)
             xlDoc = Nothing
             xlHoja = Nothing
