@@ -150,11 +150,9 @@ Partial Module Mod_Excel
         Exit Sub
 
 L0:
-        ' A type mismatch (error 13), such as a null text column passed to Replace, ends the
-        ' export without a message. Rows already written stay in the file.
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
-        End If
+        ' Any error, such as a null text column passed to Replace, ends the export with a
+        ' message. Rows already written stay in the file.
+        MsgBox(Err.Description & " " & Err.Number)
         If StringWriter IsNot Nothing Then
             StringWriter.Close()
         End If
