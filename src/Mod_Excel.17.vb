@@ -204,16 +204,15 @@ Partial Module Mod_Excel
 
         ArchivoCSV.Close()
         ArchivoCSV = Nothing
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
         Exit Sub
         '******************************************************
 VarErr:
-        ' Error 13 is the VB type-mismatch error; it ends the export without a message, while
-        ' every other error is shown with its number.
-        If Err.Number <> 13 Then MsgBox(Err.Description & " " & CStr(Err.Number))
-        ArchivoCSV.Close()
+        ' Every error is shown with its number.
+        MsgBox(Err.Description & " " & CStr(Err.Number))
+        If ArchivoCSV IsNot Nothing Then ArchivoCSV.Close()
         ArchivoCSV = Nothing
-        Tickets.Cursor = Cursors.Default
+        ImportarDatos.Cursor = Cursors.Default
 
     End Sub
 
