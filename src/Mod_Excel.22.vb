@@ -87,11 +87,8 @@ Partial Module Mod_Excel
         Return
 
 L0:
-        ' Error 13 closes the file without showing a message.
-        If Err.Number <> 13 Then
-            MsgBox(Err.Description & " " & Err.Number)
-        End If
-        SwCombinaciones.Close()
+        MsgBox(Err.Description & " " & Err.Number)
+        If SwCombinaciones IsNot Nothing Then SwCombinaciones.Close()
         SwCombinaciones = Nothing
         ImportarDatos.Cursor = Cursors.Default
     End Sub
@@ -144,6 +141,7 @@ L0:
             MessageBox.Show("Grabación concluida", "Terminado", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As OutOfMemoryException
+            MessageBox.Show(ex.Message & " fila :" & nFila)
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & nFila)
         Finally
