@@ -273,11 +273,18 @@ Err:
        
         ' The grid is cleared first, because the rows below are appended after RowCount.
         Limpiar_Pantalla()
+        Dim Identificador As String = lvPrestamos.SelectedItems.Item(0).Text
+        Dim Comprobado As Double
 
         ' Backslashes and quotes are doubled so the identifier stays inside the SQL string
         ' literal.
-        DR = DATOS_TABLA("SELECT * FROM tpv_prestamos WHERE Tienda= '" & nTienda & "' AND Identificador= '" & Replace(Replace(lvPrestamos.SelectedItems.Item(0).Text, "\", "\\"), "'", "''") & "' ORDER BY Orden")
+        DR = DATOS_TABLA("SELECT * FROM tpv_prestamos WHERE Tienda= '" & nTienda & "' AND Identificador= '" & Replace(Replace(Identificador, "\", "\\"), "'", "''") & "' ORDER BY Orden")
         If DR.Tables(0).Rows.Count > 0 Then
+            ' Every stored number is parsed once before any row is added, so a bad row stops the
+            ' load before the grid or the stock is touched.
+            For Each Reg In DR.Tables(0).Rows
+                Comprobado = Double.Parse(Reg("Grid3")) + Double.Parse(Reg("Grid4")) + Integer.Parse(Reg("Grid5")) + Double.Parse(Reg("Grid6")) + Integer.Parse(Reg("CodCliente"))
+            Next
             For Each Reg In DR.Tables(0).Rows
                 
                 ' The photo and stock label are refreshed per row, so the last line's values stay
@@ -331,11 +338,11 @@ Err:
         PanelPrestamos.Visible = False
 
         ' The loan rows are deleted only after every row has loaded. This stops the same loan, and
-        ' its stock reversal, from being applied twice. On an error the rows stay saved, but the
-        ' rows already loaded have had their stock adjusted.
+        ' its stock reversal, from being applied twice.
         dbCommand.Parameters.Clear()
-        dbCommand.CommandText = "DELETE FROM tpv_prestamos WHERE Identificador= ?"
-        dbCommand.Parameters.AddWithValue("Identificador", lvPrestamos.SelectedItems.Item(0).Text)
+        dbCommand.CommandText = "DELETE FROM tpv_prestamos WHERE Tienda= ? AND Identificador= ?"
+        dbCommand.Parameters.AddWithValue("Tienda", nTienda)
+        dbCommand.Parameters.AddWithValue("Identificador", Identificador)
         dbCommand.ExecuteNonQuery()
         dbCommand.Parameters.Clear()
 
