@@ -118,8 +118,10 @@ Partial Public Class Ventas
 
     End Sub
     Sub Foto_Venta(ByVal vBarras As String)
+        Dim Vieja As Image = Me.Foto_articulo.Image
         On Error GoTo MyError
         Me.Foto_articulo.Image = System.Drawing.Image.FromFile("C:\EvvoLin\LorroRex\Imagenes\" & vBarras & ".jpg")
+        If Vieja IsNot Nothing Then Vieja.Dispose()
 
         Exit Sub
 
@@ -128,6 +130,7 @@ MyError:
         ' error is shown. Both cases fall back to sin_imagen.jpg.
         If Err.Number <> 53 Then MsgBox(Err.Description & " " & Err.Number)
         Me.Foto_articulo.Image = System.Drawing.Image.FromFile(IO.Path.Combine(Application.StartupPath, "sin_imagen.jpg"))
+        If Vieja IsNot Nothing Then Vieja.Dispose()
 
     End Sub
 
