@@ -139,6 +139,11 @@ Partial Module Mod_Funciones
                         vCategoria(iRow, 2) = "0"
                         iRow += 1
                     Next
+                Else
+                    ReDim vCategoria(0, 2)
+                    vCategoria(0, 0) = ""
+                    vCategoria(0, 1) = "0"
+                    vCategoria(0, 2) = "0"
                 End If
 
                 Rs = Nothing
@@ -311,9 +316,9 @@ Partial Module Mod_Funciones
                 vTxt.writeline(" ")
 
                 vTxt.writeline("EFECTIVO       " & Format(Efectivo, Formato2mil))
-                ' vPos is the amount offered as the till movement. It stays as cash sales unless
-                ' cash refunds are printed below, which replace it with cash minus cash refunds.
-                vPos = Efectivo
+                ' vPos is the amount offered as the till movement: cash sales minus cash refunds,
+                ' whether or not the refunds are printed below.
+                vPos = Efectivo - EfectivoDev
                 vTxt.writeline("TARJETA        " & Format(Tarjeta, Formato2mil))
                 If Paypal <> 0 Then vTxt.writeline("PAYPAL         " & Format(Paypal, Formato2mil))
                 vTxt.writeline(" ")
@@ -377,6 +382,8 @@ Partial Module Mod_Funciones
                     dbCommand.ExecuteNonQuery()
                 End If
 
+                vTxt.Close()
+                vTxt = Nothing
                 Process.Start(Archivo)
             End With
         Catch ex As Exception
@@ -385,7 +392,7 @@ Partial Module Mod_Funciones
             vParam = Nothing
             Rs = Nothing
             ' The file is closed even after an error, which leaves a partial report.
-            vTxt.Close()
+            If vTxt IsNot Nothing Then vTxt.Close()
         End Try
     End Sub
 End Module
