@@ -60,8 +60,8 @@ Partial Public Class EntradaAlbaranes
             Do
                 ' Column 7 (colour) marks a line. A single blank row is skipped, and two blank
                 ' rows in a row end the import.
-                If xHoja.Cells(fila, 7).value = "" Then
-                    If xHoja.Cells(fila + 1, 7).value <> "" Then
+                If Convert.ToString(xHoja.Cells(fila, 7).value) = "" Then
+                    If Convert.ToString(xHoja.Cells(fila + 1, 7).value) <> "" Then
                         ' Jumping to fin skips colorearListView, so the list is only coloured when
                         ' the loop runs out at the 60000-row cap.
                         GoTo siguiente
@@ -256,8 +256,8 @@ fin:
             Do
                 ' A single blank colour cell skips the row. Two in a row end the import and skip
                 ' colorearListView.
-                If xHoja.Cells(fila, 7).value = "" Then
-                    If xHoja.Cells(fila + 1, 7).value <> "" Then
+                If Convert.ToString(xHoja.Cells(fila, 7).value) = "" Then
+                    If Convert.ToString(xHoja.Cells(fila + 1, 7).value) <> "" Then
                         GoTo siguiente
                     Else
                         GoTo fin
