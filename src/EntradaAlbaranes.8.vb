@@ -66,6 +66,7 @@ Partial Public Class EntradaAlbaranes
                         dbCommand.CommandText = "DELETE FROM tpv_mayoral_precios"
                         dbCommand.ExecuteNonQuery()
                         Guardar_PVPMayoral(lblRutaPrecios.Text)
+                        If lblProgreso.Text <> "Precios preparados correctamente" Then Exit Sub
                     Else
                         FlagPregunta = False
                     End If
@@ -78,9 +79,9 @@ Partial Public Class EntradaAlbaranes
                 dbCommand.CommandText = "DELETE FROM tpv_mayoral_productos"
                 dbCommand.ExecuteNonQuery()
                 Guardar_ArticulosMayoral(lblRutaProductos.Text)
-                ' The success text is set as soon as the loader returns. There is no error
-                ' handling here, so if the loader throws, the exception leaves this handler with
-                ' the label still showing the preparing message.
+                ' A loader that stopped on an error has shown it and left its progress text, so
+                ' the import ends here without reporting success or creating the products.
+                If lblProgreso.Text <> "Artículos preparados correctamente" Then Exit Sub
                 lblProgreso.Text = "Todas las operaciones han sido realizadas con éxito"
                 Application.DoEvents()
 
