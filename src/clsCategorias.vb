@@ -121,9 +121,9 @@ Public Class clsCategorias
 
       dbCommand.ExecuteNonQuery()
     Catch ex As Exception
-      ' Failures end in a message box, never an exception; these two codes are shown as a
-      ' duplicate record.
-      If Err.Number = 23000 Or Err.Number = 5 Then
+      ' Failures end in a message box, never an exception; a duplicate key (SQL state 23000) is
+      ' shown as a duplicate record.
+      If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
         MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
       Else
