@@ -122,11 +122,12 @@ Public Class clsUsuarios
             dbCommand.ExecuteNonQuery()
             dbCommand.Parameters.Clear()
         Catch ex As Exception
-            If Err.Number = 23000 Or Err.Number = 5 Then
+            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
+            Throw
         End Try
     End Sub
 
