@@ -105,16 +105,16 @@ Public Class clsVendedores
             dbCommand.CommandText = "INSERT INTO tpv_vendedores SET " & "Codigo='" & TextoSQL(m_Codigo) & "'"
             dbCommand.ExecuteNonQuery()
         Catch Excepcio As Exception
-            ' Error numbers 23000 and 5 get the duplicate message, and anything else gets the
-            ' generic one. In both cases the method returns without throwing, so the caller cannot
-            ' tell that nothing was saved.
-            If Err.Number = 23000 Or Err.Number = 5 Then
+            ' A duplicate key (SQL state 23000) gets the duplicate message, and anything else gets
+            ' the generic one. In both cases the error is then passed on, so the caller knows that
+            ' nothing was saved.
+            If TypeOf Excepcio Is Odbc.OdbcException AndAlso CType(Excepcio, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
             dbTrans.Rollback()
-            Exit Sub
+            Throw
         Finally
         End Try
 
