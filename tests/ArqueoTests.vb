@@ -108,4 +108,24 @@ Public Class ArqueoTests
         Assert.Equal(Motivo, MovimientoGuardado())
     End Sub
 
+    <Fact>
+    Public Sub ElArqueoSinCategoriasSeImprimeIgual()
+        Preparar()
+        SQL("DELETE FROM tpv_categorias")
+        Dim inicio = Arqueo(Function(e) e.rdResumenCaja, DialogResult.Yes, DialogResult.Yes)
+        Assert.Equal({Imprimir, Movimiento}, Mensajes.ToArray())
+        Assert.Contains("2 TICKETS 100,00 1-2 INTERVALO 70,00 EFECTIVO", Impreso(inicio))
+    End Sub
+
+    <Fact>
+    Public Sub ElMovimientoDelArqueoResumidoDescuentaElEfectivoDevueltoAunqueLosValesIgualenLasDevoluciones()
+        Preparar()
+        ' Una devolución de 20 en efectivo y un vale de 20 del mismo día: el bloque de devoluciones no se imprime.
+        SQL("INSERT INTO tpv_tickets SET CodigoBarras='T3',Ticket=3,Fecha=CURDATE(),Hora='13:00',Vendedor='1',Total=-20,Efectivo=-20,Tienda='TIENDA1',Caja='1'",
+            "INSERT INTO tpv_vales SET CodigoBarras='V1',Vale=1,Fecha=CURDATE(),Total=20,TotalOriginal=20,Tienda='TIENDA1',Caja='1'")
+        Arqueo(Function(e) e.rdResumenCajaResumido, DialogResult.Yes, DialogResult.Yes)
+        Assert.Equal({ImprimirResumido, Movimiento}, Mensajes.ToArray())
+        Assert.Equal(Motivo.Replace("70.00", "50.00"), MovimientoGuardado())
+    End Sub
+
 End Class

@@ -5,6 +5,55 @@ Imports Excel = Microsoft.Office.Interop.Excel
 
 Public Class EntradaAlbaranesTests
 
+    <Fact>
+    Public Sub ImportaMayoralSaltandoLasLineasEnBlanco()
+        BaseLimpia()
+        Dim pvp = Texto("mayoral3", "PVP1.txt", "09999 OTRO      0001000", "", "01234 MAYORAL   0002995")
+        Dim albaran = Texto("mayoral3", "AL0003.txt", "", LineaMayoral)
+        EnEntrada(Sub(f)
+                      f.ImportaciónMayoralToolStripMenuItem.PerformClick()
+                      Responder(Archivo(pvp))
+                      f.btnPrecios.PerformClick()
+                      Responder(Archivo(albaran))
+                      f.btnProductos.PerformClick()
+                      Responder(DialogResult.Yes)
+                      f.btnImportar.PerformClick()
+                  End Sub)
+        Assert.Equal("Mayoral|AL0003|8400000000307|1234|Conjunto|12.50|29.95|2|Marino|6M|Baby niño", Lineas())
+    End Sub
+
+    <Fact>
+    Public Sub ImportaPepeJeansSinPvpComoCeroYConReferenciaNumerica()
+        BaseLimpia()
+        Dim ruta = Libro("pepe0.xls", {2, 1, "PJ2", 2, "Vaquero", 4, "Azul", 5, "32", 6, "8400000000413", 7, 3, 8, 30},
+                                      {3, 1, 40512, 2, "Vaquero", 4, "Azul", 5, "34", 6, "8400000000444", 7, 1, 8, 30, 9, 79.95})
+        Assert.Equal(2, Importar(Function(f) f.ImportaciónPepeJeansToolStripMenuItem, ruta, False))
+        Assert.Equal("Pepe Jeans|pepe0|8400000000413|PJ2|Vaquero|30.00|0.00|3|Azul|32|Pepe Jeans;" &
+                     "Pepe Jeans|pepe0|8400000000444|40512|Vaquero|30.00|79.95|1|Azul|34|Pepe Jeans", Lineas())
+    End Sub
+
+    <Fact>
+    Public Sub VerAlbaranMuestraElNumeroEscrito()
+        BaseLimpia()
+        Dim ruta = Libro("ver.xls", {2, 1, "VA1", 2, "Blanco", 3, "Sábana", 4, "135", 5, "8400000000420", 6, 2, 7, 14, 8, 32})
+        EnEntrada(Sub(f)
+                      Importar(f, Function(e) e.ImportaciónSeibeToolStripMenuItem, ruta, False)
+                      f.TextBoxExt_01.Text = "ver"
+                      f.btnVerAlbaran.PerformClick()
+                      Assert.Equal(1, f.ListView1.Items.Count)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ActualizaElPvpDeUnProductoSinCombinaciones()
+        BaseLimpia()
+        Producto(8, "8400000000437", "PV2", "Gorra", 1)
+        Dim ruta = Libro("pvp2.xls", {2, 1, "PV2", 2, 14.5})
+        Importar(Function(f) f.ActualizarPVPYCosteToolStripMenuItem, ruta, False)
+        Assert.Equal("14.500", Valor("SELECT CONCAT(precio) FROM tpv_productos WHERE id=8"))
+    End Sub
+
+
     ''' <summary>Libro de una hoja en la carpeta de estas pruebas; cada fila: su número y pares columna, valor.</summary>
     Private Shared Function Libro(nombre As String, ParamArray filas As Object()()) As String
         Dim ruta = IO.Path.Combine(Texto("", ""), nombre)
@@ -505,6 +554,31 @@ Public Class EntradaAlbaranesTests
         Assert.True(vacia)
         Assert.NotSame(primera, nueva)
         Assert.Equal(0, LorroRex.FlagReentrada)
+    End Sub
+
+    <Fact>
+    Public Sub ImportaAlbaranDeNikeConCodigoDeBarrasCorto()
+        BaseLimpia()
+        Dim ruta = Libro("nikecorto.xls", {2, 1, "x", 2, "42", 3, "x", 7, "NK1", 12, 121, 18, 1, 20, "Zapatilla", 22, "Negro"})
+        Assert.Equal(1, Importar(Function(f) f.ImportaciónNikeToolStripMenuItem, ruta, False))
+        Assert.Matches("^Nike\|nikecorto\|\d{13}\|NK1\|Zapatilla\|", Lineas())
+    End Sub
+
+    <Fact>
+    Public Sub ImportaAlbaranDeTucTucConCodigoDeBarrasNumerico()
+        BaseLimpia()
+        Dim ruta = Libro("tuctucnum.xls", {2, 1, 8400000000246.0, 2, "TT1", 4, "Peto", 6, "Amarillo", 7, "12M", 8, 11, 9, 26})
+        Assert.Equal(1, Importar(Function(f) f.ImportaciónTucTucToolStripMenuItem, ruta, False))
+        Assert.Equal("Tuc Tuc|tuctucnum|8400000000246|TT1|Peto|11.00|26.00|1|Amarillo|12M|Tuc Tuc", Lineas())
+    End Sub
+
+    <Fact>
+    Public Sub VaciaLasLineasEnBlancoDelArchivo()
+        BaseLimpia()
+        Dim ruta = Libro("vaciar.xls", {1, 1, "a"}, {4, 1, "b"}, {5, 1, "c"})
+        Importar(Function(f) f.VaciarLíneasEnBlancoToolStripMenuItem, ruta, False)
+        Dim hoja = New Excel.Application().Workbooks.Open(ruta).Worksheets(1)
+        Assert.Equal("a|b|c|", hoja.Cells(1, 1).value & "|" & hoja.Cells(2, 1).value & "|" & hoja.Cells(3, 1).value & "|" & hoja.Cells(4, 1).value)
     End Sub
 
 End Class

@@ -104,6 +104,19 @@ Public Class EstadisticasTests
     End Sub
 
     <Fact>
+    Public Sub LaEstadisticaPorFamiliaSaleConUnApostrofoEnLaTienda()
+        BaseLimpia()
+        Datos()
+        Consola("mysql", "-uroot " & BD, "INSERT INTO tpv_tiendas (nombre) VALUES ('D''ANA'); UPDATE tpv_tickets_lineas SET Tienda='D''ANA';")
+        UtilidadesTests.Estadisticas(Sub(e)
+                                         e.cbTiendas.SelectedIndex = e.cbTiendas.Items.IndexOf("D'ANA")
+                                         e.rdFamilia.Checked = True
+                                         e.btnAceptar.PerformClick()
+                                     End Sub)
+        Assert.Equal("Creación de hoja excel concluida", Mensajes.LastOrDefault())
+    End Sub
+
+    <Fact>
     Public Sub LaEstadisticaPorAtributoAgrupaLasLineasPorCombinacion()
         BaseLimpia()
         Datos()

@@ -74,6 +74,24 @@ Public Class FicherosTests
     End Sub
 
     <Fact>
+    Public Sub UnClienteConCodigoRepetidoNoImpideGuardarElSiguiente()
+        BaseConParametros()
+        SQL("INSERT INTO tpv_clientes (Codigo, Nombre, FormaPago, TipoIva) VALUES (7, 'Luis Gil', '00', 1)")
+        EnPantalla(Of LorroRex.Clientes)(Function(c) c.ClientesToolStripMenuItem,
+            Sub(f)
+                f.btnNueva.PerformClick()
+                f.TextBoxExt_00.Text = "000007"
+                f.TextBoxExt_01.Text = "12345678Z"
+                f.TextBoxExt_02.Text = "Ana Pérez"
+                f.btnGuardar.PerformClick()
+                f.TextBoxExt_00.Text = "000008"
+                f.btnGuardar.PerformClick()
+            End Sub)
+        Assert.Equal({"Registro duplicado cliente : 000007"}, Mensajes.ToArray())
+        Assert.Equal("7=Luis Gil,8=Ana Pérez", Valor("SELECT GROUP_CONCAT(CONCAT(Codigo, '=', Nombre) ORDER BY Codigo) FROM tpv_clientes"))
+    End Sub
+
+    <Fact>
     Public Sub EnClientesIntroPasaAlCampoSiguienteYElCodigoTecleadoLeeElCliente()
         BaseConParametros()
         SQL("INSERT INTO tpv_clientes (Codigo, Nombre, FormaPago, TipoIva) VALUES (7, 'Luis Gil', '00', 1)")
@@ -141,6 +159,68 @@ Public Class FicherosTests
         Assert.Equal("Camiseta", nombre)
         Assert.Equal("12,50 €", talla)
         Assert.Equal(0L, CLng(Valor("SELECT (SELECT COUNT(*) FROM tpv_productos) + (SELECT COUNT(*) FROM tpv_productos_atributos) + (SELECT COUNT(*) FROM tpv_productos_combinacion)")))
+    End Sub
+
+    <Fact>
+    Public Sub LasCombinacionesDeTresGruposGuardanTodosSusAtributosYSeDuplicanEnteras()
+        BaseConParametros()
+        SQL("INSERT INTO tpv_atributos_grupos (id, nombre) VALUES (1, 'Color'), (2, 'Talla'), (3, 'Manga');" &
+            "INSERT INTO tpv_atributos (id, nombre) VALUES (1, 'Rojo'), (2, 'S'), (3, 'Corta'), (4, 'Larga');" &
+            "INSERT INTO tpv_atributos_enlace (id_atributo, id_atributos_grupos) VALUES (1, 1), (2, 2), (3, 3), (4, 3);" &
+            "INSERT INTO tpv_productos (id, ean13, nombre, IVA) VALUES (1, '8400000000017', 'Camiseta', 1)")
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+            Sub(f)
+                f.TextBoxExt_00.Focus()
+                Intro(f.TextBoxExt_00, "8400000000017")
+                f.TabControl.SelectedIndex = 2
+                f.btnAbrirGenerador.PerformClick()
+                For Each i In {1, 3, 5, 6}
+                    f.lvGenerador.Items(i).Selected = True
+                Next
+                f.btnGenerarCombinaciones.PerformClick()
+                Responder(DialogResult.Yes)
+                f.btnDuplicar.PerformClick()
+            End Sub)
+        ' Cada combinación, la original y la copia, con sus tres atributos.
+        Assert.Equal("original:Color: Rojo | Talla: S | Manga: Corta=3,original:Color: Rojo | Talla: S | Manga: Larga=3," &
+                     "copia:Color: Rojo | Talla: S | Manga: Corta=3,copia:Color: Rojo | Talla: S | Manga: Larga=3",
+                     Valor("SELECT GROUP_CONCAT(CONCAT(IF(PA.id_producto = 1, 'original', 'copia'), ':', PA.descripcion, '=', (SELECT COUNT(*) FROM tpv_productos_combinacion PC WHERE PC.id_combinacion = PA.id_combinacion)) ORDER BY PA.id_producto <> 1, PA.descripcion) FROM tpv_productos_atributos PA"))
+    End Sub
+
+    <Fact>
+    Public Sub BorrarUnaCombinacionNoTocaLaDeOtroProducto()
+        BaseConParametros()
+        SQL("INSERT INTO tpv_productos (id, ean13, nombre, IVA) VALUES (1, '8400000000017', 'Camiseta', 1), (2, '8400000000048', 'Falda', 1);" &
+            "INSERT INTO tpv_productos_atributos (id_producto, id_combinacion, descripcion, ean13, cantidad, precio) VALUES " &
+            "(1, 0, 'Talla: S', '8400000000024', 1, 10), (2, 0, 'Talla: M', '8400000000031', 1, 10)")
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+            Sub(f)
+                f.TextBoxExt_00.Focus()
+                Intro(f.TextBoxExt_00, "8400000000017")
+                f.TabControl.SelectedIndex = 2
+                Pulsar(f.lvAtributos, f.lvAtributos.Items(0))
+                Responder(DialogResult.Yes)
+                f.btnBorrarAtr.PerformClick()
+            End Sub)
+        Assert.Equal("2=8400000000031", Valor("SELECT GROUP_CONCAT(CONCAT(id_producto, '=', ean13)) FROM tpv_productos_atributos"))
+    End Sub
+
+    <Fact>
+    Public Sub UnProductoLeidoPorElCodigoDeSuCombinacionGuardaLosCambios()
+        BaseConParametros()
+        SQL("INSERT INTO tpv_productos (id, ean13, nombre, IVA, precio, cantidad) VALUES (5, '8400000000017', 'Camiseta', 1, 12.5, 4)",
+            "INSERT INTO tpv_productos_atributos (id_producto, id_combinacion, descripcion, ean13, cantidad, precio) VALUES (5, 1, 'Talla: S', '8400000000024', 3, 12.5)")
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+            Sub(f)
+                f.TextBoxExt_00.Focus()
+                Intro(f.TextBoxExt_00, "8400000000024")
+                f.TextBoxExt_01.Text = "Camiseta larga"
+                f.CurrencyTextBox_01.Focus()
+                f.CurrencyTextBox_01.Text = "14,00"
+                f.btnGuardar.PerformClick()
+            End Sub)
+        ' El nombre es del producto; el precio leído y guardado, de la combinación.
+        Assert.Equal("Camiseta larga 12.500 4|14.000 3", Valor("SELECT CONCAT(P.nombre, ' ', P.precio, ' ', P.cantidad, '|', A.precio, ' ', A.cantidad) FROM tpv_productos P JOIN tpv_productos_atributos A ON A.id_producto = P.id"))
     End Sub
 
     <Fact>
@@ -234,6 +314,22 @@ Public Class FicherosTests
     End Sub
 
     <Fact>
+    Public Sub EliminarTrasPulsarNuevaNoBorraLaCategoriaLeida()
+        BaseConParametros()
+        EnPantalla(Of LorroRex.Familias)(Function(c) c.FamiliasToolStripMenuItem,
+            Sub(f)
+                f.btnNueva.PerformClick()
+                f.TextBoxExt_01.Text = "Hogar"
+                f.btnGuardar.PerformClick()
+                Pulsar(f.ListView1, f.ListView1.Items(0))
+                f.btnNueva.PerformClick()
+                Responder(DialogResult.Yes)
+                f.btnEliminar.PerformClick()
+            End Sub)
+        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_categorias WHERE nombre='Hogar'")))
+    End Sub
+
+    <Fact>
     Public Sub LosGruposDeAtributosYSusValoresSeAnadenYBorran()
         BaseConParametros()
         EnPantalla(Of LorroRex.Atributos)(Function(c) c.AtributosToolStripMenuItem,
@@ -306,6 +402,25 @@ Public Class FicherosTests
     End Sub
 
     <Fact>
+    Public Sub UnProveedorSinFormaDePagoConocidaNoSeGuardaConLaDelAnterior()
+        BaseConParametros()
+        SQL("INSERT INTO tpv_proveedores (Codigo, Nif, Nombre, FormaPago) VALUES (1, 'B12345678', 'Alfa', '02'), (2, 'B12345678', 'Beta', '09')")
+        EnPantalla(Of LorroRex.Proveedores)(Function(c) c.ProveedoresToolStripMenuItem,
+            Sub(f)
+                f.TabControlAdv1.SelectedTab = f.TabPageAdv3
+                f.cbSelector.SelectedItem = "Contenga"
+                f.cbCampo.SelectedItem = "Nombre"
+                f.TextBoxExt_21.Text = "a"
+                f.btnBuscar.PerformClick()
+                Pulsar(f.ListView1, f.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text.EndsWith("1")))
+                Pulsar(f.ListView1, f.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text.EndsWith("2")))
+                f.btnGuardar.PerformClick()
+            End Sub)
+        Assert.Equal({"Forma de pago NO definida", "Falta seleccionar la forma de pago : 2"}, Mensajes.ToArray())
+        Assert.Equal("09", Valor("SELECT FormaPago FROM tpv_proveedores WHERE Codigo=2"))
+    End Sub
+
+    <Fact>
     Public Sub UnVendedorSeGuardaConSuVariable()
         BaseConParametros()
         EnPantalla(Of LorroRex.Vendedores)(Function(c) c.VendedoresToolStripMenuItem,
@@ -363,6 +478,20 @@ Public Class FicherosTests
                        Next
                    End Sub)
         Assert.Equal({"1:TrueTrueFalseTrue", "2:FalseTrueTrueFalse", "3:TrueFalseTrueTrue", "4:FalseTrueTrueTrue"}, menus.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub UnUsuarioSinTipoNoSeGuarda()
+        BaseConParametros()
+        EnPantalla(Of LorroRex.Usuarios)(Function(c) c.UsuariosToolStripMenuItem,
+            Sub(f)
+                f.btnNueva.PerformClick()
+                f.TextBoxExt_00.Text = "Eva"
+                f.TextBoxExt_01.Text = "clave"
+                f.btnGuardar.PerformClick()
+            End Sub)
+        Assert.Equal({"Seleccione un tipo de usuario"}, Mensajes.ToArray())
+        Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_usuarios WHERE nombre='Eva'")))
     End Sub
 
     <Fact>

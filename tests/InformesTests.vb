@@ -126,7 +126,8 @@ Public Class InformesTests
         MasVentas("INSERT INTO tpv_tiendas SET nombre='TIENDA2';INSERT INTO tpv_diarios SET Fecha='2020-01-01',Tienda='TIENDA1',TotalVentas=999;")
         UtilidadesTests.Pedir(Function(e) e.rdInformeDiario)
         Assert.Equal({"Operación realizada"}, Mensajes.ToArray())
-        Assert.Equal("1 TIENDA1 100.00 100.00 200.00 1 3 3 165.29;1 TIENDA2 45.00 0.00 45.00 9 9 1 37.19",
+        ' El neto es la suma de las bases de las líneas vendidas (tipo 0: sin impuesto); T3 y T9 no tienen líneas.
+        Assert.Equal("1 TIENDA1 100.00 100.00 200.00 1 3 3 100.00;1 TIENDA2 45.00 0.00 45.00 9 9 1 0.00",
                      Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',Fecha=CURDATE(),Tienda,VentasEfectivo,VentasTarjetas,TotalVentas,NTicketInicial,NTicketFinal,NTickets,TotalVentasNetas) ORDER BY Tienda SEPARATOR ';') FROM tpv_diarios"))
     End Sub
 

@@ -152,7 +152,7 @@ Public Class SincronizarTests
         Dim carpeta = CarpetaPrograma("Imagenes")
         Dim servidor = TiendaWeb()
         Try
-            SQL("UPDATE ps_product_lang SET description='Larga',meta_keywords=''",
+            SQL("UPDATE ps_product_lang SET description='Larga',meta_keywords=''", "UPDATE ps_product_attribute SET price=2",
                 "INSERT INTO ps_category_lang SET id_category=5,id_shop=1,id_lang=1,name='Camisas'",
                 "INSERT INTO ps_attribute_group_lang SET id_attribute_group=1,id_lang=1,name='Color'",
                 "INSERT INTO ps_attribute_lang SET id_attribute=10,id_lang=1,name='Rojo'",
@@ -170,7 +170,7 @@ Public Class SincronizarTests
             servidor.Kill()
         End Try
         Assert.Equal("1|8400000000017|Camisa|12.100|5|3|1|4|C1|Larga|Camisa", Valor("SELECT CONCAT_WS('|',id,ean13,nombre,precio,categoria,proveedor,IVA,cantidad,referencia,descripcion,etiquetas) FROM tpv_productos"))
-        Assert.Equal("11|8400000000024| Color: Rojo|2|12.100", Valor("SELECT CONCAT_WS('|',id_combinacion,ean13,descripcion,cantidad,precio) FROM tpv_productos_atributos"))
+        Assert.Equal("11|8400000000024| Color: Rojo|2|14.520", Valor("SELECT CONCAT_WS('|',id_combinacion,ean13,descripcion,cantidad,precio) FROM tpv_productos_atributos"))
         Assert.Equal("11:10:1", Valor("SELECT CONCAT_WS(':',id_combinacion,id_atributo,id_gatributo) FROM tpv_productos_combinacion"))
         Assert.Equal("Ana Pérez Camisas Color Marca Rojo", Lista("SELECT nombre x FROM tpv_categorias UNION ALL SELECT nombre FROM tpv_atributos_grupos UNION ALL SELECT nombre FROM tpv_atributos UNION ALL SELECT Nombre FROM tpv_clientes UNION ALL SELECT nombre FROM tpv_marcas"))
         Assert.Equal(21D, CDec(Valor("SELECT TipoIva1 FROM tpv_parametros")))
@@ -228,7 +228,7 @@ Public Class SincronizarTests
             "INSERT INTO ps_category_product SET id_category=2,id_product=1")
         Menu(Function(c) c.ActualizarLasCategoríasEnPrestashopToolStripMenuItem, DialogResult.Yes)
         Assert.Equal("3 3", Lista("SELECT id_category_default x FROM ps_product UNION ALL SELECT id_category_default FROM ps_product_shop"))
-        Assert.Equal("0 1 3", Lista("SELECT id_category x FROM ps_category_product WHERE id_product=1"))
+        Assert.Equal("1 3", Lista("SELECT id_category x FROM ps_category_product WHERE id_product=1"))
     End Sub
 
     <Fact>
@@ -388,9 +388,9 @@ Public Class SincronizarTests
         Producto(1, "840000000001", "R1", combinaciones:={"Color: Rojo | Talla: M"})
         SQL("INSERT INTO tpv_atributos_grupos (id,nombre) VALUES (1,'Color'),(2,'Talla')", "INSERT INTO tpv_atributos (id,nombre) VALUES (1,'Rojo'),(2,'M')",
             "INSERT INTO tpv_atributos_enlace (id_atributo,id_atributos_grupos) VALUES (1,1),(2,2)",
-            "INSERT INTO tpv_productos_combinacion (id_combinacion,id_atributo,id_gatributo) VALUES (11,1,1),(11,2,1)")
+            "INSERT INTO tpv_productos_combinacion (id_combinacion,id_atributo,id_gatributo) VALUES (11,1,1),(11,2,1),(21,1,1),(21,2,1)")
         Menu(Function(c) c.RepararCombinacionesToolStripMenuItem1, DialogResult.Yes)
-        Assert.Equal("11:1:1 11:2:2", Lista("SELECT CONCAT_WS(':',id_combinacion,id_atributo,id_gatributo) x FROM tpv_productos_combinacion"))
+        Assert.Equal("11:1:1 11:2:2 21:1:1 21:2:1", Lista("SELECT CONCAT_WS(':',id_combinacion,id_atributo,id_gatributo) x FROM tpv_productos_combinacion"))
     End Sub
 
     <Fact>
@@ -398,11 +398,12 @@ Public Class SincronizarTests
         BaseLimpia()
         Producto(1, "840000000001", "R1", "10.50", combinaciones:={"Color: Azul | Talla: S", "Color: Rojo | Talla: S"})
         Producto(2, "840000000002", "R2", "7.99")
+        Producto(3, "840000000003", "R3", "0.50")
         SQL("UPDATE tpv_productos_atributos SET precio=12.99 WHERE id_combinacion=12")
         Menu(Function(c) c.ColocarTodosLosPreciosConXx99ToolStripMenuItem, DialogResult.Yes)
-        Assert.Equal("11:9.990 12:12.990 1:9.990 2:7.990", Lista("SELECT CONCAT(id,':',precio) x FROM tpv_productos UNION ALL SELECT CONCAT(id_combinacion,':',precio) FROM tpv_productos_atributos"))
+        Assert.Equal("11:9.990 12:12.990 1:9.990 2:7.990 3:0.500", Lista("SELECT CONCAT(id,':',precio) x FROM tpv_productos UNION ALL SELECT CONCAT(id_combinacion,':',precio) FROM tpv_productos_atributos"))
         Menu(Function(c) c.RedondearPreciosQueTerminanConXx99ToolStripMenuItem, DialogResult.Yes)
-        Assert.Equal("11:10.000 12:13.000 1:10.000 2:8.000", Lista("SELECT CONCAT(id,':',precio) x FROM tpv_productos UNION ALL SELECT CONCAT(id_combinacion,':',precio) FROM tpv_productos_atributos"))
+        Assert.Equal("11:10.000 12:13.000 1:10.000 2:8.000 3:0.500", Lista("SELECT CONCAT(id,':',precio) x FROM tpv_productos UNION ALL SELECT CONCAT(id_combinacion,':',precio) FROM tpv_productos_atributos"))
     End Sub
 
     <Fact>

@@ -54,6 +54,23 @@ Public Class StockTests
     End Sub
 
     <Fact>
+    Public Sub LaGestionDeStockNoActualizaNiIntroduceUnProductoInexistente()
+        Datos()
+        Dim estado As String = Nothing
+        EnPantalla(Of Traspaso_Stock)(Function(c) c.TraspasoDeStockToolStripMenuItem,
+                                      Sub(f)
+                                          f.cbTiendasGestion.SelectedIndex = f.cbTiendasGestion.Items.IndexOf("TIENDA1")
+                                          f.txtBarrasGestion.Text = "999"
+                                          f.btnActualizar.PerformClick()
+                                          estado = f.lblNombreArticuloGestion.Text
+                                          f.btnIntroducirEnTienda.PerformClick()
+                                      End Sub)
+        Assert.Equal({"Producto inexistente en TIENDA1", "Producto inexistente"}, Mensajes.ToArray())
+        Assert.DoesNotContain("CORRECTA", estado)
+        Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_productos_tienda WHERE ean13='999'")))
+    End Sub
+
+    <Fact>
     Public Sub ElInventarioContadoSustituyeElStockDeLaTienda()
         Datos()
         SQL("INSERT INTO tpv_productos SET id=2,ean13='8400000000028',nombre='Falda',precio=9,descripcion='',descripcion_corta='',fotos=''",
@@ -204,6 +221,49 @@ Public Class StockTests
         Assert.Equal("1", Valor("SELECT GROUP_CONCAT(id) FROM tpv_productos"))
         Assert.Equal("TIENDA2", Valor("SELECT GROUP_CONCAT(tienda) FROM tpv_productos_tienda WHERE id=1"))
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_productos_tienda WHERE id=2")))
+    End Sub
+
+    <Fact>
+    Public Sub LosEan13DuplicadosMuestranCadaProductoYSoloLaTiendaQueLosRepite()
+        Datos()
+        SQL("INSERT INTO tpv_productos SET id=2,ean13='8400000000028',nombre='Falda',referencia='R2',categoria=2,descripcion='',descripcion_corta='',fotos=''",
+            "INSERT INTO tpv_productos_atributos (id_producto,id_combinacion,descripcion,ean13,cantidad,precio) VALUES " &
+            "(1,11,'Color: Azul','8400000000103',1,20),(2,12,'Color: Rojo','8400000000103',1,9)",
+            $"INSERT INTO tpv_productos_tienda SET id=1,ean13='{EAN}',nombre='Camisa',cantidad=1,categoria=1,tienda='TIENDA1'")
+        EnVentana(Of ProductosDesuso)(Function(c) c.ProductosEnDesusoYDuplicidadesToolStripMenuItem,
+                                      Sub(f)
+                                          f.btnEanDuplicado.PerformClick()
+                                          Dim filas = f.ListView1.Items.Cast(Of ListViewItem)()
+                                          Assert.Equal({"1:Camisa", "1:Camisa", "1:Camisa (Color: Azul)", "2:Falda (Color: Rojo)"},
+                                                       filas.Select(Function(i) i.SubItems(1).Text & ":" & i.SubItems(3).Text).OrderBy(Function(t) t).ToArray())
+                                          filas.First(Function(i) i.SubItems(3).Text.StartsWith("Falda")).Checked = True
+                                          Responder(DialogResult.Yes)
+                                          f.btnBorrar.PerformClick()
+                                      End Sub)
+        Assert.Equal("1", Valor("SELECT GROUP_CONCAT(id) FROM tpv_productos"))
+    End Sub
+
+    <Fact>
+    Public Sub DeDosTarasIgualesSeBorraSoloLaElegida()
+        Datos()
+        Dim hoy = Format(Now, "dd/MM/yyyy")
+        EnPantalla(Of Taras)(Function(c) c.TarasYDevolucionesToolStripMenuItem,
+                             Sub(f)
+                                 For i = 1 To 2
+                                     Intro(f.txtBarras, EAN)
+                                     f.Cantidad.DecimalValue = 1
+                                     f.btnInsertar.PerformClick()
+                                 Next
+                             End Sub)
+        EnPantalla(Of Taras)(Function(c) c.TarasYDevolucionesToolStripMenuItem,
+                             Sub(f)
+                                 f.cbTaras.SelectedIndex = f.cbTaras.Items.IndexOf(hoy)
+                                 f.btnVerTienda.PerformClick()
+                                 f.lvTaras.Items(0).Selected = True
+                                 f.btnBorrarProducto.PerformClick()
+                             End Sub)
+        Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_taras")))
+        Assert.Equal(4, CInt(Stock("TIENDA1")))
     End Sub
 
     <Fact>

@@ -190,6 +190,30 @@ Public Class UtilidadesTests
         Assert.Equal("8412345000000 Color: Azul | Talla: 6M 2;8412345000001 Color: Azul | Talla: 9M 3", Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',ean13,descripcion,cantidad) ORDER BY ean13 SEPARATOR ';') FROM tpv_productos_atributos"))
     End Sub
 
+    ''' <summary>Las líneas en blanco de los archivos de Mayoral se saltan, y un color en blanco no crea atributo.</summary>
+    <Fact>
+    Public Sub LasLineasEnBlancoDeMayoralNoCortanLaImportacion()
+        BaseLimpia()
+        Dim precios = IO.Path.GetTempFileName(), productos = IO.Path.GetTempFileName()
+        Dim linea = Function(talla As String, color As String, n As Integer) "71234   " & talla.PadRight(3) & "3  " & color.PadRight(10) & "PELELE RAYAS".PadRight(29) & "01250" & "841234500000" & n & "01" & "00002"
+        IO.File.WriteAllLines(precios, {"", "71234 PRECIO0001995"})
+        IO.File.WriteAllLines(productos, {linea("6M", "Azul", 0), "", linea("9M", "", 2)})
+        EnInterfaz(Sub()
+                       Dim c = Caratula()
+                       Responder(CType(Sub(f)
+                                           Dim d = CType(f, LorroRex.ImportarDatos)
+                                           d.lblRutaPrecios.Text = precios
+                                           d.lblRutaProductos.Text = productos
+                                           d.btnMayoral.PerformClick()
+                                           d.Close()
+                                       End Sub, Action(Of Form)), DialogResult.Yes, DialogResult.Yes)
+                       c.ImportaciónDeAlbaránDeMayoralToolStripMenuItem.PerformClick()
+                   End Sub)
+        Assert.Equal(19.95D, CDec(Valor("SELECT precio FROM tpv_productos WHERE referencia='71234'")))
+        Assert.Equal("8412345000000 Color: Azul | Talla: 6M;8412345000002 Talla: 9M", Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',ean13,descripcion) ORDER BY ean13 SEPARATOR ';') FROM tpv_productos_atributos"))
+        Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_atributos WHERE TRIM(nombre)=''")))
+    End Sub
+
     ''' <summary>Hoja1 sin cabeceras, nombre y móvil (número o texto); las filas con móvil o nombre erróneos se avisan y no entran.</summary>
     <Fact>
     Public Sub LaAgendaDeSmsSeImportaDeUnaHojaDeCalculo()

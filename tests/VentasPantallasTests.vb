@@ -257,6 +257,24 @@ Public Class VentasPantallasTests
     End Sub
 
     <Fact>
+    Public Sub SeDevuelveElAlquilerElegidoConElTecladoYNoElPulsadoAntes()
+        Preparar()
+        Alquiler()
+        Valor("INSERT INTO tpv_productos_alquilados SET BarrasTicket='T7', Ticket=7, Fecha=CURDATE(), Hora='10:00', HoraDevolucion='11:01', Cliente=7, CodigoBarras='" & Pantalon & "', Descripcion='PANTALON', PrecioVenta=20, Id=2, Id_combinacion=3, Tienda='TIENDA1', Caja='1'")
+        EnInterfaz(Sub() EnVentas(Sub(v)
+                                      v.btnAlquileres.PerformClick()
+                                      Dim a = Abierta(Of LorroRex.ProductosAlquilados)()
+                                      Elegir(a.ListView1, 0)
+                                      a.ListView1.Items(0).Selected = False
+                                      a.ListView1.Items(1).Selected = True
+                                      Responder(DialogResult.Yes)
+                                      a.btnDevolver.PerformClick()
+                                  End Sub))
+        Assert.Equal({"¿Está seguro que desea devolver el producto CAMISETA alquilado por LUIS PEREZ?"}, Mensajes.ToArray())
+        Assert.Equal("T7", Valor("SELECT GROUP_CONCAT(BarrasTicket) FROM tpv_productos_alquilados"))
+    End Sub
+
+    <Fact>
     Public Sub ElDetalleDeUnAlquilerAbreSuTicket()
         Preparar()
         Const Ticket = "LR151226114540669"
@@ -357,6 +375,26 @@ Public Class VentasPantallasTests
                                   End Sub))
         Assert.Equal({"¿Está seguro que desea eliminar la tarjeta con código TR2?"}, Mensajes.ToArray())
         Assert.Equal("TR3", Valor("SELECT GROUP_CONCAT(codigo) FROM tpv_tarjetas_regalo"))
+    End Sub
+
+    <Fact>
+    Public Sub SeBorraLaTarjetaRegaloElegidaConElTecladoYNoLaPulsadaAntes()
+        Preparar()
+        Valor("INSERT INTO tpv_tarjetas_regalo SET codigo='TR2', fecha_creacion=CURDATE(), valor=40, importe_inicial=40;" &
+              "INSERT INTO tpv_tarjetas_regalo SET codigo='TR3', fecha_creacion=CURDATE(), valor=5, importe_inicial=5")
+        EnInterfaz(Sub() EnVentas(Sub(v)
+                                      v.btn_Tarj_Regalo.PerformClick()
+                                      Dim t = Abierta(Of LorroRex.TarjetasRegalo)()
+                                      Esperar(Function() Not t.Timer1.Enabled)
+                                      Dim tr2 = t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR2")
+                                      Elegir(t.ListView1, tr2.Index)
+                                      tr2.Selected = False
+                                      t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR3").Selected = True
+                                      Responder(DialogResult.Yes)
+                                      t.btnBorrar.PerformClick()
+                                  End Sub))
+        Assert.Equal({"¿Está seguro que desea eliminar la tarjeta con código TR3?"}, Mensajes.ToArray())
+        Assert.Equal("TR2", Valor("SELECT GROUP_CONCAT(codigo) FROM tpv_tarjetas_regalo"))
     End Sub
 
     <Fact>

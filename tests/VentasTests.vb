@@ -134,6 +134,24 @@ Public Class VentasTests
     End Sub
 
     <Fact>
+    Public Sub UnaPantallaGuardadaSeCargaYSeBorraSoloEnSuTienda()
+        Preparar()
+        For Each tienda In {"TIENDA1", "TIENDA2"}
+            Valor("INSERT INTO tpv_pantallas SET Tienda='" & tienda & "', Identificador='MESA 1', Orden=1, Grid0='1', Grid1='" & Eans(0) & "', Grid2='Camiseta', Grid3='1', Grid4='10', Grid5='0', Grid6='0', CodCliente='0', CodVendedor='01'")
+        Next
+        Dim lineas As String = ""
+        EnInterfaz(Sub() EnVentas(Sub(v)
+                                      v.btnPantallas.PerformClick()
+                                      v.lvPantallas.Items(0).Selected = True
+                                      v.btnCargarPantalla.PerformClick()
+                                      lineas = v.GridControl1.RowCount & "|" & v.GridControl1(1, 2).Text
+                                  End Sub))
+        Assert.Empty(Mensajes)
+        Assert.Equal("1|Camiseta", lineas)
+        Assert.Equal("TIENDA2", Valor("SELECT GROUP_CONCAT(Tienda) FROM tpv_pantallas"))
+    End Sub
+
+    <Fact>
     Public Sub SeCambianLaCantidadElPrecioYElDescuentoDeLasLineas()
         Preparar()
         EnInterfaz(Sub() EnVentas(Sub(v)
