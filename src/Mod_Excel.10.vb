@@ -50,7 +50,7 @@ Partial Module Mod_Excel
             Dim PrecioVenta As Double
             Dim Coste As Double
             nFila = nFila + 2
-            losDatos = DATOS_TABLA("SELECT DISTINCT(Familia) FROM tpv_tickets_lineas WHERE Tienda= '" & Replace(Replace(TiendaActiva, "\", "\\"), "'", "''") & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Familia")
+            losDatos = DATOS_TABLA("SELECT DISTINCT(Familia) FROM tpv_tickets_lineas WHERE Tienda= '" & TextoSQL(TiendaActiva) & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Familia")
             If losDatos.Tables(0).Rows.Count > 0 Then
                 For Each oDRF In losDatos.Tables(0).Rows
                     PrecioVenta = 0
@@ -62,7 +62,7 @@ Partial Module Mod_Excel
 
                     nFila = nFila + 1
                     'Listamos los productos de esa categoría en el Tienda activa
-                    losDatosL = DATOS_TABLA("SELECT * FROM tpv_tickets_lineas WHERE Tienda= '" & Replace(Replace(TiendaActiva, "\", "\\"), "'", "''") & "' AND Familia='" & Replace(oDRF("Familia").ToString(), "'", "''") & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Ticket DESC, Linea")
+                    losDatosL = DATOS_TABLA("SELECT * FROM tpv_tickets_lineas WHERE Tienda= '" & TextoSQL(TiendaActiva) & "' AND Familia='" & Replace(oDRF("Familia").ToString(), "'", "''") & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Ticket DESC, Linea")
                     If losDatosL.Tables(0).Rows.Count > 0 Then
                         For Each oDRL In losDatosL.Tables(0).Rows
                             x_Hoja.Cells(nFila, 1) = oDRL("Ticket")

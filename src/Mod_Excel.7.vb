@@ -156,7 +156,7 @@ Partial Module Mod_Excel
                     x_Hoja.Range(nFila.ToString & ":" & nFila.ToString).Interior.Color = Color.LightGray
                     x_Hoja.Cells(nFila, 1) = nombre
                     nFila += 1
-                    nota = DATOS_TABLA("SELECT * FROM tpv_tickets WHERE Tienda= '" & Replace(Replace(TiendaActiva, "\", "\\"), "'", "''") & "' AND Cliente='" & Replace(Replace(elCliente("Cliente").ToString, "\", "\\"), "'", "''") & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Ticket DESC")
+                    nota = DATOS_TABLA("SELECT * FROM tpv_tickets WHERE Tienda= '" & TextoSQL(TiendaActiva) & "' AND Cliente='" & TextoSQL(elCliente("Cliente").ToString) & "' AND Fecha BETWEEN '" & FechaMySQL(fIni) & "' AND '" & FechaMySQL(fFin) & "' ORDER BY Ticket DESC")
                     If nota.Tables(0).Rows.Count > 0 Then
                         For Each fila In nota.Tables(0).Rows
                             ' The ticket total is Tarjeta plus Paypal, plus Efectivo minus
