@@ -85,7 +85,7 @@ Partial Public Class EntradaAlbaranes
                     ' six digits of HHmmss plus seven fraction digits, so 14:05:09.1234567 gives
                     ' "1405091234567". It is built again while that code is already in tpv_albaranes.
                     Do
-                        ean13 = Format(Now(), "HHmmssfffffff").ToString
+                        ean13 = GenerarCodigoBarras("HHmmssfffffff")
                     Loop While ConsultaConParametro("SELECT ean13 FROM tpv_albaranes WHERE ean13= ?", "ean13", ean13).Tables(0).Rows.Count > 0
                 Else
                     ean13 = ObjetoHoja.Cells(laFila, 9).value
