@@ -82,7 +82,7 @@ Partial Public Class EntradaAlbaranes
     ''' </summary>
     Private Sub TextBoxExt_00_Leave(sender As Object, e As System.EventArgs) Handles TextBoxExt_00.Leave
         Dim codigo As Integer
-        If TextBoxExt_00.Text <> "" AndAlso Integer.TryParse(TextBoxExt_00.Text, codigo) Then
+        If Integer.TryParse(TextBoxExt_00.Text, codigo) Then
             lblNombreProveedor.Text = NOMBRE_PROVEEDOR(codigo)
         End If
     End Sub

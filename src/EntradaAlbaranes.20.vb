@@ -182,8 +182,8 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' This runs on every path, including the early exit above. Without the quit and the
             ' release, a hidden Excel process keeps running after the import.
-            If Not miSheetTemp Is Nothing Then CerrarCOM(miSheetTemp)
-            If Not miWorkBook Is Nothing Then
+            CerrarCOM(miSheetTemp)
+            If miWorkBook IsNot Nothing Then
                 miWorkBook.Close(False)
                 CerrarCOM(miWorkBook)
             End If
@@ -345,8 +345,8 @@ Partial Public Class EntradaAlbaranes
 
 
         Finally
-            If Not miSheetTemp Is Nothing Then CerrarCOM(miSheetTemp)
-            If Not miWorkBook Is Nothing Then
+            CerrarCOM(miSheetTemp)
+            If miWorkBook IsNot Nothing Then
                 miWorkBook.Close(False)
                 CerrarCOM(miWorkBook)
             End If

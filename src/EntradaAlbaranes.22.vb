@@ -107,9 +107,7 @@ Partial Public Class EntradaAlbaranes
                 ' A blank or missing barcode is replaced by a 13-character code. It is the
                 ' two-digit year, month and day followed by seven digits of fractions of a second.
                 ' A code not above the last one given out is moved past it.
-                If Trim(Ean13) = "" Then
-                    Ean13 = GenerarCodigoBarras()
-                End If
+                If Trim(Ean13) = "" Then Ean13 = GenerarCodigoBarras()
 
                 constetxt = oSheet.Cells.Item(Linea, 9).value
                 ' Double.Parse uses the current culture and throws on an empty or non-numeric

@@ -83,7 +83,7 @@ Partial Public Class EntradaAlbaranes
         Finally
             ' Excel is told to quit and then released, so the hidden instance does not stay
             ' running after the import.
-            If xlsWrkSheet1 IsNot Nothing Then CerrarCOM(xlsWrkSheet1)
+            CerrarCOM(xlsWrkSheet1)
             If xlsWrkBk IsNot Nothing Then
                 xlsWrkBk.Close(False)
                 CerrarCOM(xlsWrkBk)
@@ -240,7 +240,7 @@ Partial Public Class EntradaAlbaranes
         Catch ex As Exception
             MessageBox.Show(ex.Message & " fila :" & Fila)
         Finally
-            If xlsWrkSheet1 IsNot Nothing Then CerrarCOM(xlsWrkSheet1)
+            CerrarCOM(xlsWrkSheet1)
             If xlsWrkBk IsNot Nothing Then
                 xlsWrkBk.Close(False)
                 CerrarCOM(xlsWrkBk)
