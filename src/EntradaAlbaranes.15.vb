@@ -83,7 +83,8 @@ Partial Public Class EntradaAlbaranes
 
                 If Trim(EAN13) = "" Then
                     ' A blank barcode gets a 13-character timestamp: yyMMdd plus seven
-                    ' fractional-second digits, e.g. 240315 followed by 1234567, never repeated.
+                    ' fractional-second digits, e.g. 240315 followed by 1234567, kept above the last
+                    ' code given out.
                     EAN13 = GenerarCodigoBarras()
                 End If
                 cantidad = hojaAsignacionAlm.Cells(COLUMNA, 6).value

@@ -80,7 +80,7 @@ Partial Public Class EntradaAlbaranes
                 nombre = Replace(nombre, """", "´")
                 EAN13 = oHoja.Cells(fila, 5).value
                 ' A blank barcode gets a 13-character time stamp: yyMMdd plus seven digits of
-                ' fractions of a second, never repeated.
+                ' fractions of a second, kept above the last code given out.
                 If Trim(EAN13) = "" Then EAN13 = GenerarCodigoBarras()
                 Cantidad = oHoja.Cells(fila, 6).value
                 ' Double.Parse throws on an empty or non-numeric cost or price. The Catch below

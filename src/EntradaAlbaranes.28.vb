@@ -121,7 +121,8 @@ Partial Public Class EntradaAlbaranes
                 tamanyo = HojaExcel.Cells(nFila, 10).value
                 If Trim(HojaExcel.Cells(nFila, 11).value) = "" Then
                     ' With no barcode in column 11, a 13-digit code is built from the current
-                    ' time, e.g. 14:05:09.1234567 gives "1405091234567", and is never repeated.
+                    ' time, e.g. 14:05:09.1234567 gives "1405091234567", kept above the last code
+                    ' given out.
                     Febrecepcion = GenerarCodigoBarras("HHmmssfffffff")
                 Else
                     Febrecepcion = HojaExcel.Cells(nFila, 11).value

@@ -61,8 +61,9 @@ Partial Public Class EntradaAlbaranes
                 aux_nombre = Replace(aux_nombre, Chr(34), "´")
 
                 If Trim(Hoja.Cells(fila, 9).value) = "" Then
-                    ' A blank EAN13 gets a time-based code of exactly 13 digits, never repeated: at
-                    ' 14:05:09 with fraction 1234567 it is "1405091234567", so the cut below leaves it whole.
+                    ' A blank EAN13 gets a time-based code of exactly 13 digits, kept above the
+                    ' last code given out: at 14:05:09 with fraction 1234567 it is "1405091234567",
+                    ' so the cut below leaves it whole.
                     aux_EAN13 = GenerarCodigoBarras("HHmmssfffffff")
                 Else
                     aux_EAN13 = Hoja.Cells(fila, 9).value

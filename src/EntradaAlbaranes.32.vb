@@ -76,7 +76,8 @@ Partial Public Class EntradaAlbaranes
                 StrEan13 = PuntoPartida.Cells(Fila, 9).value
                 If Trim(StrEan13) = "" Then
                     ' With no EAN, a timestamp is used instead: 6 date digits plus 7
-                    ' fraction-of-second digits make 13 characters, never repeated.
+                    ' fraction-of-second digits make 13 characters, kept above the last code
+                    ' given out.
                     StrEan13 = GenerarCodigoBarras()
                 End If
 
