@@ -158,16 +158,13 @@ atras:
 				dbCommand.Parameters.Clear()
 			End If
 
-			' Shrinks both arrays back to their length before this value, keeping the ids of the
-			' outer groups.
-			ReDim Preserve LosAtributos(nAtr_ant - 1)
-			ReDim Preserve LosGAtributos(nAtr_ant - 1)
-
 		End If
 		' Restores the prefix from before this value and sets YaExiste. The jump back then scans
 		' the same group from Pos (already advanced) for the next selected value, which yields the
 		' next combination.
 		vCadena = vCadena_ant
+		' Shrinks both arrays back to their length before this value, keeping the ids of the
+		' outer groups.
 		ReDim Preserve LosAtributos(nAtr_ant - 1)
 		ReDim Preserve LosGAtributos(nAtr_ant - 1)
 		EsFinal = False
@@ -325,12 +322,14 @@ LLL:
 		If lvLista.Tables(0).Rows.Count > 0 Then
 			Dim hr As DataRow
 			Dim combiAnt As String = ""
+			Dim combiClave As String
 			Dim esNueva As Boolean
 			For Each hr In lvLista.Tables(0).Rows
 
-				esNueva = (Convert.ToString(hr.Item("ID_COMBI")) & "|" & Convert.ToString(hr.Item("EAN13")) <> combiAnt)
+				combiClave = Convert.ToString(hr.Item("ID_COMBI")) & "|" & Convert.ToString(hr.Item("EAN13"))
+				esNueva = (combiClave <> combiAnt)
 				If esNueva Then
-					combiAnt = Convert.ToString(hr.Item("ID_COMBI")) & "|" & Convert.ToString(hr.Item("EAN13"))
+					combiAnt = combiClave
 					' Re-read for each new combination because the previous insert raised the maximum.
 					lvCombi = DATOS_TABLA("SELECT MAX(id_combinacion) AS MAXIMO FROM tpv_productos_combinacion")
 					If lvCombi.Tables(0).Rows.Count > 0 Then
