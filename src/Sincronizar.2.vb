@@ -6,7 +6,7 @@ Partial Public Class Sincronizar
         Dim i, n1, n2, m, el_i As Integer
         Dim t_IVA1, t_IVA2, t_IVA3 As Double
         Dim i_Tax As Integer
-        Dim bCompleta, bFallo As Boolean
+        Dim bFallo As Boolean
 
 
         ' With no connection every step is skipped. Exit_All starts the timer without writing
@@ -695,13 +695,12 @@ Encontrado:
         '=================================================================================
         '===========================   FIN DE LA SINCRONIZACIÓN   ========================
         '=================================================================================
-        bCompleta = Not bFallo
-Exit_All:
         'Actualizar la última fecha de actualización
-        If bCompleta Then
+        If Not bFallo Then
             dbCommand.CommandText = "UPDATE tpv_parametros FIELDS SET fecha_sincronizacion= '" & Format(Now, "yyyy-MM-dd HH:mm:ss") & "'"
             dbCommand.ExecuteNonQuery()
         End If
+Exit_All:
 
         lblSync.Text = "Sincronización finalizada"
         Application.DoEvents()
