@@ -771,12 +771,15 @@ Public Class ImportarDatos
         lblProgreso.Text = "Preparando operaciones de importación de clientes y tarjetas"
         Application.DoEvents()
 
-        Dim eParamPuntos As New clsParametros
-        If eParamPuntos.EurosPuntos = 0 Then
+        Dim eParam As New clsParametros
+        Dim vEurosPuntos As Double
+        ' The rate is scaled by 100 to match the points formula below.
+        vEurosPuntos = eParam.EurosPuntos * 100
+        eParam = Nothing
+        If vEurosPuntos = 0 Then
             MessageBox.Show("El porcentaje para la conversión de puntos de las tarjetas de cliente es 0. Cámbielo desde parámetros", "Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
-        eParamPuntos = Nothing
 
         ' This routine always clears the clients, without asking, before reloading them.
         dbCommand.CommandText = "DELETE FROM tpv_clientes"
@@ -802,12 +805,6 @@ Public Class ImportarDatos
         eCliente.Puntos = 0
         eCliente.GrabarNuevo()
         Dim registrosTotal As Integer
-
-        Dim eParam As New clsParametros
-        Dim vEurosPuntos As Double
-        ' The rate is scaled by 100 to match the points formula below.
-        vEurosPuntos = eParam.EurosPuntos * 100
-        eParam = Nothing
 
         Dim losDatos, losDatos1, losDatos2 As DataSet
 
