@@ -224,16 +224,14 @@ Rei:
                 Next
                 Exit Do
             Loop
-            If Not Copiado Then
-                SinCopia = True
-            End If
+            If Not Copiado Then SinCopia = True
         Next
         ' GLOBALROOT stays on disk when some Harddisk folder gave no copy.
         If SinCopia Then Exit Sub
         lblSync.Text = "Borrando " & Directori.FullName.ToString
         Application.DoEvents()
-        ' This is reached only when every Harddisk folder gave a copy and every copy succeeded. An error jumps to the handler and leaves
-        ' GLOBALROOT on disk.
+        ' This is reached only when every Harddisk folder gave a copy and every copy succeeded. An
+        ' error jumps to the handler and leaves GLOBALROOT on disk.
         My.Computer.FileSystem.DeleteDirectory(Directori.FullName.ToString, FileIO.DeleteDirectoryOption.DeleteAllContents)
         Exit Sub
 MalGlobalroot:

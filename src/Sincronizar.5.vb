@@ -829,6 +829,9 @@ Seguir:
 
     Private Ultimo_Ean13_Generado As String = ""
 
+    ' A 13-digit code from the clock, down to tenths of a second. When it equals the last code
+    ' given out, it waits for the clock to move on, so two calls in a row never return the same
+    ' code.
     Private Function Nuevo_Ean13() As String
         Dim Codigo As String = Format(Now, "ddMMyyHHmmssf")
         Do While Codigo = Ultimo_Ean13_Generado
