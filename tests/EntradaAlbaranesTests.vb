@@ -10,15 +10,7 @@ Public Class EntradaAlbaranesTests
         BaseLimpia()
         Dim pvp = Texto("mayoral3", "PVP1.txt", "09999 OTRO      0001000", "", "01234 MAYORAL   0002995")
         Dim albaran = Texto("mayoral3", "AL0003.txt", "", LineaMayoral)
-        EnEntrada(Sub(f)
-                      f.ImportaciónMayoralToolStripMenuItem.PerformClick()
-                      Responder(Archivo(pvp))
-                      f.btnPrecios.PerformClick()
-                      Responder(Archivo(albaran))
-                      f.btnProductos.PerformClick()
-                      Responder(DialogResult.Yes)
-                      f.btnImportar.PerformClick()
-                  End Sub)
+        EnEntrada(Sub(f) ImportarMayoral(f, pvp, albaran))
         Assert.Equal("Mayoral|AL0003|8400000000307|1234|Conjunto|12.50|29.95|2|Marino|6M|Baby niño", Lineas())
     End Sub
 
@@ -52,7 +44,6 @@ Public Class EntradaAlbaranesTests
         Importar(Function(f) f.ActualizarPVPYCosteToolStripMenuItem, ruta, False)
         Assert.Equal("14.500", Valor("SELECT CONCAT(precio) FROM tpv_productos WHERE id=8"))
     End Sub
-
 
     ''' <summary>Libro de una hoja en la carpeta de estas pruebas; cada fila: su número y pares columna, valor.</summary>
     Private Shared Function Libro(nombre As String, ParamArray filas As Object()()) As String
@@ -348,19 +339,24 @@ Public Class EntradaAlbaranesTests
 
     Private Shared ReadOnly LineaMayoral As String = "01234" & "012" & "6M " & "3" & "  " & "Marino".PadRight(10) & "Conjunto".PadRight(29) & "01250" & "8400000000307" & "01" & "    2"
 
+    ''' <summary>Importa de Mayoral el albarán con su archivo de precios, respondiendo Sí a la importación.</summary>
+    Private Shared Sub ImportarMayoral(f As EntradaAlbaranes, pvp As String, albaran As String)
+        f.ImportaciónMayoralToolStripMenuItem.PerformClick()
+        Responder(Archivo(pvp))
+        f.btnPrecios.PerformClick()
+        Responder(Archivo(albaran))
+        f.btnProductos.PerformClick()
+        Responder(DialogResult.Yes)
+        f.btnImportar.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub ImportaAlbaranDeMayoralConSusPrecios()
         BaseLimpia()
         Dim pvp = Texto("mayoral1", "PVP1.txt", "01234 MAYORAL   0002995")
         Dim albaran = Texto("mayoral1", "AL0001.txt", LineaMayoral)
         EnEntrada(Sub(f)
-                      f.ImportaciónMayoralToolStripMenuItem.PerformClick()
-                      Responder(Archivo(pvp))
-                      f.btnPrecios.PerformClick()
-                      Responder(Archivo(albaran))
-                      f.btnProductos.PerformClick()
-                      Responder(DialogResult.Yes)
-                      f.btnImportar.PerformClick()
+                      ImportarMayoral(f, pvp, albaran)
                       Assert.Equal(1, f.ListView1.Items.Count)
                   End Sub)
         Assert.Equal("Mayoral|AL0001|8400000000307|1234|Conjunto|12.50|29.95|2|Marino|6M|Baby niño", Lineas())

@@ -17,6 +17,25 @@ Public Class FicherosTests
             "INSERT INTO tpv_formaspago (Clave, Descripcion) VALUES ('02','Transferencia')")
     End Sub
 
+    ''' <summary>Abre Artículos, lee el producto de ese código y hace lo pedido en la pantalla.</summary>
+    Private Sub EnProducto(codigo As String, accion As Action(Of LorroRex.Productos))
+        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+            Sub(f)
+                f.TextBoxExt_00.Focus()
+                Intro(f.TextBoxExt_00, codigo)
+                accion(f)
+            End Sub)
+    End Sub
+
+    ''' <summary>En la pestaña de búsqueda de Proveedores, busca los de nombre que empiece por o contenga ese texto.</summary>
+    Private Sub BuscarPorNombre(f As LorroRex.Proveedores, selector As String, texto As String)
+        f.TabControlAdv1.SelectedTab = f.TabPageAdv3
+        f.cbSelector.SelectedItem = selector
+        f.cbCampo.SelectedItem = "Nombre"
+        f.TextBoxExt_21.Text = texto
+        f.btnBuscar.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub UnClienteSeGuardaConSuFormaDePagoSeEncuentraYSeBorra()
         BaseConParametros()
@@ -168,10 +187,8 @@ Public Class FicherosTests
             "INSERT INTO tpv_atributos (id, nombre) VALUES (1, 'Rojo'), (2, 'S'), (3, 'Corta'), (4, 'Larga');" &
             "INSERT INTO tpv_atributos_enlace (id_atributo, id_atributos_grupos) VALUES (1, 1), (2, 2), (3, 3), (4, 3);" &
             "INSERT INTO tpv_productos (id, ean13, nombre, IVA) VALUES (1, '8400000000017', 'Camiseta', 1)")
-        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+        EnProducto("8400000000017",
             Sub(f)
-                f.TextBoxExt_00.Focus()
-                Intro(f.TextBoxExt_00, "8400000000017")
                 f.TabControl.SelectedIndex = 2
                 f.btnAbrirGenerador.PerformClick()
                 For Each i In {1, 3, 5, 6}
@@ -193,10 +210,8 @@ Public Class FicherosTests
         SQL("INSERT INTO tpv_productos (id, ean13, nombre, IVA) VALUES (1, '8400000000017', 'Camiseta', 1), (2, '8400000000048', 'Falda', 1);" &
             "INSERT INTO tpv_productos_atributos (id_producto, id_combinacion, descripcion, ean13, cantidad, precio) VALUES " &
             "(1, 0, 'Talla: S', '8400000000024', 1, 10), (2, 0, 'Talla: M', '8400000000031', 1, 10)")
-        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+        EnProducto("8400000000017",
             Sub(f)
-                f.TextBoxExt_00.Focus()
-                Intro(f.TextBoxExt_00, "8400000000017")
                 f.TabControl.SelectedIndex = 2
                 Pulsar(f.lvAtributos, f.lvAtributos.Items(0))
                 Responder(DialogResult.Yes)
@@ -210,10 +225,8 @@ Public Class FicherosTests
         BaseConParametros()
         SQL("INSERT INTO tpv_productos (id, ean13, nombre, IVA, precio, cantidad) VALUES (5, '8400000000017', 'Camiseta', 1, 12.5, 4)",
             "INSERT INTO tpv_productos_atributos (id_producto, id_combinacion, descripcion, ean13, cantidad, precio) VALUES (5, 1, 'Talla: S', '8400000000024', 3, 12.5)")
-        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+        EnProducto("8400000000024",
             Sub(f)
-                f.TextBoxExt_00.Focus()
-                Intro(f.TextBoxExt_00, "8400000000024")
                 f.TextBoxExt_01.Text = "Camiseta larga"
                 f.CurrencyTextBox_01.Focus()
                 f.CurrencyTextBox_01.Text = "14,00"
@@ -258,10 +271,8 @@ Public Class FicherosTests
         BaseConParametros()
         SQL("INSERT INTO tpv_productos (ean13, nombre, IVA) VALUES ('8400000000017', 'Camiseta', 1)")
         Dim ruta = Foto("8400000000017_1", 40)
-        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+        EnProducto("8400000000017",
             Sub(f)
-                f.TextBoxExt_00.Focus()
-                Intro(f.TextBoxExt_00, "8400000000017")
                 f.TabControl.SelectedIndex = 4
                 f.MenosFoto1.PerformClick()
             End Sub)
@@ -275,10 +286,8 @@ Public Class FicherosTests
         Foto("8400000000017_1", 40)
         Foto("8400000000024_1", 50)
         Dim anchos As New List(Of Integer)
-        EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
+        EnProducto("8400000000017",
             Sub(f)
-                f.TextBoxExt_00.Focus()
-                Intro(f.TextBoxExt_00, "8400000000017")
                 f.TabControl.SelectedIndex = 4
                 f.btnFichaSiguiente.PerformClick()
                 anchos.Add(f.Foto1.Image.Width)
@@ -386,11 +395,7 @@ Public Class FicherosTests
                 f.cbFormasPago.SelectedItem = "Transferencia"
                 f.cbTiposIva.SelectedIndex = 1
                 f.btnGuardar.PerformClick()
-                f.TabControlAdv1.SelectedTab = f.TabPageAdv3
-                f.cbSelector.SelectedItem = "Empiece"
-                f.cbCampo.SelectedItem = "Nombre"
-                f.TextBoxExt_21.Text = "Textil"
-                f.btnBuscar.PerformClick()
+                BuscarPorNombre(f, "Empiece", "Textil")
                 Pulsar(f.ListView1, f.ListView1.Items(0))
                 nombre = f.TextBoxExt_02.Text
                 formaPago = f.cbFormasPago.Text
@@ -407,11 +412,7 @@ Public Class FicherosTests
         SQL("INSERT INTO tpv_proveedores (Codigo, Nif, Nombre, FormaPago) VALUES (1, 'B12345678', 'Alfa', '02'), (2, 'B12345678', 'Beta', '09')")
         EnPantalla(Of LorroRex.Proveedores)(Function(c) c.ProveedoresToolStripMenuItem,
             Sub(f)
-                f.TabControlAdv1.SelectedTab = f.TabPageAdv3
-                f.cbSelector.SelectedItem = "Contenga"
-                f.cbCampo.SelectedItem = "Nombre"
-                f.TextBoxExt_21.Text = "a"
-                f.btnBuscar.PerformClick()
+                BuscarPorNombre(f, "Contenga", "a")
                 Pulsar(f.ListView1, f.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text.EndsWith("1")))
                 Pulsar(f.ListView1, f.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text.EndsWith("2")))
                 f.btnGuardar.PerformClick()

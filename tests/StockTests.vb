@@ -30,6 +30,14 @@ Public Class StockTests
                    End Sub)
     End Sub
 
+    ''' <summary>Ve las taras de la fecha dada (dd/MM/yyyy) y borra la primera de la lista.</summary>
+    Private Shared Sub BorrarLaPrimeraTara(f As Taras, fecha As String)
+        f.cbTaras.SelectedIndex = f.cbTaras.Items.IndexOf(fecha)
+        f.btnVerTienda.PerformClick()
+        f.lvTaras.Items(0).Selected = True
+        f.btnBorrarProducto.PerformClick()
+    End Sub
+
     ' ---------------------------------------------------------------------------------------------
     ' Gestión de stock
 
@@ -129,10 +137,7 @@ Public Class StockTests
         EnPantalla(Of Taras)(Function(c) c.TarasYDevolucionesToolStripMenuItem,
                              Sub(f)
                                  f.btnBorrarProducto.PerformClick()
-                                 f.cbTaras.SelectedIndex = f.cbTaras.Items.IndexOf(hoy)
-                                 f.btnVerTienda.PerformClick()
-                                 f.lvTaras.Items(0).Selected = True
-                                 f.btnBorrarProducto.PerformClick()
+                                 BorrarLaPrimeraTara(f, hoy)
                              End Sub)
         Assert.Equal({"Seleccione el producto a borrar"}, Mensajes.ToArray())
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_taras")))
@@ -255,13 +260,7 @@ Public Class StockTests
                                      f.btnInsertar.PerformClick()
                                  Next
                              End Sub)
-        EnPantalla(Of Taras)(Function(c) c.TarasYDevolucionesToolStripMenuItem,
-                             Sub(f)
-                                 f.cbTaras.SelectedIndex = f.cbTaras.Items.IndexOf(hoy)
-                                 f.btnVerTienda.PerformClick()
-                                 f.lvTaras.Items(0).Selected = True
-                                 f.btnBorrarProducto.PerformClick()
-                             End Sub)
+        EnPantalla(Of Taras)(Function(c) c.TarasYDevolucionesToolStripMenuItem, Sub(f) BorrarLaPrimeraTara(f, hoy))
         Assert.Equal(1L, CLng(Valor("SELECT COUNT(*) FROM tpv_taras")))
         Assert.Equal(4, CInt(Stock("TIENDA1")))
     End Sub

@@ -168,13 +168,8 @@ Public Class UtilidadesTests
                      IO.File.ReadAllLines(enviados).Skip(antes).OrderBy(Function(l) l))
     End Sub
 
-    <Fact>
-    Public Sub ElAlbaranDeMayoralCreaElProductoConSusTallas()
-        BaseLimpia()
-        Dim precios = IO.Path.GetTempFileName(), productos = IO.Path.GetTempFileName()
-        IO.File.WriteAllText(precios, "71234 PRECIO0001995" & vbCrLf)
-        ' Código, 3 libres, talla, familia, 2 libres, color, descripción, coste en céntimos, EAN13, proveedor, cantidad.
-        IO.File.WriteAllLines(productos, {"6M", "9M"}.Select(Function(t, i) "71234   " & t.PadRight(3) & "3  " & "Azul".PadRight(10) & "PELELE RAYAS".PadRight(29) & "01250" & "841234500000" & i & "01" & "0000" & (i + 2)))
+    ''' <summary>Importa de Mayoral esos archivos de precios y de productos, respondiendo Sí a sus preguntas.</summary>
+    Private Shared Sub ImportarMayoral(precios As String, productos As String)
         EnInterfaz(Sub()
                        Dim c = Caratula()
                        Responder(CType(Sub(f)
@@ -186,6 +181,16 @@ Public Class UtilidadesTests
                                        End Sub, Action(Of Form)), DialogResult.Yes, DialogResult.Yes)
                        c.ImportaciónDeAlbaránDeMayoralToolStripMenuItem.PerformClick()
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ElAlbaranDeMayoralCreaElProductoConSusTallas()
+        BaseLimpia()
+        Dim precios = IO.Path.GetTempFileName(), productos = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(precios, "71234 PRECIO0001995" & vbCrLf)
+        ' Código, 3 libres, talla, familia, 2 libres, color, descripción, coste en céntimos, EAN13, proveedor, cantidad.
+        IO.File.WriteAllLines(productos, {"6M", "9M"}.Select(Function(t, i) "71234   " & t.PadRight(3) & "3  " & "Azul".PadRight(10) & "PELELE RAYAS".PadRight(29) & "01250" & "841234500000" & i & "01" & "0000" & (i + 2)))
+        ImportarMayoral(precios, productos)
         Assert.Equal("8412345000000 PELELE RAYAS 19.950 12.500 Baby niño", Valor("SELECT CONCAT_WS(' ',p.ean13,p.nombre,p.precio,p.coste,c.nombre) FROM tpv_productos p JOIN tpv_categorias c ON c.id=p.categoria WHERE p.referencia='71234'"))
         Assert.Equal("8412345000000 Color: Azul | Talla: 6M 2;8412345000001 Color: Azul | Talla: 9M 3", Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',ean13,descripcion,cantidad) ORDER BY ean13 SEPARATOR ';') FROM tpv_productos_atributos"))
     End Sub
@@ -198,17 +203,7 @@ Public Class UtilidadesTests
         Dim linea = Function(talla As String, color As String, n As Integer) "71234   " & talla.PadRight(3) & "3  " & color.PadRight(10) & "PELELE RAYAS".PadRight(29) & "01250" & "841234500000" & n & "01" & "00002"
         IO.File.WriteAllLines(precios, {"", "71234 PRECIO0001995"})
         IO.File.WriteAllLines(productos, {linea("6M", "Azul", 0), "", linea("9M", "", 2)})
-        EnInterfaz(Sub()
-                       Dim c = Caratula()
-                       Responder(CType(Sub(f)
-                                           Dim d = CType(f, LorroRex.ImportarDatos)
-                                           d.lblRutaPrecios.Text = precios
-                                           d.lblRutaProductos.Text = productos
-                                           d.btnMayoral.PerformClick()
-                                           d.Close()
-                                       End Sub, Action(Of Form)), DialogResult.Yes, DialogResult.Yes)
-                       c.ImportaciónDeAlbaránDeMayoralToolStripMenuItem.PerformClick()
-                   End Sub)
+        ImportarMayoral(precios, productos)
         Assert.Equal(19.95D, CDec(Valor("SELECT precio FROM tpv_productos WHERE referencia='71234'")))
         Assert.Equal("8412345000000 Color: Azul | Talla: 6M;8412345000002 Talla: 9M", Valor("SELECT GROUP_CONCAT(CONCAT_WS(' ',ean13,descripcion) ORDER BY ean13 SEPARATOR ';') FROM tpv_productos_atributos"))
         Assert.Equal(0L, CLng(Valor("SELECT COUNT(*) FROM tpv_atributos WHERE TRIM(nombre)=''")))

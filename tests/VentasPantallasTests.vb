@@ -52,6 +52,18 @@ Public Class VentasPantallasTests
         Lanzar(lista, If(doble, "OnDoubleClick", "OnClick"), EventArgs.Empty)
     End Sub
 
+    ''' <summary>Con las tarjetas regalo TR2 (40 €) y TR3 (5 €), abre su pantalla desde Ventas y, ya cargada, hace lo pedido.</summary>
+    Private Sub EnDosTarjetasRegalo(accion As Action(Of LorroRex.TarjetasRegalo))
+        Valor("INSERT INTO tpv_tarjetas_regalo SET codigo='TR2', fecha_creacion=CURDATE(), valor=40, importe_inicial=40;" &
+              "INSERT INTO tpv_tarjetas_regalo SET codigo='TR3', fecha_creacion=CURDATE(), valor=5, importe_inicial=5")
+        EnInterfaz(Sub() EnVentas(Sub(v)
+                                      v.btn_Tarj_Regalo.PerformClick()
+                                      Dim t = Abierta(Of LorroRex.TarjetasRegalo)()
+                                      Esperar(Function() Not t.Timer1.Enabled)
+                                      accion(t)
+                                  End Sub))
+    End Sub
+
     Private Function LineasVenta(v As LorroRex.Ventas) As String
         Return String.Join("|", Enumerable.Range(1, v.GridControl1.RowCount).Select(Function(i) v.GridControl1(i, 2).Text & ";" & v.GridControl1(i, 3).Text & ";" & v.GridControl1(i, 4).Text))
     End Function
@@ -363,16 +375,11 @@ Public Class VentasPantallasTests
     <Fact>
     Public Sub UnaTarjetaRegaloElegidaSeBorra()
         Preparar()
-        Valor("INSERT INTO tpv_tarjetas_regalo SET codigo='TR2', fecha_creacion=CURDATE(), valor=40, importe_inicial=40;" &
-              "INSERT INTO tpv_tarjetas_regalo SET codigo='TR3', fecha_creacion=CURDATE(), valor=5, importe_inicial=5")
-        EnInterfaz(Sub() EnVentas(Sub(v)
-                                      v.btn_Tarj_Regalo.PerformClick()
-                                      Dim t = Abierta(Of LorroRex.TarjetasRegalo)()
-                                      Esperar(Function() Not t.Timer1.Enabled)
-                                      Elegir(t.ListView1, t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR2").Index)
-                                      Responder(DialogResult.Yes)
-                                      t.btnBorrar.PerformClick()
-                                  End Sub))
+        EnDosTarjetasRegalo(Sub(t)
+                                Elegir(t.ListView1, t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR2").Index)
+                                Responder(DialogResult.Yes)
+                                t.btnBorrar.PerformClick()
+                            End Sub)
         Assert.Equal({"¿Está seguro que desea eliminar la tarjeta con código TR2?"}, Mensajes.ToArray())
         Assert.Equal("TR3", Valor("SELECT GROUP_CONCAT(codigo) FROM tpv_tarjetas_regalo"))
     End Sub
@@ -380,19 +387,14 @@ Public Class VentasPantallasTests
     <Fact>
     Public Sub SeBorraLaTarjetaRegaloElegidaConElTecladoYNoLaPulsadaAntes()
         Preparar()
-        Valor("INSERT INTO tpv_tarjetas_regalo SET codigo='TR2', fecha_creacion=CURDATE(), valor=40, importe_inicial=40;" &
-              "INSERT INTO tpv_tarjetas_regalo SET codigo='TR3', fecha_creacion=CURDATE(), valor=5, importe_inicial=5")
-        EnInterfaz(Sub() EnVentas(Sub(v)
-                                      v.btn_Tarj_Regalo.PerformClick()
-                                      Dim t = Abierta(Of LorroRex.TarjetasRegalo)()
-                                      Esperar(Function() Not t.Timer1.Enabled)
-                                      Dim tr2 = t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR2")
-                                      Elegir(t.ListView1, tr2.Index)
-                                      tr2.Selected = False
-                                      t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR3").Selected = True
-                                      Responder(DialogResult.Yes)
-                                      t.btnBorrar.PerformClick()
-                                  End Sub))
+        EnDosTarjetasRegalo(Sub(t)
+                                Dim tr2 = t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR2")
+                                Elegir(t.ListView1, tr2.Index)
+                                tr2.Selected = False
+                                t.ListView1.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "TR3").Selected = True
+                                Responder(DialogResult.Yes)
+                                t.btnBorrar.PerformClick()
+                            End Sub)
         Assert.Equal({"¿Está seguro que desea eliminar la tarjeta con código TR3?"}, Mensajes.ToArray())
         Assert.Equal("TR2", Valor("SELECT GROUP_CONCAT(codigo) FROM tpv_tarjetas_regalo"))
     End Sub
