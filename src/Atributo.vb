@@ -303,7 +303,7 @@ Public Class Atributo
                 ' The filter uses only id_atributo, so this removes the attribute's links to every
                 ' group, not just the current one. The id comes from cAtributo, the record just
                 ' deleted.
-                dbCommand.CommandText = "DELETE FROM tpv_atributos_enlace WHERE id_atributo=" & CInt(cAtributo.Id)
+                dbCommand.CommandText = "DELETE FROM tpv_atributos_enlace WHERE id_atributo=" & cAtributo.Id
                 dbCommand.ExecuteNonQuery()
                 lwItemActual = Nothing
                 cAtributo = Nothing

@@ -303,8 +303,6 @@ Partial Public Class Clientes
         End If
     End Sub
 
-    Private blnGrabadoOk As Boolean
-
     Private Sub Grabar()
         blnGrabadoOk = False
         Try

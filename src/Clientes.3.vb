@@ -9,7 +9,8 @@ Partial Public Class Clientes
 
 #Region "Variables"
 
-    Private strCodigoCargado As String = Nothing
+    Private strCodigoCargado As String
+    Private blnGrabadoOk As Boolean
 
 #End Region
 

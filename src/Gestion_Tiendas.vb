@@ -19,8 +19,8 @@ Public Class Gestion_Tiendas
         FileClose(Fichero)
         ' lo siguiente es para los ficheros INI transferidos de Visual Basic 4/5/6 a .NET
         Posicion = InStr(txtTienda.Text, "]")
-        ' Shows the shop name read from the file, not the session shop in nTienda, so a shop assigned
-        ' with btnAsignar is not saved permanently.
+        ' Shows the shop name read from the file, not the session shop in nTienda, so saving with
+        ' btnCambiarTienda does not make a shop assigned with btnAsignar permanent.
         txtTienda.Text = Mid(txtTienda.Text, Posicion + 2, Len(txtTienda.Text) - Posicion)
 
         Posicion = InStr(txtCaja.Text, "]")

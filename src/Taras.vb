@@ -147,18 +147,19 @@ control:
         On Error GoTo control
 
         dbCommand.Parameters.Clear()
-        ' A single row is matched on store, barcode, quantity and the date in Fecha, not on the id column.
+        ' A single row is matched on store, barcode, quantity and the date in Fecha, not on the id
+        ' column.
         dbCommand.CommandText = "DELETE FROM tpv_taras WHERE tienda= ? AND ean13= ? AND fecha=? AND cantidad=? LIMIT 1"
         dbCommand.Parameters.AddWithValue("tienda", cbTiendas.Text)
         dbCommand.Parameters.AddWithValue("ean13", lvTaras.SelectedItems(0).SubItems(1).Text)
         dbCommand.Parameters.AddWithValue("fecha", FechaMySQL(Fecha.Value.Date))
         dbCommand.Parameters.AddWithValue("cantidad", CDec(lvTaras.SelectedItems(0).SubItems(3).Text))
-        If dbCommand.ExecuteNonQuery() = 0 Then
-            dbCommand.Parameters.Clear()
+        Dim borradas As Integer = dbCommand.ExecuteNonQuery()
+        dbCommand.Parameters.Clear()
+        If borradas = 0 Then
             MessageBox.Show("No se encontró el producto en la fecha seleccionada", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
-        dbCommand.Parameters.Clear()
 
         ' Stock is reversed by the negated quantity from column 3, and only after the delete
         ' succeeded. A failed delete jumps to control and leaves stock unchanged.
