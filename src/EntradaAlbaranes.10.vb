@@ -6,18 +6,6 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Partial Public Class EntradaAlbaranes
     Inherits System.Windows.Forms.Form
 
-    Private Shared ReadOnly UltimosCodigosGenerados As New Dictionary(Of String, Long)
-
-    ' A 13-digit barcode made from the clock in the given format, moved past the last code of that
-    ' format given out, so that rows read within one clock tick get different codes.
-    Private Shared Function GenerarCodigoBarras(Optional formato As String = "yyMMddfffffff") As String
-        Dim Codigo As Long = CLng(Format(Now, formato))
-        Dim Ultimo As Long
-        If UltimosCodigosGenerados.TryGetValue(formato, Ultimo) AndAlso Codigo <= Ultimo Then Codigo = Ultimo + 1
-        UltimosCodigosGenerados(formato) = Codigo
-        Return Format(Codigo, "0000000000000")
-    End Function
-
     Sub Guardar_ArticulosMiranda(ByVal rutaFile As String)
         Dim IdCategoria As Integer
         Dim fila_inicial As Integer

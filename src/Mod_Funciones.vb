@@ -560,4 +560,16 @@ Partial Module Mod_Funciones
 
     End Sub
 
+    Private ReadOnly UltimosCodigosGenerados As New Dictionary(Of String, Long)
+
+    ' A 13-digit barcode made from the clock in the given format, moved past the last code of that
+    ' format given out, so that two codes made within one clock tick differ.
+    Friend Function GenerarCodigoBarras(Optional formato As String = "yyMMddfffffff") As String
+        Dim Codigo As Long = CLng(Format(Now, formato))
+        Dim Ultimo As Long
+        If UltimosCodigosGenerados.TryGetValue(formato, Ultimo) AndAlso Codigo <= Ultimo Then Codigo = Ultimo + 1
+        UltimosCodigosGenerados(formato) = Codigo
+        Return Format(Codigo, "0000000000000")
+    End Function
+
 End Module

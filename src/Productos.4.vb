@@ -4,8 +4,6 @@ Imports System.Data.Odbc
 Partial Public Class Productos
     Inherits System.Windows.Forms.Form
 
-    Private Shared UltimoEan13 As String = ""
-
     Private Sub Cargar_Articulos()
         Try
             Dim Campo, Selector As String
@@ -334,11 +332,8 @@ Partial Public Class Productos
                         sFila = New ListViewItem(nDato)
                         sFila.SubItems.Add(Combinacion)
                         ' yyMMdd plus seven fraction-of-second digits gives 13 characters, the
-                        ' length of an EAN-13 code. A code not above the last one made is raised
-                        ' past it, so combinations made within one clock tick get different codes.
-                        Dim sEan13 As String = Format(Now, "yyMMddfffffff")
-                        If sEan13 <= UltimoEan13 Then sEan13 = Format(CLng(UltimoEan13) + 1, "0000000000000")
-                        UltimoEan13 = sEan13
+                        ' length of an EAN-13 code.
+                        Dim sEan13 As String = GenerarCodigoBarras()
                         sFila.SubItems.Add(sEan13)
                         sFila.SubItems.Add(cProducto.Precio)
                         lvAtributos.Items.Add(sFila)

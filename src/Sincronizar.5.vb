@@ -272,24 +272,24 @@ Partial Public Class Sincronizar
 Siguiente:
                                 If IsDBNull(fila2("ean13")) Then
                                     If IsDBNull(fila2("reference")) Then
-                                        Ean13 = Nuevo_Ean13()
+                                        Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                         C_Ean13 = Ean13
                                         EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                     Else
                                         C_Ean13 = fila2("reference")
-                                        Ean13 = Nuevo_Ean13()
+                                        Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                         dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                         dbCommand.ExecuteNonQuery()
                                     End If
                                 Else
                                     If fila2("ean13") = "" Then
                                         If IsDBNull(fila2("reference")) Then
-                                            Ean13 = Nuevo_Ean13()
+                                            Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                             C_Ean13 = Ean13
                                             EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                         Else
                                             C_Ean13 = fila2("reference")
-                                            Ean13 = Nuevo_Ean13()
+                                            Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                             dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                             dbCommand.ExecuteNonQuery()
                                         End If
@@ -367,12 +367,12 @@ Siguiente:
                                         Query_Tabla_4 = Nothing
 
                                         If IsDBNull(fila3("ean13")) Then
-                                            Ean13 = Nuevo_Ean13()
+                                            Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                             dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                             dbCommand.ExecuteNonQuery()
                                         Else
                                             If fila3("ean13") = "" Then
-                                                Ean13 = Nuevo_Ean13()
+                                                Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                                 dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                                 dbCommand.ExecuteNonQuery()
 
@@ -562,24 +562,24 @@ Siguiente:
 Siguiente1:
                             If IsDBNull(fila2("ean13")) Then
                                 If IsDBNull(fila2("reference")) Then
-                                    Ean13 = Nuevo_Ean13()
+                                    Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                     C_Ean13 = Ean13
                                     EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                 Else
                                     C_Ean13 = fila2("reference")
-                                    Ean13 = Nuevo_Ean13()
+                                    Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                     dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                     dbCommand.ExecuteNonQuery()
                                 End If
                             Else
                                 If fila2("ean13") = "" Then
                                     If IsDBNull(fila2("reference")) Then
-                                        Ean13 = Nuevo_Ean13()
+                                        Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                         C_Ean13 = Ean13
                                         EjecutarConParametros("UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13=? WHERE id_product=?", Ean13, id_producto)
                                     Else
                                         C_Ean13 = fila2("reference")
-                                        Ean13 = Nuevo_Ean13()
+                                        Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                         dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product FIELDS SET ean13= '" & Ean13 & "' WHERE id_product= " & id_producto
                                         dbCommand.ExecuteNonQuery()
                                     End If
@@ -657,12 +657,12 @@ Siguiente1:
                                     Query_Tabla_4 = Nothing
 
                                     If IsDBNull(fila3("ean13")) Then
-                                        Ean13 = Nuevo_Ean13()
+                                        Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                         dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                         dbCommand.ExecuteNonQuery()
                                     Else
                                         If fila3("ean13") = "" Then
-                                            Ean13 = Nuevo_Ean13()
+                                            Ean13 = GenerarCodigoBarras("ddMMyyHHmmssf")
                                             dbCommand.CommandText = "UPDATE " & PrefijoBDAPS & "_product_attribute FIELDS SET ean13= '" & Ean13 & "' WHERE id_product_attribute= " & Combinacion
                                             dbCommand.ExecuteNonQuery()
 
@@ -826,20 +826,5 @@ Seguir:
 
 
     End Sub
-
-    Private Ultimo_Ean13_Generado As String = ""
-
-    ' A 13-digit code from the clock, down to tenths of a second. When it equals the last code
-    ' given out, it waits for the clock to move on, so two calls in a row never return the same
-    ' code.
-    Private Function Nuevo_Ean13() As String
-        Dim Codigo As String = Format(Now, "ddMMyyHHmmssf")
-        Do While Codigo = Ultimo_Ean13_Generado
-            System.Threading.Thread.Sleep(10)
-            Codigo = Format(Now, "ddMMyyHHmmssf")
-        Loop
-        Ultimo_Ean13_Generado = Codigo
-        Return Codigo
-    End Function
 
 End Class
