@@ -13,8 +13,8 @@ Public Module Apoyo
     ''' <summary>Textos de los MessageBox que el programa ha mostrado durante la prueba.</summary>
     Public ReadOnly Mensajes As New List(Of String)
     Private ReadOnly atendidos As New HashSet(Of Form)
-    ' El diálogo cuya respuesta espera turno: otro tic no le da también la siguiente.
-    Private enCurso As Form
+    ' Diálogos con una respuesta pendiente o en marcha: no reciben otra hasta que termine.
+    Private ReadOnly enCurso As New HashSet(Of Form)
     ''' <summary>Cuando no queda ningún diálogo, termina el bucle de mensajes del hilo (Application.Run de Sub Main).</summary>
     Public SalirDelBucle As Boolean
 
@@ -65,7 +65,7 @@ Public Module Apoyo
             If SalirDelBucle Then Application.ExitThread()
             Return
         End If
-        If modal Is enCurso Then Return
+        If enCurso.Contains(modal) Then Return
         Dim r As Object = Nothing
         If modal.GetType().Name = "MessageBoxForm" Then
             Dim texto = CStr(modal.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(modal))
@@ -85,10 +85,13 @@ Public Module Apoyo
             ' Fuera del Tick: el temporizador no vuelve a saltar mientras atiende uno, y la acción
             ' puede abrir otros diálogos.
             If r Is Nothing Then Return
-            enCurso = modal
+            enCurso.Add(modal)
             modal.BeginInvoke(New Action(Sub()
-                                             enCurso = Nothing
-                                             CType(r, Action(Of Form))(modal)
+                                             Try
+                                                 CType(r, Action(Of Form))(modal)
+                                             Finally
+                                                 enCurso.Remove(modal)
+                                             End Try
                                          End Sub))
         End If
     End Sub
