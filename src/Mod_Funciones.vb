@@ -46,6 +46,12 @@ Partial Module Mod_Funciones
 
 
     End Function
+    ''' <summary>
+    ''' True when ex is an ODBC error with SQL state 23000, which MariaDB gives for a duplicate key.
+    ''' </summary>
+    Friend Function EsClaveDuplicada(ByVal ex As Exception) As Boolean
+        Return TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000"
+    End Function
 
     Public Sub Imprimir_Ticket_Normal(ByVal nBarras As String)
 

@@ -115,7 +115,7 @@ Public Class clsAtributo
       dbCommand.ExecuteNonQuery()
     Catch ex As Exception
       ' The error is shown and then rethrown, so the caller knows the insert failed.
-      If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+      If EsClaveDuplicada(ex) Then
         MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
       Else

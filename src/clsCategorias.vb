@@ -123,7 +123,7 @@ Public Class clsCategorias
     Catch ex As Exception
       ' Failures end in a message box, never an exception; a duplicate key (SQL state 23000) is
       ' shown as a duplicate record.
-      If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+      If EsClaveDuplicada(ex) Then
         MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
       Else

@@ -537,15 +537,15 @@ Public Class clsClientes
             Agregar_Parametro("@Codigo", m_Codigo)
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
-            ' 23000 is taken as a duplicate code and reported as such; any other failure gets the
-            ' generic message.
             If TransaccionIniciada Then
                 Try
                     dbTrans.Rollback()
                 Catch
                 End Try
             End If
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            ' 23000 is taken as a duplicate code and reported as such; any other failure gets the
+            ' generic message.
+            If EsClaveDuplicada(ex) Then
                 Throw New ArgumentException("Registro duplicado cliente : " & m_Codigo)
             Else
                 Throw New ArgumentException("Error de nuevo registro cliente : " & m_Codigo)

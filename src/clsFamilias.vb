@@ -103,7 +103,7 @@ Public Class clsFamilias
             dbCommand.Parameters.AddWithValue("@Codigo", m_Codigo)
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(ex) Then
                 System.Windows.Forms.MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Else

@@ -390,7 +390,7 @@ Public Class clsFormasPago
             dbCommand.ExecuteNonQuery()
         Catch ex As Exception
             If dbTrans IsNot Nothing Then dbTrans.Rollback()
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(ex) Then
                 Throw New ArgumentException("Registro duplicado formas de pago : " & m_Clave, ex)
             Else
                 Throw New ArgumentException("Error de nuevo registro formas de pago : " & m_Clave, ex)

@@ -115,7 +115,7 @@ Public Class clsGAtributos
             dbCommand.Parameters.Clear()
         Catch ex As Exception
             ' Errors show a message box and are then passed on to the caller.
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then 'registro duplicado
+            If EsClaveDuplicada(ex) Then 'registro duplicado
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -118,7 +118,7 @@ Public Class clsMarcas
         Catch ex As Exception
             ' The user sees a message, and the failure is then rethrown so the caller knows
             ' the row was not inserted.
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then 'registro duplicado
+            If EsClaveDuplicada(ex) Then 'registro duplicado
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

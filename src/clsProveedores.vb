@@ -417,7 +417,7 @@ Public Class clsProveedores
         Catch ex As Exception
             ' SQL state 23000 is reported as a duplicate code. Any other failure is reported as
             ' a general insert error. Either throw exits before the second step.
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(ex) Then
                 Throw New ArgumentException("Registro duplicado proveedor : " & m_Codigo)
             Else
                 Throw New ArgumentException("Error de nuevo registro proveedor : " & m_Codigo)

@@ -254,7 +254,7 @@ Public Class clsTickets
             ' A duplicate key (SQL state 23000) is treated as a duplicate barcode. Any failure here
             ' rolls back the transaction and returns without throwing, so the caller gets no
             ' exception and no ticket is written.
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(ex) Then
                 MessageBox.Show("Ticket duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error) 'duplicado
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error) 'ojo al error

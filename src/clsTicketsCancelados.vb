@@ -323,7 +323,7 @@ Public Class clsTicketsCancelados
             ' Only a duplicate key (SQL state 23000) is reported as a duplicate ticket; any other
             ' insert failure gets the generic message. In both cases the user is shown a message, the
             ' transaction is rolled back and the method returns without raising an exception.
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(ex) Then
                 MessageBox.Show("Ticket duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

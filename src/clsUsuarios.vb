@@ -122,7 +122,7 @@ Public Class clsUsuarios
             dbCommand.ExecuteNonQuery()
             dbCommand.Parameters.Clear()
         Catch ex As Exception
-            If TypeOf ex Is Odbc.OdbcException AndAlso CType(ex, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(ex) Then
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

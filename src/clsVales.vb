@@ -185,7 +185,7 @@ Public Class clsVales
             dbCommand.CommandText = "INSERT INTO tpv_vales SET " & "Codigobarras='" & TextoSQL(m_CodigoBarras) & "'"
             dbCommand.ExecuteNonQuery()
         Catch Excepcio As Exception
-            If TypeOf Excepcio Is Odbc.OdbcException AndAlso CType(Excepcio, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(Excepcio) Then
                 MessageBox.Show("Ticket duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -108,7 +108,7 @@ Public Class clsVendedores
             ' A duplicate key (SQL state 23000) gets the duplicate message, and anything else gets
             ' the generic one. In both cases the error is then passed on, so the caller knows that
             ' nothing was saved.
-            If TypeOf Excepcio Is Odbc.OdbcException AndAlso CType(Excepcio, Odbc.OdbcException).Errors(0).SQLState = "23000" Then
+            If EsClaveDuplicada(Excepcio) Then
                 MessageBox.Show("Registro duplicado. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Else
                 MessageBox.Show("Error grabando. No se guardarán los datos", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
