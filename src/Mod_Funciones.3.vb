@@ -295,7 +295,6 @@ Partial Module Mod_Funciones
                 If vTotalTef > 0 Then
                     Ticket.AnadirTotal("EFECTIVO", Format(vTotalTef, Formato2mil))
                     Ticket.AnadirTotal("DIF.EFE.", Format(vSumaEfectivo - vTotalTef, Formato2mil))
-                    vEfectivo = vSumaEfectivo - vTotalTef
                 End If
 
                 If vTotalTar > 0 Then

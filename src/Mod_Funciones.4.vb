@@ -186,6 +186,8 @@ Partial Module Mod_Funciones
 
 
             MiTicket.AnadirTotal("EFECTIVO", Format(TotalEfectivo, Formato2mil))
+            ' ElEfectivo is the amount later recorded as the cash movement. Cash refunds are
+            ' deducted from it whether or not the refund block below runs.
             Dim ElEfectivo As Double = TotalEfectivo - TotalDevEfectivo
             MiTicket.AnadirTotal("TARJETA", Format(TotalTarjeta, Formato2mil))
             If TotalPayPal <> 0 Then
@@ -201,9 +203,6 @@ Partial Module Mod_Funciones
                 If TotalDevEfectivo > 0 Then
                     MiTicket.AnadirTotal("EFECTIVO", Format(TotalDevEfectivo, Formato2mil))
                     MiTicket.AnadirTotal("DIF.EFE.", Format(TotalEfectivo - TotalDevEfectivo, Formato2mil))
-                    ' ElEfectivo is the amount later recorded as the cash movement. Cash refunds
-                    ' are deducted from it whether or not this block runs.
-                    ElEfectivo = TotalEfectivo - TotalDevEfectivo
                 End If
                 If TotalDevTarjeta > 0 Then
                     MiTicket.AnadirTotal("TARJETA", Format(TotalDevTarjeta, Formato2mil))

@@ -330,7 +330,6 @@ Partial Module Mod_Funciones
                     If EfectivoDev > 0 Then
                         vTxt.writeline("EFECTIVO       " & Format(EfectivoDev, Formato2mil))
                         vTxt.writeline("DIF.EFE.       " & Format(Efectivo - EfectivoDev, Formato2mil))
-                        vPos = Efectivo - EfectivoDev
                     End If
                     If TarjetaDev > 0 Then
                         vTxt.writeline("TARJETA        " & Format(TarjetaDev, Formato2mil))

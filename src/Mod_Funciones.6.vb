@@ -252,7 +252,6 @@ Partial Module Mod_Funciones
                 If SumEf > 0 Then
                     fich.writeline("EFECTIVO       " & Format(SumEf, Formato2mil))
                     fich.writeline("DIF.EFE.       " & Format(TotalEfectivo - SumEf, Formato2mil))
-                    DifEfectivo = TotalEfectivo - SumEf
                 End If
 
                 If SumTa > 0 Then
