@@ -133,8 +133,6 @@ Partial Module Mod_Funciones
         ' registry error all leave the drawer closed.
         If SERIAL_CAJON = "" Then Exit Sub
 
-        Dim elDialogo As PrintDialog
-        elDialogo = New PrintDialog
         ' The port is only checked for presence. The bytes go to the active printer whose port
         ' was checked. ESC p with pin 0 and pulse times 40, 40 is the ESC/POS
         ' drawer-kick command.

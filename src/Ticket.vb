@@ -509,8 +509,6 @@ Public Class ticket
                 'Cantidad
                 CadenaPorEscribirEnLinea = "   " & obj.ObtenerTotalNombre(product)
 
-                FuenteNegrita.Dispose()
-                FuenteNegrita = New System.Drawing.Font(NombreLetra, TamanoLetra, FontStyle.Bold)
                 gfx.DrawString(CadenaPorEscribirEnLinea, FuenteNegrita, ColorDeLaFuente, MargenIzquierdo, Renglon, New StringFormat)
                 FuenteNegrita.Dispose()
 

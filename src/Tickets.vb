@@ -141,8 +141,8 @@ Public Class Tickets
                 sCampo = cbCampo.Text
                 sValor = TextBoxExt_00.Text
 
-                ' This is a prefix match: "12" finds "123" but not "512".
                 If sCampo = "Fecha" AndAlso IsDate(sValor) Then sValor = FechaMySQL(CDate(sValor))
+                ' This is a prefix match: "12" finds "123" but not "512".
                 sqlCadena = "SELECT * FROM tpv_tickets WHERE Tienda= '" & nTienda & "' AND " & sCampo & " LIKE '" & EscaparSQL(sValor) & "%'" & " ORDER BY " & sCampo
 
                 'si el selector es ver todos
