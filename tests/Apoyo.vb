@@ -233,11 +233,13 @@ Public Module Apoyo
         Dim fallo As Exception = Nothing
         Responder(CType(Sub(f) TrasCargar(Sub()
                                               Try
+                                                  enCurso.Add(f)
                                                   Mensajes.Clear()
                                                   accion(CType(f, LorroRex.Ventas))
                                               Catch ex As Exception
                                                   fallo = ex
                                               Finally
+                                                  enCurso.Remove(f)
                                                   f.Close()
                                               End Try
                                           End Sub), Action(Of Form)))
