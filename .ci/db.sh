@@ -19,12 +19,13 @@ REINICIAR=0
 cmp -s "$RAIZ/stubs/mariadb/lorrorex.cnf" "$CNF" || { install -m 644 "$RAIZ/stubs/mariadb/lorrorex.cnf" "$CNF"; REINICIAR=1; }
 
 # The connection strings name {MySQL ODBC 5.1 Driver}: register MariaDB's driver under that name.
-# Threading=3: the driver manager makes one call at a time. Mono frees the statement of a command
-# that the program dropped from its finalizer thread, on the connection that the program is using.
+# Threading=2: the driver manager makes one call at a time on each connection. Mono frees the
+# statement of a command that the program dropped from its finalizer thread, on the connection that
+# the program is using; one lock for all connections would stop that thread while another waits.
 DRIVER=$(find /usr/lib /usr/local/lib -name libmaodbc.so 2>/dev/null | head -n 1)
 [ -n "$DRIVER" ] || falla "no se encuentra libmaodbc.so (odbc-mariadb)"
 grep -qF '[MySQL ODBC 5.1 Driver]' /etc/odbcinst.ini 2>/dev/null ||
-  printf '\n[MySQL ODBC 5.1 Driver]\nDescription=MariaDB Connector/ODBC\nDriver=%s\nThreading=3\n' "$DRIVER" >> /etc/odbcinst.ini
+  printf '\n[MySQL ODBC 5.1 Driver]\nDescription=MariaDB Connector/ODBC\nDriver=%s\nThreading=2\n' "$DRIVER" >> /etc/odbcinst.ini
 
 # Start (or restart after a settings change) and wait until the server answers.
 if mariadb-admin ping --silent >/dev/null 2>&1; then

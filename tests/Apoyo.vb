@@ -48,6 +48,8 @@ Public Module Apoyo
                                    End Try
                                End Sub)
         hilo.SetApartmentState(ApartmentState.STA)
+        ' En segundo plano: un hilo que no terminó a tiempo no impide que termine el proceso de pruebas.
+        hilo.IsBackground = True
         hilo.Start()
         If Not hilo.Join(TimeSpan.FromMinutes(1)) Then Throw New TimeoutException("La prueba no terminó")
         ' Los formularios se finalizan ahora, con la interfaz parada: libgdiplus no admite que otro hilo la use a la vez.
