@@ -434,6 +434,7 @@ Public Class clsTicketsLinea
 
             ' Failures in the update step reach the caller as this exception, unlike insert
             ' failures above.
+            dbTrans.Rollback()
             Dim ae As New ArgumentException("Error de grabación nuevo registro : ")
             Throw ae
 
