@@ -338,6 +338,7 @@ Public Class clsTicketsLineaCancelados
             dbCommand.Parameters.Clear()
             dbTrans.Commit()
         Catch ex As Exception
+            dbTrans.Rollback()
             Throw New ArgumentException("Error de grabación nuevo registro : ")
         Finally
         End Try
