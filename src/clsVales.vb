@@ -216,6 +216,7 @@ Public Class clsVales
             dbCommand.ExecuteNonQuery()
             dbTrans.Commit()
         Catch Excepcion As Exception
+            dbTrans.Rollback()
             Throw New ArgumentException("Error de grabación nuevo registro : ")
         Finally
         End Try
