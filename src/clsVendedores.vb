@@ -130,6 +130,7 @@ Public Class clsVendedores
             dbCommand.ExecuteNonQuery()
             dbTrans.Commit()
         Catch Excepcion As Exception
+            dbTrans.Rollback()
             Throw New ArgumentException("Error de grabación nuevo registro vendedor : " & m_Codigo)
         Finally
         End Try
