@@ -159,6 +159,9 @@ Public Class FormasPago
     Private Sub btnNueva_Click(sender As System.Object, e As System.EventArgs) Handles btnNueva.Click
         'Para crear uno nuevo
         Try
+            If blnHayCambios Then
+                Call ControlCambios()
+            End If
             ClaveFP = ""
             Call Limpiar_Campos()
             ' Limpiar_Campos has set blnHayCambios through TextChanged and it is left set, so
@@ -382,13 +385,14 @@ Public Class FormasPago
             End If
 
             Dim El_ListItem As ListViewItem
-            ' A new row is added to the list, but lwItemActual is not moved to it. cFormaPago now
+            ' A new row is added to the list and lwItemActual is moved to it. cFormaPago now
             ' holds the new term, so the next save updates it.
             If blnNuevoRegistro Then
                 El_ListItem = New ListViewItem
                 El_ListItem = New ListViewItem(Me.TextBoxExt_00.Text)
                 El_ListItem.SubItems.Add(Me.TextBoxExt_01.Text)
                 Call Me.ListView1.Items.Add(El_ListItem)
+                lwItemActual = El_ListItem
             Else
                 'Actualizar los datos en el listview
                 lwItemActual.SubItems(1).Text = Me.TextBoxExt_01.Text
@@ -412,6 +416,8 @@ Public Class FormasPago
         ' There is no Cancel. Answering No drops the edits and the switch or exit goes ahead.
         If respuesta = System.Windows.Forms.DialogResult.Yes Then
             Call Grabar()
+        Else
+            blnHayCambios = False
         End If
     End Sub
 
