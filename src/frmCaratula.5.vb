@@ -165,10 +165,12 @@ Partial Public Class frmCaratula
                     frm.Label1.Text = "Espere un momento. Comprobando fotos ..."
                     frm.Top = 0
                     frm.ShowDialog()
+                    frm.Dispose()
                 End If
                 ' CSVPersonalizado is created fresh on each export and is not kept in a field.
                 Dim frmCSV As New CSVPersonalizado
                 frmCSV.ShowDialog()
+                frmCSV.Dispose()
                 ' Closing the main window here raises the exit question in Caratula_FormClosing.
                 ' If the user answers Yes, the whole program ends after the CSV screen. If the
                 ' user answers No, the menu stays open.
