@@ -156,10 +156,10 @@ Partial Public Class frmCaratula
 
         For Each d In Ds.Tables(0).Rows
             dbCommand.Parameters.Clear()
-            ' The WHERE filters on barcode only. Every ticket line with this EAN is updated,
-            ' including lines that already have a combination. If one EAN matches several
-            ' attribute rows, each match runs in turn and the last row read sets the value.
-            dbCommand.CommandText = "UPDATE tpv_tickets_lineas FIELDS SET Id_combinacion= ? WHERE CodigoBarras=?"
+            ' Only ticket lines with this EAN and no combination yet are updated, so lines that
+            ' already have a combination keep it. If one EAN matches several attribute rows, the
+            ' first row read sets the value.
+            dbCommand.CommandText = "UPDATE tpv_tickets_lineas FIELDS SET Id_combinacion= ? WHERE CodigoBarras=? AND Id_combinacion= 0"
             dbCommand.Parameters.AddWithValue("Id_combinacion", d("COMBI"))
             dbCommand.Parameters.AddWithValue("CodigoBarras", d("EAN"))
             dbCommand.ExecuteNonQuery()
@@ -205,13 +205,12 @@ Err_Renamed:
 
         ' The default shown in the box is the store value and the current year, separated by a
         ' comma.
-        s = InputBox("Introduzca las palabras o frases clave separadas por comas. Sólo se aceptan un máximo de 255 caracteres", nTienda & ", " & Now.Year)
+        s = InputBox("Introduzca las palabras o frases clave separadas por comas. Sólo se aceptan un máximo de 255 caracteres", "Palabras clave", nTienda & ", " & Now.Year)
         ' An empty result, which Cancel also gives, ends the procedure before any update.
         If s = "" Then Exit Sub
 
-        ' The check rejects exactly 255 characters as well, so the longest accepted text is 254
-        ' characters, one fewer than the prompt states.
-        If Len(s) >= 255 Then
+        ' The longest accepted text is 255 characters, as the prompt states.
+        If Len(s) > 255 Then
             MessageBox.Show("Demasiados caracteres. Quite algunas palabras.", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
@@ -358,6 +357,7 @@ Err_Renamed:
         f.Top = 0
         f.btnGlobalroot.Visible = True
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
 End Class
