@@ -30,15 +30,18 @@ Partial Public Class frmEtiquetas
         'Establecemos la impresora predeterminada a la fictícia.
         SetDefaultPrinter(PrinterName)
 
-        'Imprimimos mediante la impresora fictícia.
-        Call Imprimir(False)
-
-        'Una vez ha imprimido, volvemos a poner como impresora postedeterminada la inicial.
-        SetDefaultPrinter(Me.ImpresoraPredeterminada)
+        Try
+            'Imprimimos mediante la impresora fictícia.
+            Call Imprimir(False)
+        Finally
+            'Una vez ha imprimido, volvemos a poner como impresora postedeterminada la inicial.
+            SetDefaultPrinter(Me.ImpresoraPredeterminada)
+        End Try
 
     End Sub
 
     Friend Sub Imprimir(ByVal vPreimpresion As Boolean)
+        If Me.ListView2.Items.Count = 0 Then Exit Sub
         ' Sizes are in points. prtFont1 is two points smaller, so FuenteTamanyo must be above 2 or
         ' the font cannot be created.
         prtFont = New Font("Arial", FuentePredeterminada, FontStyle.Bold)
@@ -57,8 +60,10 @@ Partial Public Class frmEtiquetas
             prtSettings = New PrinterSettings
         End If
 
-        ' The handler is attached only when prtDoc is first created, so the label type, header and
-        ' description choice from the first call stay in effect on later calls.
+        ' prtDoc is created again on every call, so the label type, header and description choice
+        ' are taken anew each time.
+        If prtDoc IsNot Nothing Then prtDoc.Dispose()
+        prtDoc = Nothing
         If prtDoc Is Nothing Then
             prtDoc = New PrintDocument
             Select Case Me.TipoEtiquetas
