@@ -84,6 +84,7 @@ ERR_LOAD:
     End Sub
 
     Private Sub btnEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEliminar.Click
+        If ListView1.SelectedItems.Count = 0 Then Exit Sub
         If MessageBox.Show("¿Está seguro que desea eliminar la refencia " & ListView1.SelectedItems(0).Text & "?", "Eliminar", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
         ' Every row with this name is deleted, so layouts that share a name are removed together.
         dbCommand.CommandText = "DELETE FROM tpv_etiquetas WHERE nombre=?"
