@@ -156,9 +156,9 @@ msgError:
     Private Sub btnBorrarProducto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBorrarProducto.Click
         On Error GoTo msgError
 
-        ' Deletes every inventory row of this store with that barcode, while only the selected
-        ' list item is removed.
-        EjecutarSQL("DELETE FROM tpv_inventario WHERE tienda= ? AND ean13= ?", cbTiendas.Text, lvInventario.SelectedItems().Item(0).SubItems(1).Text)
+        ' Deletes one inventory row of this store with that barcode and quantity, matching the
+        ' single list item that is removed.
+        EjecutarSQL("DELETE FROM tpv_inventario WHERE tienda= ? AND ean13= ? AND cantidad= ? LIMIT 1", cbTiendas.Text, lvInventario.SelectedItems().Item(0).SubItems(1).Text, MySqlNumero(lvInventario.SelectedItems().Item(0).SubItems(5).Text))
 
         lvInventario.SelectedItems().Item(0).Remove()
         colorearListView(lvInventario)
@@ -190,13 +190,21 @@ msgError:
             Exit Sub
         End If
 
+        Dim trans As Odbc.OdbcTransaction = Nothing
+        ' Inventory read first, with one summed line per product
+        Dim dsCargar As New DataSet
+        Dim daCargar As New Odbc.OdbcDataAdapter("SELECT id, ean13, MAX(nombre) AS nombre, SUM(cantidad) AS cantidad, MAX(categoria) AS categoria FROM tpv_inventario WHERE tienda= ? GROUP BY id, ean13 ORDER BY nombre", dbConnection)
+        daCargar.SelectCommand.Parameters.AddWithValue("?", cbTiendas.Text)
+        daCargar.Fill(dsCargar)
+
+        trans = dbCommand.Connection.BeginTransaction()
+        dbCommand.Transaction = trans
+
         '1ro: borra todos los productos de la tienda
         EjecutarSQL("DELETE FROM tpv_productos_tienda WHERE tienda= ?", cbTiendas.Text)
 
         Application.DoEvents()
         '2do: le mete el inventario como parámetro de carga
-        Dim dsCargar As DataSet
-        dsCargar = DATOS_TABLA("SELECT * FROM tpv_inventario WHERE tienda= '" & TextoSQL(cbTiendas.Text) & "' ORDER BY nombre")
         If dsCargar.Tables(0).Rows.Count > 0 Then
             For Each r In dsCargar.Tables(0).Rows
                 ' Only id, barcode, name, quantity and category are copied to the store's stock.
@@ -207,12 +215,25 @@ msgError:
         '3ro: borra el inventario
         EjecutarSQL("DELETE FROM tpv_inventario WHERE tienda= ?", cbTiendas.Text)
 
+        trans.Commit()
+        trans = Nothing
+        dbCommand.Transaction = Nothing
+
         lvInventario.Items.Clear()
         MessageBox.Show("Inventario aplicado correctamente", "Inventario OK", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Exit Sub
 
 msgError:
+        If trans IsNot Nothing Then DeshacerTransaccion(trans)
         MsgBox(Err.Description & " " & Err.Number)
+    End Sub
+
+    Private Sub DeshacerTransaccion(ByVal trans As Odbc.OdbcTransaction)
+        Try
+            trans.Rollback()
+        Catch
+        End Try
+        dbCommand.Transaction = Nothing
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
