@@ -53,7 +53,6 @@ Public Class sms
             lblLog.Text = 0
             lblLog.Visible = True
 
-            Dim datosMensajes As Boolean
             For n = 0 To LvAgenda.Items.Count - 1
                 lwItemActual = LvAgenda.Items(n)
 
@@ -61,11 +60,11 @@ Public Class sms
                 WRequest.Method = "POST"
 
                 Dim Datos As String = _
-                "login=" & sLogin & _
+                "login=" & Uri.EscapeDataString(sLogin) & _
                 "&Destinations=34" & lwItemActual.SubItems(1).Text & _
-                "&Password=" & sPass & _
-                "&idClient=" & sClient & _
-                "&idCuenta=" & sAccount & _
+                "&Password=" & Uri.EscapeDataString(sPass) & _
+                "&idClient=" & Uri.EscapeDataString(sClient) & _
+                "&idCuenta=" & Uri.EscapeDataString(sAccount) & _
                 "&Text=" & Uri.EscapeDataString(txtMensaje.Text) & _
                 "&Remitente=" & Uri.EscapeDataString(txtRemitente.Text)
 
@@ -83,18 +82,14 @@ Public Class sms
                     Dim reader As New StreamReader(responseStream)
                     Dim result As String = reader.ReadToEnd()
                     If result.Length > 0 AndAlso result.IndexOf("OK") > 0 AndAlso result.IndexOf("OK") < result.Length - 1 Then
-                        datosMensajes = True
                         lblLog.Text = CInt(lblLog.Text) + 1
                         lwItemActual.ForeColor = Color.Green
                     Else
-                        datosMensajes = False
                         lwItemActual.ForeColor = Color.Red
                     End If
                     reader.Close()
                     reader.Dispose()
                     reader = Nothing
-                Else
-                    datosMensajes = False
                 End If
 
                 responseStream.Close()
@@ -105,13 +100,14 @@ Public Class sms
                 Application.DoEvents()
             Next
 
-            If datosMensajes Then
+            If CInt(lblLog.Text) = LvAgenda.Items.Count Then
                 MessageBox.Show("Mensaje enviado correctamente", "Aviso: ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 MessageBox.Show("Ha habido errores en el envio", "Aviso: ", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
 
         Catch ex As Exception
+            MessageBox.Show("Ha habido errores en el envio" & ChrW(13) & ChrW(10) & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             btnEnviar.Enabled = True
         End Try
@@ -151,7 +147,7 @@ Public Class sms
                     sMovil = Replace(row("Telefono1").ToString, "+34", "")
                     If Len(sMovil) = 9 Then
                         itmX = New ListViewItem()
-                        itmX = New ListViewItem(row("Nombre").ToString)
+                        itmX = New ListViewItem(sNombre)
                         itmX.SubItems.Add(sMovil)
                         LvAgenda.Items.Add(itmX)
                     End If
@@ -248,6 +244,8 @@ Public Class sms
             .Multiselect = False
             If .ShowDialog() = DialogResult.OK Then
                 Me.txtDirPath.Text = .FileName
+            Else
+                Exit Sub
             End If
         End With
 
@@ -314,7 +312,9 @@ Public Class sms
 
             If Not ex Is Nothing Then
 
+                ex.Workbooks.Close()
                 ex.Quit()
+                CerrarCOM(ex)
                 ex = Nothing
 
             End If

@@ -75,6 +75,13 @@ Namespace Microsoft.Office.Interop.Excel
             End Using
         End Function
 
+        ' Closes every open workbook, without saving.
+        Public Sub Close()
+            For Each libro In Libros.ToList()
+                libro.Close()
+            Next
+        End Sub
+
         Private Function Abrir(datos As IWorkbook) As Workbook
             Dim libro As New Workbook(m_App, datos)
             Libros.Add(libro)
