@@ -417,6 +417,7 @@ Public Class clsProveedores
         Catch ex As Exception
             ' SQL state 23000 is reported as a duplicate code. Any other failure is reported as
             ' a general insert error. Either throw exits before the second step.
+            dbTrans.Rollback()
             If EsClaveDuplicada(ex) Then
                 Throw New ArgumentException("Registro duplicado proveedor : " & m_Codigo)
             Else
@@ -454,6 +455,7 @@ Public Class clsProveedores
             ' This is the only commit, and it is reached only after the UPDATE has run.
             dbTrans.Commit()
         Catch ex As Exception
+            dbTrans.Rollback()
             Throw New ArgumentException("Error de grabación nuevo registro proveedor : " & m_Codigo)
         End Try
 
@@ -550,7 +552,7 @@ Public Class clsProveedores
                         m_TxcIva = p5
                         m_TxcRE = p5RE
                 End Select
-                Cadena = "% Iva : " & m_TxcIva.ToString("C") & " - % R.E. : " & m_TxcRE.ToString("C") & " "
+                Cadena = "% Iva : " & m_TxcIva.ToString("N") & " - % R.E. : " & m_TxcRE.ToString("N") & " "
                 m_NombreTipoIva = Cadena
             Next
         Catch ex As Exception
