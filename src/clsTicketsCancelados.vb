@@ -366,6 +366,7 @@ Public Class clsTicketsCancelados
 
             ' Failures in the update step reach the caller as this exception, unlike insert
             ' failures above.
+            dbTrans.Rollback()
             Dim ae As New ArgumentException("Error de grabación nuevo registro : ")
             Throw ae
 
