@@ -273,6 +273,7 @@ Public Class clsTickets
             dbTrans.Commit()
 
         Catch ex As Exception
+            dbTrans.Rollback()
             Dim ex2 As New ArgumentException("Error de grabación nuevo registro : ")
             Throw ex2
         Finally
