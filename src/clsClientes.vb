@@ -699,10 +699,8 @@ Public Class clsClientes
                         m_TxcRE = TpRE5
                 End Select
 
-                ' Format "C" follows the current culture; under a euro culture a rate of 21 shows
-                ' as "21,00 €".
-                CadenaX = "% Iva : " & m_TxcIva.ToString("C") & " - " & _
-                          "% R.E. : " & m_TxcRE.ToString("C") & " "
+                CadenaX = "% Iva : " & m_TxcIva.ToString("N") & " - " & _
+                          "% R.E. : " & m_TxcRE.ToString("N") & " "
 
                 m_NombreTipoIva = CadenaX
             Next
