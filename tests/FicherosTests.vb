@@ -442,10 +442,13 @@ Public Class FicherosTests
             Sub(f)
                 f.btnNueva.PerformClick()
                 f.TextBoxExt_00.Text = "03"
-                f.TextBoxExt_01.Text = "30 días"
+                f.TextBoxExt_01.Text = "30"
                 f.PercentTextBox_00.PercentValue = 100
                 f.IntegerTextBox_00.IntegerValue = 30
                 f.btnGuardar.PerformClick()
+                f.TextBoxExt_01.Text = "30 días"
+                f.btnGuardar.PerformClick()
+                Assert.Equal({"Contado", "Transferencia", "30 días"}, f.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text))
                 Pulsar(f.ListView1, f.ListView1.Items(1))
                 f.TextBoxExt_01.Text = "Transferencia bancaria"
                 f.btnGuardar.PerformClick()

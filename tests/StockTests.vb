@@ -98,6 +98,23 @@ Public Class StockTests
     End Sub
 
     <Fact>
+    Public Sub UnProductoContadoVariasVecesQuedaConLaSumaDeLasLineasQueQuedan()
+        Datos()
+        EnPantalla(Of Inventario)(Function(c) c.InventarioToolStripMenuItem,
+                                  Sub(f)
+                                      For Each n In {7, 2, 3}
+                                          f.Cantidad.DecimalValue = n
+                                          Intro(f.txtBarras, EAN)
+                                      Next
+                                      f.lvInventario.Items.Cast(Of ListViewItem)().Single(Function(i) i.SubItems(5).Text = "2").Selected = True
+                                      f.btnBorrarProducto.PerformClick()
+                                      Responder(DialogResult.Yes)
+                                      f.btnAplicar.PerformClick()
+                                  End Sub)
+        Assert.Equal($"{EAN}:10", Valor("SELECT GROUP_CONCAT(CONCAT(ean13,':',cantidad)) FROM tpv_productos_tienda WHERE tienda='TIENDA1'"))
+    End Sub
+
+    <Fact>
     Public Sub LosDescuentosSePonenPorPorcentajeOPorPrecio()
         Datos()
         EnVentana(Of Descuentos)(Function(c) c.DescuentosToolStripMenuItem,
@@ -348,7 +365,7 @@ Public Class StockTests
         SQL("UPDATE tpv_productos SET precio=19.99,ean13=' 8400000001 ' WHERE id=1",
             "INSERT INTO tpv_productos SET id=2,ean13='8400000000028',nombre='Falda',referencia='R2',precio=9.5,temporada='V24',descripcion='',descripcion_corta='',fotos=''",
             "INSERT INTO tpv_productos_atributos (id_producto,id_combinacion,ean13,precio) VALUES (2,21,'8400000000035',0),(2,22,'8400000000042',7)",
-            "INSERT INTO tpv_tickets_lineas (Id,Referencia,CodigoBarras,Id_combinacion) VALUES (2,'','8400000000035',0),(1,'X','0',0)",
+            "INSERT INTO tpv_tickets_lineas (Id,Referencia,CodigoBarras,Id_combinacion) VALUES (2,'','8400000000035',0),(2,'','8400000000035',22),(1,'X','0',0)",
             "INSERT INTO tpv_clientes (Codigo,Nombre) VALUES (12,'Ana'),(900001,'Luis')")
         EnInterfaz(Sub()
                        Dim c = Caratula()
@@ -369,7 +386,7 @@ Public Class StockTests
         Assert.Contains("Longitud máxima 6 caracteres", Mensajes)
         Assert.Equal("8400000001|19|ropa, niños|I25 8400000000028|9|ropa, niños|V24", Valor("SELECT GROUP_CONCAT(CONCAT_WS('|',ean13,puntos,etiquetas,temporada) ORDER BY id SEPARATOR ' ') FROM tpv_productos"))
         Assert.Equal("9.500 7.000", Valor("SELECT GROUP_CONCAT(precio ORDER BY id_combinacion SEPARATOR ' ') FROM tpv_productos_atributos"))
-        Assert.Equal("R2:21 X:0", Valor("SELECT GROUP_CONCAT(CONCAT(Referencia,':',Id_combinacion) ORDER BY Referencia SEPARATOR ' ') FROM tpv_tickets_lineas"))
+        Assert.Equal("R2:21 R2:22 X:0", Valor("SELECT GROUP_CONCAT(CONCAT(Referencia,':',Id_combinacion) ORDER BY Referencia, Id_combinacion SEPARATOR ' ') FROM tpv_tickets_lineas"))
         Assert.Equal("900001 900012", Valor("SELECT GROUP_CONCAT(Codigo ORDER BY Codigo SEPARATOR ' ') FROM tpv_clientes"))
     End Sub
 

@@ -155,7 +155,7 @@ Public Class UtilidadesTests
                        s.btnEnviar.PerformClick()
                        Responder(CType(Sub(f)
                                            Dim cf = CType(f, LorroRex.Configuracion)
-                                           cf.txtLogin.Text = "lorro" : cf.txtPass.Text = "clave" : cf.txtCliente.Text = "77" : cf.txtCuenta.Text = "5"
+                                           cf.txtLogin.Text = "lo&ro" : cf.txtPass.Text = "clave" : cf.txtCliente.Text = "77" : cf.txtCuenta.Text = "5"
                                            cf.btnGuardar.PerformClick()
                                            cf.Close()
                                        End Sub, Action(Of Form)))
@@ -164,7 +164,7 @@ Public Class UtilidadesTests
                    End Sub)
         Assert.Equal(4, Mensajes.Count)
         Assert.Equal({"No ha configurado los parámetros de conexión", "Datos grabados correctamente", "Mensaje enviado correctamente"}, Mensajes.Skip(1).ToArray())
-        Assert.Equal({"34600111222", "34611222333", "34622333444"}.Select(Function(n) n & vbTab & "TIENDA1" & vbTab & "Rebajas: ¡ultima semana!" & vbTab & "lorro" & vbTab & "77" & vbTab & "5"),
+        Assert.Equal({"34600111222", "34611222333", "34622333444"}.Select(Function(n) n & vbTab & "TIENDA1" & vbTab & "Rebajas: ¡ultima semana!" & vbTab & "lo&ro" & vbTab & "77" & vbTab & "5"),
                      IO.File.ReadAllLines(enviados).Skip(antes).OrderBy(Function(l) l))
     End Sub
 
