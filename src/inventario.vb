@@ -191,13 +191,13 @@ msgError:
         End If
 
         Dim trans As Odbc.OdbcTransaction = Nothing
-        ' Inventory read first, with one summed line per product
+        ' The inventory is read first, one line per product with its quantities summed.
         Dim dsCargar As New DataSet
         Dim daCargar As New Odbc.OdbcDataAdapter("SELECT id, ean13, MAX(nombre) AS nombre, SUM(cantidad) AS cantidad, MAX(categoria) AS categoria FROM tpv_inventario WHERE tienda= ? GROUP BY id, ean13 ORDER BY nombre", dbConnection)
         daCargar.SelectCommand.Parameters.AddWithValue("?", cbTiendas.Text)
         daCargar.Fill(dsCargar)
 
-        trans = dbCommand.Connection.BeginTransaction()
+        trans = dbConnection.BeginTransaction()
         dbCommand.Transaction = trans
 
         '1ro: borra todos los productos de la tienda
