@@ -1,5 +1,5 @@
 ' Stand-in for the web shop's web server, from which the program downloads the product photos
-' (DominioTienda & "/img/p/1/2/12" & FotoPrestashop, Sincronizar.3.vb Descargar_Imagen). It serves
+' (DominioTienda & "/img/p/1/2/12" & FotoPrestashop, Sincronizar.FotosPrestashop.vb Descargar_Imagen). It serves
 ' the files of a folder over HTTP on loopback only: GET /img/p/1/2/12-home_default.jpg answers with
 ' <carpeta>/img/p/1/2/12-home_default.jpg, or 404 when there is no such file.
 ' Use: mono TiendaWeb.exe <carpeta> [puerto]   (puerto 8087 by default; runs until stopped)

@@ -149,7 +149,7 @@ CREATE TABLE IF NOT EXISTS ps_product (
   price DECIMAL(20,6) NOT NULL DEFAULT 0,
   cache_default_attribute INT UNSIGNED NOT NULL DEFAULT 0,
   date_upd DATETIME NOT NULL,
-  -- Not one of the shop's own columns: the shop owner adds it by hand (see Sincronizar.5.vb:456);
+  -- Not one of the shop's own columns: the shop owner adds it by hand (see Sincronizar_Actualizaciones);
   -- the code looks for it in INFORMATION_SCHEMA and uses it when present.
   actualizar TINYINT(1) NOT NULL DEFAULT 0,
   PRIMARY KEY (id_product)
