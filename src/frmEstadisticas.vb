@@ -73,16 +73,16 @@ Public Class frmEstadisticas
             Exportar_UsoPuntos(cbTiendas.Text, fDesde.Value.Date, fHasta.Value.Date)
         End If
         If rdResumenCaja.Checked = True Then
-            ' 6 is DialogResult.Yes. Yes prints on the ticket printer and No previews on screen.
+            ' Yes prints on the ticket printer and No previews on screen.
             ' Cash closings use the single day in Fecha, not the range.
-            If MessageBox.Show("¿Desea imprimir el arqueo por la impresora de tickets?", "¿Imprimir o previsualizar?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = 6 Then
+            If MessageBox.Show("¿Desea imprimir el arqueo por la impresora de tickets?", "¿Imprimir o previsualizar?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 Imprimir_CierreCaja(Fecha.Value.Date, cbTiendas.Text)
             Else
                 Imprimir_CierreCajaPantalla(Fecha.Value.Date, cbTiendas.Text)
             End If
         End If
         If rdResumenCajaResumido.Checked = True Then
-            If MessageBox.Show("¿Desea imprimir el arqueo resumido por la impresora de tickets?", "¿Imprimir o previsualizar?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = 6 Then
+            If MessageBox.Show("¿Desea imprimir el arqueo resumido por la impresora de tickets?", "¿Imprimir o previsualizar?", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                 Imprimir_CierreCajaResumido(Fecha.Value.Date, cbTiendas.Text)
             Else
                 Imprimir_CierreCajaPantallaResumido(Fecha.Value.Date, cbTiendas.Text)
