@@ -147,7 +147,7 @@ Partial Module Mod_Excel
                 ' here on.
                 x_Hoja.Cells(nFila, 4) = Lv.Items.Item(I).SubItems(5).Text
                 x_Hoja.Cells(nFila, 5) = CDbl(Lv.Items.Item(I).SubItems(6).Text)
-                x_Hoja.Cells(nFila, 6) = Lv.Items.Item(I).SubItems(7).Text.ToString
+                x_Hoja.Cells(nFila, 6) = Lv.Items.Item(I).SubItems(7).Text
                 x_Hoja.Cells(nFila, 7) = CDbl(Lv.Items.Item(I).SubItems(8).Text)
                 nFila = nFila + 1
             Next

@@ -205,7 +205,7 @@ Public Class PendientesPago
             CType(Me.Owner, Ventas).GridControl1.Item(UltimaFila, 2).Text = "Entrega pendiente del ticket " & ListView1.SelectedItems(0).SubItems(7).Text
             CType(Me.Owner, Ventas).GridControl1.Item(UltimaFila, 3).CellValue = 1
             CType(Me.Owner, Ventas).GridControl1.Item(UltimaFila, 4).CellValue = Double.Parse(cifra)
-            CType(Me.Owner, Ventas).GridControl1.Item(UltimaFila, 5).CellValue = CInt(0)
+            CType(Me.Owner, Ventas).GridControl1.Item(UltimaFila, 5).CellValue = 0
             CType(Me.Owner, Ventas).GridControl1.Item(UltimaFila, 6).CellValue = 0
         End With
         CType(Me.Owner, Ventas).lblStockRemoto.Text = ""

@@ -45,7 +45,7 @@ Partial Public Class Ventas
             .ForeColor = Color.MidnightBlue
             .Font = New Font("Arial", 8)
             .FloatCellsMode = GridFloatCellsMode.OnDemandCalculation
-            .BackColor = Color.FromArgb(CInt(240), CInt(255), CInt(255))
+            .BackColor = Color.FromArgb(240, 255, 255)
             .ColWidths(0) = 0 'id
             .ColWidths(1) = 0 'codigo
             .ColWidths(2) = 417 'Descripcion

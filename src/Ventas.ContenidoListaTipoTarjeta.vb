@@ -91,7 +91,7 @@ Err_btnVerContenidoLista_Click:
             lblTemporada.Visible = False
 
             Me.lblCodVendedor.Text = rsDatos("CodVendedor")
-            Me.lblVendedor.Text = Mod_Funciones.NOMBRE_VENDEDOR(CStr(lblCodVendedor.Text))
+            Me.lblVendedor.Text = Mod_Funciones.NOMBRE_VENDEDOR(lblCodVendedor.Text)
 
             ' Integer.Parse sends a non-numeric customer code to the error handler.
             Me.lblCodCliente.Text = Integer.Parse(rsDatos("CodCliente"))
