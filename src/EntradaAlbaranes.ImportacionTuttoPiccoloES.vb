@@ -18,7 +18,6 @@ Partial Public Class EntradaAlbaranes
 
         Try
             ' Excel is created and kept hidden, so it must be quit in Finally.
-            Dim guidFile As System.Guid = New Guid("00024500-0000-0000-C000-000000000046")
             ' The workbook is opened in this hidden instance, and only its first sheet is read.
             Excel = New Excel.Application
             Excel.Visible = False

@@ -16,8 +16,6 @@ Partial Module Mod_Excel
 
         Try
             ' Excel is created and made visible so the user can watch the sheet fill.
-            Dim ObjetoExcel As New Guid("00024500-0000-0000-C000-000000000046")
-            Dim pApp As Type = Type.GetTypeFromCLSID(ObjetoExcel)
             x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add

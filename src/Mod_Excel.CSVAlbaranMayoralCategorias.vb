@@ -72,11 +72,8 @@ vberr:
         On Error GoTo vberr
         Dim categorias As DataSet
         Dim cat As Object
-        Dim Objeto_excel As Type
-        Dim CLSID_Excel As New System.Guid("00024500-0000-0000-C000-000000000046")
 
         ' Creamos instancia de Excel
-        Objeto_excel = Type.GetTypeFromCLSID(CLSID_Excel)
         x_Excel = New Microsoft.Office.Interop.Excel.Application
         ' The window is visible but minimized while the sheet is filled.
         x_Excel.Visible = True

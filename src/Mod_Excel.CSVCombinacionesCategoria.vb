@@ -95,16 +95,13 @@ L0:
 
     Public Sub Importar_fake_nombres()
         Try
-            Dim cTipo As Type, [cObj] As Object
 
             ' Every existing customer is deleted before the spreadsheet is opened. If the import
             ' fails after this point, the table keeps only the rows inserted so far.
             dbCommand.CommandText = "DELETE FROM tpv_clientes"
             dbCommand.ExecuteNonQuery()
 
-            cTipo = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
-            [cObj] = New Excel.Application
-            x_Excel = CType([cObj], Excel.Application)
+            x_Excel = New Excel.Application
             x_Excel.Visible = True
 
             x_Libro = x_Excel.Workbooks.Open("C:\Users\DrasaDex\Desktop\nombres.xlsx",)

@@ -8,7 +8,6 @@ Partial Module Mod_Excel
     ''' </summary>
     Public Sub Exportar_EstadisticaPorHora(ByVal TiendaActiva As String, ByVal fIni As Date, ByVal fFin As Date)
         Try
-            Dim t As Type = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
             x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
@@ -113,7 +112,6 @@ Partial Module Mod_Excel
     ''' </summary>
     Public Sub Exportar_EstadisticaPorCliente(ByVal TiendaActiva As String, ByVal fIni As Date, ByVal fFin As Date)
         Try
-            Dim t As Type = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
             x_Excel = New Excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add

@@ -17,7 +17,6 @@ Partial Module Mod_Excel
 
         Try
 
-            Dim MyGuid As New Guid("00024500-0000-0000-C000-000000000046")
             x_Excel = New Excel.Application
 
             'Para hacerlo visible
@@ -213,7 +212,6 @@ Partial Module Mod_Excel
 
         Try
 
-            Dim MyGuid As New Guid("00024500-0000-0000-C000-000000000046")
             x_Excel = New Excel.Application
 
             'Para hacerlo visible

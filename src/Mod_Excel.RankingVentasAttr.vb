@@ -9,8 +9,6 @@ Partial Module Mod_Excel
         Dim tipo As String
         Try
             ' Creamos el libro y abrimos el libro
-            Dim id As New Guid("00024500-0000-0000-C000-000000000046")
-            Dim tipo_de_Aplicacion = Type.GetTypeFromCLSID(id)
             x_Excel = New Excel.Application
             x_Excel.Visible = True
 

@@ -11,8 +11,6 @@ Partial Module Mod_Excel
         Dim unCampo
 
         Try
-            Dim tipoDeExcel As Type
-            tipoDeExcel = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
             x_Excel = New excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
@@ -105,8 +103,6 @@ Partial Module Mod_Excel
         Dim acuPVP, acuCoste, acuCantidad As Double
 
         Try
-            Dim tipoDeExcel As Type
-            tipoDeExcel = Type.GetTypeFromCLSID(New Guid("00024500-0000-0000-C000-000000000046"))
             x_Excel = New excel.Application
             x_Excel.Visible = True
             x_Libro = x_Excel.Workbooks.Add
