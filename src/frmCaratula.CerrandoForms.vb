@@ -32,7 +32,7 @@ Partial Class frmCaratula
         ' event (BeginInvoke). Left to the finalizer, Mono disposes it on another thread and dies in GDI+.
         BeginInvoke(New MethodInvoker(AddressOf CType(sender, Form).Dispose))
         ' The main window is in front again. Windows gives it the focus and its GotFocus turns the
-        ' timers on; Mono without a window manager (as under Xvfb) gives it none, so they go on here.
+        ' timers on; Mono without a window manager gives it none, so they go on here.
         Timer1.Enabled = True
         Timer2.Enabled = True
         ' Each test is a separate If with no Else and no early exit, so every test runs for every

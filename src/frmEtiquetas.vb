@@ -13,7 +13,7 @@ Partial Public Class frmEtiquetas
     Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
 
     ''' <summary>
-    ''' Hands on to the print spooler's SetDefaultPrinter (here its stand-in, stubs/Winspool). It
+    ''' Makes pszPrinter the default printer through the print spooler's SetDefaultPrinter. It
     ''' returns True on success. The new default applies to the whole user session, not just this
     ''' form, and stays in place after the form closes.
     ''' </summary>
