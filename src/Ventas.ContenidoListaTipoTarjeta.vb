@@ -137,11 +137,11 @@ Err_btnVerContenidoLista_Click:
         ' deleted by Tienda and Identificador rather than row by row.
         If lvListaContenido.Items.Count = 1 Then
             Mod_Variables.dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Tienda= ? AND Identificador= ?"
-            Mod_Variables.dbCommand.Parameters.AddWithValue("Tienda", CStr(Mod_Variables.nTienda))
+            Mod_Variables.dbCommand.Parameters.AddWithValue("Tienda", Mod_Variables.nTienda)
             Mod_Variables.dbCommand.Parameters.AddWithValue("Identificador", lvListaReservas.SelectedItems(0).Text)
         Else
             Mod_Variables.dbCommand.CommandText = "DELETE FROM tpv_listas WHERE Tienda= ? AND Identificador= ? AND Grid1= ?"
-            Mod_Variables.dbCommand.Parameters.AddWithValue("Tienda", CStr(Mod_Variables.nTienda))
+            Mod_Variables.dbCommand.Parameters.AddWithValue("Tienda", Mod_Variables.nTienda)
             Mod_Variables.dbCommand.Parameters.AddWithValue("Identificador", lvListaReservas.SelectedItems(0).Text)
             Mod_Variables.dbCommand.Parameters.AddWithValue("Grid1", lvListaContenido.SelectedItems(0).Text)
         End If
