@@ -102,14 +102,6 @@ Namespace CButtonLib
     Public Class cBlendItems
         Public Property iColor As Color()
         Public Property iPoint As Single()
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal colores As Color(), ByVal puntos As Single())
-            iColor = colores
-            iPoint = puntos
-        End Sub
     End Class
 
 End Namespace

@@ -92,12 +92,6 @@ Namespace Syncfusion.Windows.Forms.Tools
             End Set
         End Property
 
-        ' Shows the kept value again (after a change of the format settings).
-        Protected Sub Reformatear()
-            Dim v As Decimal = Valor
-            If Text <> "" Then Valor = v Else m_Valor = v
-        End Sub
-
         Protected Overrides Sub OnValidating(ByVal e As CancelEventArgs)
             Dim t As String = Text
             If t.Trim() = "" OrElse t = m_Nulo Then

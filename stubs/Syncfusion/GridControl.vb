@@ -104,10 +104,6 @@ Namespace Syncfusion.Windows.Forms.Grid
             Return New GridRangeInfo(fila, fila)
         End Function
 
-        Public Shared Function Rows(ByVal desde As Integer, ByVal hasta As Integer) As GridRangeInfo
-            Return New GridRangeInfo(desde, hasta)
-        End Function
-
         Public Function Contains(ByVal fila As Integer) As Boolean
             Return fila >= Top AndAlso fila <= Bottom
         End Function
@@ -120,18 +116,6 @@ Namespace Syncfusion.Windows.Forms.Grid
         Friend Sub New(ByVal grid As GridControl)
             m_Grid = grid
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return m_Lista.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal i As Integer) As GridRangeInfo
-            Get
-                Return m_Lista(i)
-            End Get
-        End Property
 
         Public Sub Add(ByVal rango As GridRangeInfo)
             m_Lista.Add(rango)
@@ -380,7 +364,7 @@ Namespace Syncfusion.Windows.Forms.Grid
             Dim g As Graphics = e.Graphics
             Dim ancho As Integer = ClientSize.Width - If(m_Barra.Visible, m_Barra.Width, 0)
             Dim fuenteCabecera As Font = If(Model.BaseStylesMap("Header").StyleInfo.Font.Bold, New Font(Font, FontStyle.Bold), Font)
-            Using lapiz As New Pen(Properties.GridLineColor), texto As New SolidBrush(ForeColor), cabecera As New SolidBrush(SystemColors.Control), marca As New SolidBrush(SystemColors.Highlight), textoMarca As New SolidBrush(SystemColors.HighlightText)
+            Using lapiz As New Pen(Properties.GridLineColor), cabecera As New SolidBrush(SystemColors.Control), marca As New SolidBrush(SystemColors.Highlight)
                 Dim y As Integer = 0
                 Dim r As Integer = 0
                 While r <= RowCount AndAlso y < ClientSize.Height
