@@ -197,7 +197,7 @@ Public Module Apoyo
     ''' <summary>Escribe el texto en la caja, si se da, y pulsa Intro en ella.</summary>
     Public Sub Intro(caja As Control, Optional texto As String = Nothing)
         If texto IsNot Nothing Then caja.Text = texto
-        Lanzar(caja, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Lanzar(caja, "OnKeyPress", New KeyPressEventArgs(ControlChars.Cr))
     End Sub
 
     ''' <summary>Ejecuta las sentencias en la base de datos de la prueba.</summary>
@@ -276,7 +276,7 @@ Public Module Apoyo
     Public Function Escribir(texto As String) As Action(Of Form)
         Return Sub(f)
                    f.Controls.OfType(Of TextBox)().First().Text = texto
-                   CType(f.AcceptButton, Button).PerformClick()
+                   f.AcceptButton.PerformClick()
                End Sub
     End Function
 

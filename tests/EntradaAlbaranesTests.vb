@@ -61,7 +61,7 @@ Public Class EntradaAlbaranesTests
     ''' <summary>
     ''' Abre Entrada de albaranes desde el menú principal, elige el formato en su menú y el archivo
     ''' (con el nombre de albarán propuesto) y pulsa Importar, contestando Sí y luego 'respuestas'.
-    ''' Devuelve las líneas de la lista.
+    ''' Devuelve el número de líneas de la lista.
     ''' </summary>
     Private Shared Function Importar(menu As Func(Of EntradaAlbaranes, ToolStripMenuItem), ruta As String, crear As Boolean, ParamArray respuestas() As Object) As Integer
         Dim lineas As Integer

@@ -130,10 +130,7 @@ Public Class EstadisticasTests
     Public Sub LaEstadisticaPorProductoDaSoloLaReferenciaPedida()
         BaseLimpia()
         Datos()
-        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdProducto, CType(Sub(f)
-                                                             f.Controls.OfType(Of TextBox)().First().Text = "REF11"
-                                                             CType(f.AcceptButton, Button).PerformClick()
-                                                         End Sub, Action(Of Form)))
+        Dim hoja = UtilidadesTests.Informe(Function(e) e.rdProducto, Escribir("REF11"))
         Assert.Equal({"CAMISA ROJA || Referencia: REF11 || Categoría: BLUSAS   || Proveedor: MODAS NORTE", "", "CAMISA ROJA 8400000000028 12 30 1", "CAMISA ROJA 8400000000028 12 30 1", "", "CAMISA ROJA 24 60 2", ""},
                      Filas(hoja, 6, 12, 1, 2, 3, 5, 6))
     End Sub

@@ -138,7 +138,7 @@ Public Class FicherosTests
         SQL("INSERT INTO tpv_atributos_grupos (id, nombre) VALUES (1, 'Talla');" &
             "INSERT INTO tpv_atributos (id, nombre) VALUES (1, 'S'), (2, 'M');" &
             "INSERT INTO tpv_atributos_enlace (id_atributo, id_atributos_grupos) VALUES (1, 1), (2, 1)")
-        Dim precio As Object = Nothing, combinaciones As Object = Nothing, nombre As String = Nothing, talla As String = Nothing
+        Dim precio As Object = Nothing, combinaciones As Object = Nothing, nombre As String = Nothing, precioLeido As String = Nothing
         EnPantalla(Of LorroRex.Productos)(Function(c) c.ArtículosToolStripMenuItem,
             Sub(f)
                 f.btnNueva.PerformClick()
@@ -167,7 +167,7 @@ Public Class FicherosTests
                 f.TextBoxExt_00.Text = "8400000000031"
                 Intro(f.TextBoxExt_00)
                 nombre = f.TextBoxExt_01.Text
-                talla = f.CurrencyTextBox_01.Text
+                precioLeido = f.CurrencyTextBox_01.Text
                 Responder(DialogResult.Yes)
                 f.btnEliminar.PerformClick()
             End Sub)
@@ -176,7 +176,7 @@ Public Class FicherosTests
         Assert.Equal(12.5D, CDec(precio))
         Assert.Equal("Talla: S=8400000000024=12.500,Talla: M=8400000000031=12.500", combinaciones)
         Assert.Equal("Camiseta", nombre)
-        Assert.Equal("12,50 €", talla)
+        Assert.Equal("12,50 €", precioLeido)
         Assert.Equal(0L, CLng(Valor("SELECT (SELECT COUNT(*) FROM tpv_productos) + (SELECT COUNT(*) FROM tpv_productos_atributos) + (SELECT COUNT(*) FROM tpv_productos_combinacion)")))
     End Sub
 

@@ -635,7 +635,7 @@ Public Class SincronizarTests
                                                                                                        Try
                                                                                                            s.btnGlobalroot.PerformClick()
                                                                                                        Catch ex As NullReferenceException
-                                                                                                           ' Tras copiar abre errores.txt, que Mono no abre (README)
+                                                                                                           ' Tras copiar abre errores.txt, que Mono no abre, y su manejo de errores escribe en el registro ya cerrado
                                                                                                        End Try
                                                                                                        s.Close()
                                                                                                    End Sub), raiz)

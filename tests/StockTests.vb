@@ -124,13 +124,13 @@ Public Class StockTests
                                      Responder(DialogResult.Yes)
                                      f.btnAplicar.PerformClick()
                                      Assert.Equal("17,00", f.lvInventario.Items(0).SubItems(7).Text)
-                                     Assert.Equal("15:0.00", Valor($"SELECT CONCAT(descuento,':',descuentoPVP) FROM tpv_productos_tienda WHERE tienda='TIENDA1'"))
+                                     Assert.Equal("15:0.00", Valor("SELECT CONCAT(descuento,':',descuentoPVP) FROM tpv_productos_tienda WHERE tienda='TIENDA1'"))
                                      f.pvpDto.DecimalValue = 12.5D
                                      Responder(DialogResult.Yes)
                                      f.btnAplicar2.PerformClick()
                                  End Sub)
-        Assert.Equal("0:12.50", Valor($"SELECT CONCAT(descuento,':',descuentoPVP) FROM tpv_productos_tienda WHERE tienda='TIENDA1'"))
-        Assert.Equal("0:0.00", Valor($"SELECT CONCAT(descuento,':',descuentoPVP) FROM tpv_productos_tienda WHERE tienda='TIENDA2'"))
+        Assert.Equal("0:12.50", Valor("SELECT CONCAT(descuento,':',descuentoPVP) FROM tpv_productos_tienda WHERE tienda='TIENDA1'"))
+        Assert.Equal("0:0.00", Valor("SELECT CONCAT(descuento,':',descuentoPVP) FROM tpv_productos_tienda WHERE tienda='TIENDA2'"))
     End Sub
 
     <Fact>

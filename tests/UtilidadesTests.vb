@@ -61,7 +61,7 @@ Public Class UtilidadesTests
         BaseLimpia()
         Ventas()
         Dim hoja = Informe(Function(e) e.rdListadoVentas)
-        Assert.Equal("LISTADO DE VENTAS DE TIENDA1", Left(hoja.Cells(1, 1).Value, 28))
+        Assert.StartsWith("LISTADO DE VENTAS DE TIENDA1", CStr(hoja.Cells(1, 1).Value))
         Dim filas = Enumerable.Range(6, 3).Select(Function(f) hoja.Cells(f, 1).Value & " " & hoja.Cells(f, 6).Value & " " & hoja.Cells(f, 11).Value & " " & hoja.Cells(f, 12).Value & " " & hoja.Cells(f, 13).Value)
         Assert.Equal({"1 CAMISA AZUL 2 ANA 40", "1 CAMISA ROJA 1 ANA 30", "2 CAMISA ROJA 1 ANA 30"}, filas.ToArray())
         Assert.Null(hoja.Cells(9, 1).Value)

@@ -27,7 +27,7 @@ Public Class VentasTests
 
     ''' <summary>Pulsa con el ratón en la descripción de esa fila de la rejilla de venta.</summary>
     Private Sub ClicFila(v As LorroRex.Ventas, fila As Integer)
-        Lanzar(v.GridControl1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 50, 20 + 18 * (fila - 1) + 5, 0))
+        Lanzar(v.GridControl1, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 50, v.GridControl1.RowHeights(0) + v.GridControl1.DefaultRowHeight * (fila - 1) + 5, 0))
     End Sub
 
     ''' <summary>En el buscador (Buscador_G) que la venta acaba de abrir, escribe el texto (si lo hay) y pulsa la primera fila.</summary>
