@@ -224,16 +224,8 @@ msgError:
         Exit Sub
 
 msgError:
-        If trans IsNot Nothing Then DeshacerTransaccion(trans)
+        If trans IsNot Nothing Then trans.Rollback() : dbCommand.Transaction = Nothing
         MsgBox(Err.Description & " " & Err.Number)
-    End Sub
-
-    Private Sub DeshacerTransaccion(ByVal trans As Odbc.OdbcTransaction)
-        Try
-            trans.Rollback()
-        Catch
-        End Try
-        dbCommand.Transaction = Nothing
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
