@@ -215,10 +215,9 @@ Partial Public Class EntradaAlbaranes
             StrNombre = Replace(StrNombre, Chr(34), "´")
             StrCantidad = Mid(Linea, 77, 5)
             ' Each pass drops the first character of the line, so every later field moves left
-            ' with it. The loop ends only when columns 77 to 81 read "  000". A line without that
-            ' pattern shrinks until Right gets a negative length and the error handler stops the
-            ' import.
-            While StrCantidad <> "  000"
+            ' with it. The loop ends when the line is back to its 102 columns, so the cost, price,
+            ' EAN and quantity are read from their own columns whatever the cost holds.
+            While Len(Linea) > 102
                 Linea = Microsoft.VisualBasic.Right(Linea, Len(Linea) - 1)
                 StrCantidad = Mid(Linea, 77, 5)
             End While
