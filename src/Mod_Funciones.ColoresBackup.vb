@@ -294,13 +294,17 @@ Partial Module Mod_Funciones
                     Dim Ruta As String = CurDir() & "\mysqldump.exe"
                     ' The file name is quoted so a path with spaces reaches mysqldump as one
                     ' argument.
-                    Process.Start(Ruta, "--password=" & PasswordBDA & " --user=" & UsuarioBDA & " -h " & IPBDA & " " & BaseDeDatos & " --result-file=""" & .FileName & """")
+                    ' The dump is waited for, and one that fails ends in the error message instead of
+                    ' the success notice.
+                    Dim Respaldo As Process = Process.Start(Ruta, "--password=" & PasswordBDA & " --user=" & UsuarioBDA & " -h " & IPBDA & " " & BaseDeDatos & " --result-file=""" & .FileName & """")
+                    Respaldo.WaitForExit()
+                    If Respaldo.ExitCode <> 0 Then Throw New Exception("mysqldump: código de salida " & Respaldo.ExitCode)
                     MsgBox("Respaldo realizado satisfactoriamente!", MsgBoxStyle.Information, "Notificación del sistema")
                 End If
             End With
         Catch ex As Exception
             ' A missing mysqldump.exe makes Process.Start throw, and the error ends here as a
-            ' message box.
+            ' message box, as does a dump that ends with an error.
             MsgBox(ex.Message.ToString)
         End Try
     End Sub
@@ -336,8 +340,15 @@ Partial Module Mod_Funciones
                     ' WaitForExit holds the form until cmd and mysql finish, so the message and
                     ' the deletion of the batch file come after the restore. fs.Name is the full
                     ' path of the batch file, run by cmd as Windows runs a .bat.
-                    Process.Start("cmd.exe", "/c """ & fs.Name & """").WaitForExit()
-                    MsgBox("Restauración realizada satisfactoriamente!", MsgBoxStyle.Information, "Notificación del sistema")
+                    Dim Restauracion As Process = Process.Start("cmd.exe", "/c """ & fs.Name & """")
+                    Restauracion.WaitForExit()
+                    ' A restore that mysql ends with an error is reported as such; the batch file is
+                    ' deleted and the program ends either way.
+                    If Restauracion.ExitCode = 0 Then
+                        MsgBox("Restauración realizada satisfactoriamente!", MsgBoxStyle.Information, "Notificación del sistema")
+                    Else
+                        MsgBox("mysql: código de salida " & Restauracion.ExitCode)
+                    End If
 
                     Borra_bat = New FileInfo(fs.Name)
                     ' After the batch file is deleted the whole application ends, so nothing after
@@ -348,7 +359,7 @@ Partial Module Mod_Funciones
             End With
         Catch ex As Exception
             ' Failures in the dialog, or in writing or starting the batch file, end here as a
-            ' message. Errors that mysql reports inside the batch do not reach this handler.
+            ' message.
             MsgBox(ex.Message.ToString)
         End Try
     End Sub
