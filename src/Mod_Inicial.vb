@@ -238,8 +238,8 @@ ControlError:
         dt_datos = Nothing
 
         Dim Param As clsParametros
-        ' Errors here do not leave this method. Globals assigned before a failure keep their new
-        ' values.
+        ' Errors here do not leave this method: they are shown, and globals assigned before a
+        ' failure keep their new values.
         Try
 
             REGISTRAR_TIENDA(nTienda)
@@ -288,7 +288,7 @@ ControlError:
             RedondearDTO = CBool(Param.RedondeoDTO)
 
         Catch ex As Exception
-            Dim ErrorParametros As New System.ArgumentException("Error de lectura parámetros de gestión ")
+            MessageBox.Show("Error de lectura parámetros de gestión " & ex.Message, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             Param = Nothing
         End Try

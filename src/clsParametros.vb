@@ -541,8 +541,8 @@ Public Class clsParametros
         Dim reg2 As DataRow
         ' Any exception while reading, including a failed query or a NULL column that cannot
         ' convert to Double, Integer, Date or String, stops the reading at that column. Fields
-        ' already set keep their values and the rest keep their defaults. The error does not reach
-        ' the caller of New.
+        ' already set keep their values and the rest keep their defaults. The error is shown and
+        ' does not reach the caller of New.
         Try
             losDATOS = DATOS_TABLA("SELECT * FROM tpv_parametros")
             ' With no row in tpv_parametros, every rate stays 0 and the text fields stay Nothing.
@@ -624,9 +624,8 @@ Public Class clsParametros
                 m_Idioma = reg2.Item("Idioma")
             End If
         Catch ex As Exception
-            ' The exception object is created here but not thrown, so construction always
-            ' completes.
-            Dim errorLectura As New ArgumentException("Error de lectura parámetros de gestión ")
+            ' The error is shown but not thrown, so construction always completes.
+            MessageBox.Show("Error de lectura parámetros de gestión " & ex.Message, "error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
