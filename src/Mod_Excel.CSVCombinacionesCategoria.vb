@@ -54,9 +54,9 @@ Partial Module Mod_Excel
                             Next
                         End If
 
-                        ' Drops the trailing comma. If an attribute has no combination rows the
-                        ' length here is -1, Left raises an error and control jumps to L0, so
-                        ' later products are not written.
+                        ' An attribute whose combination has no rows is skipped. Otherwise the
+                        ' trailing comma is dropped.
+                        If cadena = "" Then Continue For
                         cadena = Left(cadena, Len(cadena) - 1)
                         cadena2 = Left(cadena2, Len(cadena2) - 1)
 
