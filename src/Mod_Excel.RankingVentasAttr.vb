@@ -77,7 +77,7 @@ Partial Module Mod_Excel
 
                 rsAux = DATOS_TABLA("SELECT tipo, descripcion, SUM(importe) AS SUMIMPORTE, SUM(cantidad) AS SUMCANTIDAD " &
                                     "FROM tpv_ranking " &
-                                    "GROUP BY descripcion " &
+                                    "GROUP BY tipo, descripcion " &
                                     "ORDER BY tipo, SUMIMPORTE DESC, descripcion")
                 If rsAux.Tables(0).Rows.Count > 0 Then
                     For Each row In rsAux.Tables(0).Rows
