@@ -11,8 +11,7 @@ Public Class Pedidos
         'Situa el formulario a la izquierda de la pantalla
         Me.DesktopLocation = New Point(0, 75)
         Try
-            ' With both dates on today, Cargar_Datos pushes fHasta to tomorrow's midnight, so the
-            ' first list shows today's orders.
+            ' With both dates on today, the first list shows today's orders.
             fDesde.Value = Now
             fHasta.Value = Now
 
@@ -33,13 +32,14 @@ Public Class Pedidos
                 Next
             End If
             dsEmp = Nothing
-            ' PerformClick runs Cargar_Datos to the end before the next line. With "Contenga" on
-            ' id_order, LIKE '%12%' also matches 112 or 120, but ordering by id_order ascending
-            ' puts 12 first, because any other id holding those digits is larger.
+            ' Cargar_Datos is called directly, because a button's PerformClick does nothing while
+            ' the form is still loading and not yet visible. With "Contenga" on id_order, LIKE
+            ' '%12%' also matches 112 or 120, but ordering by id_order ascending puts 12 first,
+            ' because any other id holding those digits is larger.
             If FlagCargarAuto <> "" Then
                 cbCampo.SelectedIndex = 0
                 TextBoxExt_00.Text = FlagCargarAuto
-                btnBuscar.PerformClick()
+                Cargar_Datos()
                 System.Windows.Forms.Application.DoEvents()
                 ' The text "Pedido: N" is how the selected order is passed on: Boton_Ver strips
                 ' the "Pedido: " prefix and uses the rest as id_order in its queries.
@@ -50,7 +50,7 @@ Public Class Pedidos
                 ' one.
                 FlagDesdeVentas = True
             Else
-                btnBuscar.PerformClick()
+                Cargar_Datos()
                 FlagDesdeVentas = False
             End If
 
@@ -80,10 +80,8 @@ Public Class Pedidos
             ' put "Procesar" back.
             btnBuscar.Text = "Espere"
             System.Windows.Forms.Application.DoEvents()
-            ' Equal dates would give an empty range. Example: 25/10 to 25/10 becomes 25/10 00:00
-            ' to 26/10 00:00. The picker itself changes. In general the upper bound is midnight at
-            ' the start of fHasta's day.
-            If fDesde.Value.Date = fHasta.Value.Date Then fHasta.Value = fHasta.Value.Date.AddDays(1)
+            ' The upper bound is midnight at the end of fHasta's day, so the end date is included.
+            ' Example: 25/10 to 25/10 is 25/10 00:00 to 26/10 00:00.
 
             Campo = cbCampo.Text
             ' The combo is DropDownList, so Campo can only become id_order or date_add; it goes
@@ -105,7 +103,7 @@ Public Class Pedidos
                 CadenaBuscada = MySql.Data.MySqlClient.MySqlHelper.EscapeString(TextBoxExt_00.Text)
                 'REPASAR ESTO, despreciado el BETWEEN porque no funciona, mejor comprobar el año, mes y día por separado
                 If Campo = "date_add" Then
-                    sqlCadena = "SELECT * FROM " & PrefijoBDAPS & "_orders WHERE date_add>= '" & FechaMySQL(fDesde.Value.Date) & "' and date_add<=  '" & FechaMySQL(fHasta.Value.Date) & "' ORDER BY date_add DESC, id_order DESC"
+                    sqlCadena = "SELECT * FROM " & PrefijoBDAPS & "_orders WHERE date_add>= '" & FechaMySQL(fDesde.Value.Date) & "' and date_add<  '" & FechaMySQL(fHasta.Value.Date.AddDays(1)) & "' ORDER BY date_add DESC, id_order DESC"
                 Else
                     sqlCadena = "SELECT * FROM " & PrefijoBDAPS & "_orders WHERE " & Campo & " LIKE '%" & CadenaBuscada & "%' ORDER BY " & Campo
                 End If
@@ -278,7 +276,7 @@ Public Class Pedidos
                 lblClienteMail.Text = row3("firstname") & " " & row3("lastname") & "  (" & row3("email") & ")"
                 ds = Nothing
                 'Dirección de envío
-                ds = Mod_ADO_Utilidades.DATOS_TABLA("SELECT id_address, id_customer, alias, company, lastname, firstname, address1, address2, postcode, city, other, phone, phone_mobile, dni FROM " & PrefijoBDAPS & "_address WHERE id_customer= " & row("id_customer"))
+                ds = Mod_ADO_Utilidades.DATOS_TABLA("SELECT id_address, id_customer, alias, company, lastname, firstname, address1, address2, postcode, city, other, phone, phone_mobile, dni FROM " & PrefijoBDAPS & "_address WHERE id_address= " & row("id_address_delivery"))
                 row3 = ds.Tables(0).Rows(0)
                 txtEnvio.Text = row3("firstname") & " " & row3("lastname") & vbNewLine & row3("company") & " " & row3("alias") & vbNewLine & row3("address1") & vbNewLine & row3("address2") & vbNewLine & row3("postcode") & " " & row3("city") & vbNewLine & row3("dni") & vbNewLine & row3("phone") & " " & row3("phone_mobile") & vbNewLine & row3("other")
                 ds = Nothing
