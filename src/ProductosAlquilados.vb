@@ -18,7 +18,7 @@ Public Class ProductosAlquilados
             Me.cbCampo.SelectedIndex = 1
             Me.cbSelector.SelectedIndex = 2
             Me.TextBoxExt_00.Text = ""
-            Me.btnBuscar.PerformClick()
+            Me.Cargar_Datos()
 
         Catch ex As Exception
             MsgBox(ex.Message)

@@ -49,9 +49,10 @@ Public Class Tickets
                 ' above.
                 cbCampo.SelectedIndex = 0
                 TextBoxExt_00.Text = FlagCargarAuto
-                ' PerformClick runs Cargar_Datos before the next line, so row 0 is already the
-                ' searched ticket.
-                btnBuscar.PerformClick()
+                ' Cargar_Datos is called directly, because a button's PerformClick does nothing
+                ' while the form is still loading and not yet visible. Row 0 is then the searched
+                ' ticket.
+                Cargar_Datos()
                 Application.DoEvents()
                 lblnBarras.Text = ListView1.Items(0).Text
                 lblnTicket.Text = "Ticket: " & ListView1.Items(0).SubItems(1).Text
@@ -64,7 +65,7 @@ Public Class Tickets
                 ' Cargar_Datos.
                 cbCampo.SelectedIndex = 2
                 TextBoxExt_00.Text = Format(Now(), "dd/MM/yy")
-                btnBuscar.PerformClick()
+                Cargar_Datos()
             End If
 
 

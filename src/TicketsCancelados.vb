@@ -18,8 +18,9 @@ Public Class TicketsCancelados
             TextBoxExt_00.Text = Format(Now, "dd/MM/yy")
 
             ' This runs a first search for today's date, e.g. "05/03/24", which IsDate must
-            ' accept.
-            btnBuscar.PerformClick()
+            ' accept. It calls Cargar_Datos itself, as PerformClick does nothing before the form
+            ' is visible.
+            Cargar_Datos()
 
         Catch ex As Exception
             MsgBox(ex.Message)

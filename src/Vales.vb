@@ -19,7 +19,7 @@ Public Class Vales
             Me.cbCampo.SelectedIndex = 2
             cbSelector.SelectedIndex = 2
             TextBoxExt_00.Text = Format(Now, "dd/MM/yy")
-            btnBuscar.PerformClick()
+            Cargar_Datos()
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
