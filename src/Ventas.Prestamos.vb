@@ -51,8 +51,9 @@ Partial Public Class Ventas
         ' CInt rounds decimals to the nearest even integer, so "2.5" becomes 2 and "3.5" becomes
         ' 4.
         cuantos = CInt(PuntosEuros)
-        ' Zero adds no line and deducts no points.
-        If cuantos = 0 Then Exit Sub
+        ' Zero, a negative number or more points than the customer holds adds no line and
+        ' deducts no points.
+        If cuantos <= 0 Or cuantos > lPuntos Then Exit Sub
         ' EurosPuntos is the euro value of one point. For example, 500 points at 0.01 gives E1 =
         ' 5, added as one unit at -5.00.
         E1 = EurosPuntos * cuantos
@@ -97,6 +98,8 @@ Partial Public Class Ventas
     End Sub
 
     Private Sub btnAceptarReferencia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAceptarReferencia.Click
+        ' With no product picked the panel stays open.
+        If ListProds.SelectedItems.Count = 0 Then Exit Sub
         Anyadir_Articulo(ListProds.SelectedItems(0).Text, 0, "")
         PanelMultipleRef.Visible = False
     End Sub
