@@ -429,8 +429,9 @@ Partial Public Class Ventas
 
         Catch ex As Exception
             ' Lines, stock changes and gift card updates saved before the failing step stay saved.
-            ' The payment panel also stays open, because PerformClick is skipped.
+            ' The caller gets an empty barcode, so it prints nothing and keeps the sale on screen.
             MsgBox(ex.Message)
+            nBarras = ""
         End Try
 
 

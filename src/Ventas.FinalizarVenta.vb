@@ -233,6 +233,7 @@ MyError:
         Crear_Ticket(cBar)
 
         Me.PanelCobro.Visible = False
+        If cBar = "" Then Exit Sub
 
         ' Test sales never create a pending-payment record.
         If FlagVentaTest = False Then
