@@ -275,10 +275,9 @@ Partial Public Class EntradaAlbaranes
                 descripcion_corta = Replace(descripcion_corta, "'", "´")
                 descripcion_corta = Replace(descripcion_corta, Chr(34), "´")
 
-                ' The description is cut at its first comma. Without a comma, Left gets -1 and
-                ' throws, as with the hyphen above.
+                ' The description is cut at its first comma; without a comma it is kept whole.
                 Posicion = InStr(descripcion_corta, ",")
-                descripcion_corta = Microsoft.VisualBasic.Left(descripcion_corta, Posicion - 1)
+                If Posicion > 0 Then descripcion_corta = Microsoft.VisualBasic.Left(descripcion_corta, Posicion - 1)
 
 
                 Ean = theWorkSheet.Cells(renglon, 8).value
