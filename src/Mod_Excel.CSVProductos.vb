@@ -83,7 +83,7 @@ Partial Module Mod_Excel
             Titulo = Replace(Titulo, vbCr, "")
             Titulo = Replace(Titulo, vbLf, "")
             If Trim(Titulo) = "" Then
-                Titulo = CStr(itm("NOMBRE_P"))
+                Titulo = CampoCSV(itm("NOMBRE_P"))
             End If
 
             ' Each line break starts a new paragraph with a blank one between. "A" + vbNewLine +
@@ -121,10 +121,10 @@ Partial Module Mod_Excel
                 If Dto = 0 Then
                     ' Field order must match Cabeceras one for one. PRECIO fills both the taxed
                     ' price and the wholesale price.
-                    linea = itm("ID_P") & ";1;" & Titulo & ";" & itm("NOMBRE_C") & ";" & itm("PRECIO") & ";" & "1" & ";" & itm("PRECIO") & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & itm("REF") & ";" & "" & ";" & NOMBRE_PROVEEDOR(itm("PROV")) & ";" & "" & ";" & itm("EAN13_PROD") & ";" & "" & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Cantidad & ";" & "1" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Descripcion_Corta & ";" & Descripcion & ";" & itm("ETIQUETAS") & ";" & Meta_Tit & ";" & itm("ETIQUETAS") & ";" & Meta_Desc & ";" & "" & ";" & "En stock" & ";" & "Pedido disponible" & ";" & "1" & ";" & "" & ";" & "" & ";" & "1" & ";" & Fotos & ";" & "0" & ";" & "" & ";" & "0" & ";" & "new" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0"
+                    linea = itm("ID_P") & ";1;" & Titulo & ";" & CampoCSV(itm("NOMBRE_C")) & ";" & itm("PRECIO") & ";" & "1" & ";" & itm("PRECIO") & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & CampoCSV(itm("REF")) & ";" & "" & ";" & CampoCSV(NOMBRE_PROVEEDOR(itm("PROV"))) & ";" & "" & ";" & itm("EAN13_PROD") & ";" & "" & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Cantidad & ";" & "1" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Descripcion_Corta & ";" & Descripcion & ";" & CampoCSV(itm("ETIQUETAS")) & ";" & Meta_Tit & ";" & CampoCSV(itm("ETIQUETAS")) & ";" & Meta_Desc & ";" & "" & ";" & "En stock" & ";" & "Pedido disponible" & ";" & "1" & ";" & "" & ";" & "" & ";" & "1" & ";" & Fotos & ";" & "0" & ";" & "" & ";" & "0" & ";" & "new" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0"
                 Else
                     ' A discount sets "On sale" to 1 and writes Dto as the discount percent.
-                    linea = itm("ID_P") & ";1;" & Titulo & ";" & itm("NOMBRE_C") & ";" & itm("PRECIO") & ";" & "1" & ";" & itm("PRECIO") & ";" & "1" & ";" & "" & ";" & Dto & ";" & "" & ";" & "" & ";" & itm("REF") & ";" & "" & ";" & NOMBRE_PROVEEDOR(itm("PROV")) & ";" & "" & ";" & itm("EAN13_PROD") & ";" & "" & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Cantidad & ";" & "1" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Descripcion_Corta & ";" & Descripcion & ";" & itm("ETIQUETAS") & ";" & Meta_Tit & ";" & itm("ETIQUETAS") & ";" & Meta_Desc & ";" & "" & ";" & "En stock" & ";" & "Pedido disponible" & ";" & "1" & ";" & "" & ";" & "" & ";" & "1" & ";" & Fotos & ";" & "0" & ";" & "" & ";" & "0" & ";" & "new" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0"
+                    linea = itm("ID_P") & ";1;" & Titulo & ";" & CampoCSV(itm("NOMBRE_C")) & ";" & itm("PRECIO") & ";" & "1" & ";" & itm("PRECIO") & ";" & "1" & ";" & "" & ";" & Dto & ";" & "" & ";" & "" & ";" & CampoCSV(itm("REF")) & ";" & "" & ";" & CampoCSV(NOMBRE_PROVEEDOR(itm("PROV"))) & ";" & "" & ";" & itm("EAN13_PROD") & ";" & "" & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Cantidad & ";" & "1" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Descripcion_Corta & ";" & Descripcion & ";" & CampoCSV(itm("ETIQUETAS")) & ";" & Meta_Tit & ";" & CampoCSV(itm("ETIQUETAS")) & ";" & Meta_Desc & ";" & "" & ";" & "En stock" & ";" & "Pedido disponible" & ";" & "1" & ";" & "" & ";" & "" & ";" & "1" & ";" & Fotos & ";" & "0" & ";" & "" & ";" & "0" & ";" & "new" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0"
                 End If
                 StringWriter.WriteLine(linea)
                 Cnt = Cnt + 1
@@ -160,4 +160,12 @@ L0:
         ImportarDatos.Cursor = Cursors.Default
         Exit Sub
     End Sub
+
+    ''' <summary>
+    ''' A value for one field of a product CSV line: ";" becomes ":" and line breaks are dropped, as
+    ''' for the title and descriptions, so the value keeps its own column. Null gives "".
+    ''' </summary>
+    Friend Function CampoCSV(ByVal Valor As Object) As String
+        Return Replace(Replace(Replace(Convert.ToString(Valor), ";", ":"), vbCr, ""), vbLf, "")
+    End Function
 End Module

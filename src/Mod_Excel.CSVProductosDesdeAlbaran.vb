@@ -88,7 +88,7 @@ Partial Module Mod_Excel
                 Titulo = Replace(Titulo, vbCr, "")
                 Titulo = Replace(Titulo, vbLf, "")
                 ' A blank title falls back to the shop product name.
-                If Trim(Titulo) = "" Then Titulo = registro("NOMBRE_P")
+                If Trim(Titulo) = "" Then Titulo = CampoCSV(registro("NOMBRE_P"))
 
                 ' Each CRLF becomes a paragraph break. For example, "a" CRLF "b" gives
                 ' <p>a</p><p><br /></p><p>b</p>. An empty text ends up as "<p></p>", which is
@@ -156,30 +156,30 @@ Partial Module Mod_Excel
                 If Descuento = 0 Then
                     Linea = registro("ID_P") & ";" & "1" & ";" & _
                             Titulo & ";" & _
-                            registro("NOMBRE_C") & ";" & _
+                            CampoCSV(registro("NOMBRE_C")) & ";" & _
                             registro("PRECIO") & ";" & "1" & ";" & _
                             registro("PRECIO") & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & _
-                            registro("REF") & ";" & "" & ";" & NOMBRE_PROVEEDOR(registro("PROV")) & ";" & "" & ";" & _
+                            CampoCSV(registro("REF")) & ";" & "" & ";" & CampoCSV(NOMBRE_PROVEEDOR(registro("PROV"))) & ";" & "" & ";" & _
                             registro("EAN13_PROD") & ";" & "" & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Cant & ";" & _
                             "1" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & _
                             Descrip_Corta & ";" & Descrip2 & ";" & _
-                            registro("ETIQUETAS") & ";" & _
-                            MetaT & ";" & registro("ETIQUETAS") & ";" & MetaD & ";" & _
+                            CampoCSV(registro("ETIQUETAS")) & ";" & _
+                            MetaT & ";" & CampoCSV(registro("ETIQUETAS")) & ";" & MetaD & ";" & _
                             "" & ";" & "En stock" & ";" & "Pedido disponible" & ";" & "1" & ";" & "" & ";" & "" & ";" & "1" & ";" & Ficheros & ";" & "1" & ";" & "" & ";" & "0" & ";" & "new" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0"
                 Else
                     Linea = registro("ID_P") & ";" & _
                             "1" & ";" & _
                             Titulo & ";" & _
-                            registro("NOMBRE_C") & ";" & _
+                            CampoCSV(registro("NOMBRE_C")) & ";" & _
                             registro("PRECIO") & ";" & "1" & ";" & _
                             registro("PRECIO") & ";" & "1" & ";" & "" & ";" & _
                             Descuento & ";" & "" & ";" & "" & ";" & _
-                            registro("REF") & ";" & "" & ";" & _
-                            NOMBRE_PROVEEDOR(registro("PROV")) & ";" & "" & ";" & registro("EAN13_PROD") & ";" & "" & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Cant & ";" & "1" & ";" & _
+                            CampoCSV(registro("REF")) & ";" & "" & ";" & _
+                            CampoCSV(NOMBRE_PROVEEDOR(registro("PROV"))) & ";" & "" & ";" & registro("EAN13_PROD") & ";" & "" & ";" & "0" & ";" & "" & ";" & "" & ";" & "" & ";" & "" & ";" & Cant & ";" & "1" & ";" & _
                             "" & ";" & "" & ";" & "" & ";" & "" & ";" & _
                             Descrip_Corta & ";" & Descrip2 & ";" & _
-                            registro("ETIQUETAS") & ";" & _
-                            MetaT & ";" & registro("ETIQUETAS") & ";" & MetaD & ";" & _
+                            CampoCSV(registro("ETIQUETAS")) & ";" & _
+                            MetaT & ";" & CampoCSV(registro("ETIQUETAS")) & ";" & MetaD & ";" & _
                             "" & ";" & "En stock" & ";" & "Pedido disponible" & ";" & "1" & ";" & "" & ";" & "" & ";" & "1" & ";" & Ficheros & ";" & "0" & ";" & "" & ";" & "0" & ";" & "new" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0" & ";" & "0"
                 End If
 
