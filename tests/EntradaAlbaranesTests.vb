@@ -210,9 +210,10 @@ Public Class EntradaAlbaranesTests
     <Fact>
     Public Sub ImportaAlbaranDePuma()
         BaseLimpia()
-        Dim ruta = Libro("puma.xls", {2, 1, "x", 8, "8400000000130", 9, "PU1-42", 10, "Zapatilla, blanca", 11, 1, 12, 35, 17, 80})
-        Assert.Equal(1, Importar(Function(f) f.ImportaciónPumaToolStripMenuItem, ruta, False))
-        Assert.Equal("Puma|puma|8400000000130|PU1|Zapatilla|35.00|80.00|1||42|Puma", Lineas())
+        Dim ruta = Libro("puma.xls", {2, 1, "x", 8, "8400000000130", 9, "PU1-42", 10, "Zapatilla, blanca", 11, 1, 12, 35, 17, 80},
+                         {3, 1, "x", 8, "8400000000147", 9, "PU2-M", 10, "Sudadera", 11, 2, 12, 20, 17, 45})
+        Assert.Equal(2, Importar(Function(f) f.ImportaciónPumaToolStripMenuItem, ruta, False))
+        Assert.Equal("Puma|puma|8400000000130|PU1|Zapatilla|35.00|80.00|1||42|Puma;Puma|puma|8400000000147|PU2|Sudadera|20.00|45.00|2||M|Puma", Lineas())
     End Sub
 
     <Fact>
@@ -382,9 +383,10 @@ Public Class EntradaAlbaranesTests
     <Fact>
     Public Sub ImportaAlbaranDeEsCollection()
         BaseLimpia()
-        Dim ruta = Texto("es", "es.txt", "ES0001    M    I" & "Azul".PadRight(30) & "Bikini".PadRight(30) & "  000" & "02995" & "8400000000314" & "  2")
-        Assert.Equal(1, Importar(Function(f) f.ImportaciónESCollectionToolStripMenuItem, ruta, False))
-        Assert.Equal("ES Collection|es|8400000000314|ES0001|Bikini|0.00|29.95|2|Azul|M|Íntimo", Lineas())
+        Dim ruta = Texto("es", "es.txt", "ES0001    M    I" & "Azul".PadRight(30) & "Bikini".PadRight(30) & "  000" & "02995" & "8400000000314" & "  2",
+                         "ES0002    L    B" & "Rojo".PadRight(30) & "Pareo".PadRight(30) & "01250" & "03995" & "8400000000321" & "  1")
+        Assert.Equal(2, Importar(Function(f) f.ImportaciónESCollectionToolStripMenuItem, ruta, False))
+        Assert.Equal("ES Collection|es|8400000000314|ES0001|Bikini|0.00|29.95|2|Azul|M|Íntimo;ES Collection|es|8400000000321|ES0002|Pareo|12.50|39.95|1|Rojo|L|Baño", Lineas())
     End Sub
 
     <Fact>

@@ -75,6 +75,10 @@ Public Class EstadisticasTests
         Datos()
         Dim hoja = UtilidadesTests.Informe(Function(e) e.rdRankingAttr)
         Assert.Equal({"Color", "Rojo 2 60", "Azul 2 40", "", "Talla", "L 2 60", "M 2 40", ""}, Filas(hoja, 7, 14, 1, 2, 3))
+        ' Un mismo nombre en dos grupos se cuenta en cada uno.
+        Valor("UPDATE tpv_atributos SET nombre='L' WHERE id=4")
+        hoja = UtilidadesTests.Informe(Function(e) e.rdRankingAttr)
+        Assert.Equal({"Color", "L 2 60", "Azul 2 40", "", "Talla", "L 2 60", "M 2 40", ""}, Filas(hoja, 7, 14, 1, 2, 3))
     End Sub
 
     <Fact>

@@ -522,6 +522,10 @@ Public Class FicherosTests
         Assert.Equal(0.05, LorroRex.EurosPuntos)
         Assert.Equal(1, LorroRex.RefEnVentas)
         Assert.Equal("Moda Infantil", Valor("SELECT Cabecera1 FROM tpv_tiendas WHERE nombre='TIENDA1'"))
+        ' Un parámetro que no se puede leer se avisa, no se calla.
+        Valor("UPDATE tpv_parametros SET TipoIva2=NULL")
+        EnInterfaz(Sub() LorroRex.Leer_Parametros_Iniciales())
+        Assert.StartsWith("Error de lectura parámetros de gestión ", Assert.Single(Mensajes))
     End Sub
 
     <Fact>

@@ -278,16 +278,22 @@ Public Class SincronizarTests
         SQL("INSERT INTO ps_lang SET id_lang=1,iso_code='es'", "INSERT INTO ps_order_state SET id_order_state=4,paid=1",
             "INSERT INTO ps_order_state_lang SET id_order_state=4,id_lang=1,name='Pago aceptado'",
             "INSERT INTO ps_customer SET id_customer=3,firstname='Ana',lastname='Pérez',email='ana@x.es'",
-            "INSERT INTO ps_address SET id_customer=3,firstname='Ana',lastname='Pérez',address1='Mayor 1',city='Soria'",
+            "INSERT INTO ps_address SET id_address=1,id_customer=3,firstname='Ana',lastname='Pérez',address1='Mayor 1',city='Soria'",
+            "INSERT INTO ps_address SET id_address=2,id_customer=3,firstname='Luis',lastname='Gil',address1='Plaza 2',city='Burgos'",
             "INSERT INTO ps_carrier SET id_carrier=2,name='Correos'",
-            "INSERT INTO ps_orders SET id_order=8,id_customer=3,id_carrier=2,current_state=4,payment='Tarjeta',total_paid_real=25,date_add=NOW()",
+            "INSERT INTO ps_orders SET id_order=8,id_customer=3,id_address_delivery=2,id_carrier=2,current_state=4,payment='Tarjeta',total_paid_real=25,date_add=NOW()",
             "INSERT INTO ps_orders SET id_order=6,id_customer=3,id_carrier=2,current_state=4,total_paid_real=9,date_add=NOW() - INTERVAL 3 DAY",
             "INSERT INTO ps_order_detail SET id_order=8,product_id=1,product_name='Camisa',product_quantity=2,unit_price_tax_incl=12.5,product_ean13='840000000001'")
-        Dim lista = "", lineas = "", pedido = ""
+        Dim lista = "", lineas = "", pedido = "", rango = ""
         Menu(Function(c) c.PedidosDePrestashopToolStripMenuItem,
              Pantalla(Of LorroRex.Pedidos)(
                  Sub(p)
                      lista = String.Join(" ", p.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))))
+                     ' De hace tres días a hoy: también los pedidos de hoy.
+                     p.fDesde.Value = Date.Today.AddDays(-3)
+                     p.fHasta.Value = Date.Today
+                     p.btnBuscar.PerformClick()
+                     rango = String.Join(" ", p.ListView1.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
                      p.ListView1.Items(0).Selected = True
                      Lanzar(p.ListView1, "OnClick", EventArgs.Empty)
                      p.btnVer.PerformClick()
@@ -298,7 +304,8 @@ Public Class SincronizarTests
                      p.Close()
                  End Sub))
         Assert.Equal($"8|Ana Pérez|{Date.Today:dd/MM/yyyy}|25,00|Pago aceptado", lista)
-        Assert.Equal("Ana Pérez|Tarjeta|True", pedido)
+        Assert.Equal("8 6", rango)
+        Assert.Equal("Luis Gil|Tarjeta|True", pedido)
         Assert.Equal("1|840000000001|2|3", lineas)
     End Sub
 
@@ -363,10 +370,11 @@ Public Class SincronizarTests
         Escribir(CarpetaPrograma("Imagenes"), "840000000001")
         Producto(1, "840000000001", "R1")
         Producto(2, "840000000002", "R2")
-        SQL("INSERT INTO tpv_categorias (id,nombre) VALUES (1,'Camisas')")
+        ' Sin título va el nombre, y un ";" en él no desplaza las columnas.
+        SQL("INSERT INTO tpv_categorias (id,nombre) VALUES (1,'Camisas')", "UPDATE tpv_productos_tienda SET nombre='Camisa; azul' WHERE id=1")
         CrearCSV()
-        Dim filas = IO.File.ReadAllLines(IO.Path.Combine(carpeta, "productos01.csv")).Skip(1).Select(Function(l) l.Split(";"c)(0) & ":" & l.Split(";"c)(12))
-        Assert.Equal({"1:R1"}, filas)
+        Dim filas = IO.File.ReadAllLines(IO.Path.Combine(carpeta, "productos01.csv")).Skip(1).Select(Function(l) l.Split(";"c)(0) & ":" & l.Split(";"c)(2) & ":" & l.Split(";"c)(12))
+        Assert.Equal({"1:Camisa: azul:R1"}, filas)
     End Sub
 
     ' ---------------------------------------------------------------------------------------------

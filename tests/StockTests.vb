@@ -436,6 +436,18 @@ Public Class StockTests
             Threading.Thread.Sleep(200)
         Loop
         Assert.Contains("INSERT INTO `tpv_productos_tienda`", IO.File.ReadAllText(copia))
+        ' Una copia que mysqldump no puede hacer (usuario sin acceso) no se da por hecha.
+        LorroRex.UsuarioBDA = "nadie"
+        Try
+            EnInterfaz(Sub()
+                           Dim c = Caratula()
+                           Responder(DialogResult.Yes, Archivo(copia & ".fallida"))
+                           c.RealizarCopiaDeSeguridadDeLaBDAToolStripMenuItem.PerformClick()
+                       End Sub)
+        Finally
+            LorroRex.UsuarioBDA = "ulorrorex"
+        End Try
+        Assert.Equal({"¿Desea realizar una copia de seguridad?", "mysqldump: código de salida 2"}, Mensajes.ToArray())
         SQL("DELETE FROM tpv_productos_tienda", "DROP TABLE tpv_taras")
         EnOtroProceso("LaCopiaDeSeguridadSeEscribeYSeRestaura", "LORROREX_RESTAURAR", copia)
         Assert.Equal(5, CInt(Stock("TIENDA1")))

@@ -106,15 +106,21 @@ Public Class VentasTests
     <Fact>
     Public Sub SeBuscaUnProductoPorReferenciaYConElBuscador()
         Preparar()
-        Dim lineas As String = ""
+        Dim lineas As String = "", panel As String = ""
         EnInterfaz(Sub() EnVentas(Sub(v)
                                       Intro(v.TextBoxExt_01, "REF2")
                                       v.btnArticulos.PerformClick()
                                       Elegir(v, "Gor")
                                       lineas = v.GridControl1(1, 2).Text & "|" & v.GridControl1(2, 2).Text & "|" & v.CurrencyTextBox_00.DecimalValue
+                                      ' Dos productos con la misma referencia: aceptar sin elegir ninguno no añade nada.
+                                      Valor("UPDATE tpv_productos SET referencia='REF1' WHERE id=3")
+                                      Intro(v.TextBoxExt_01, "REF1")
+                                      v.btnAceptarReferencia.PerformClick()
+                                      panel = v.PanelMultipleRef.Visible & "|" & v.GridControl1.RowCount
                                   End Sub))
         Assert.Empty(Mensajes)
         Assert.Equal("Pantalón|Gorra|25,25", lineas)
+        Assert.Equal("True|2", panel)
     End Sub
 
     <Fact>
@@ -214,12 +220,15 @@ Public Class VentasTests
         EnInterfaz(Sub() EnVentas(Sub(v)
                                       Intro(v.TextBoxExt_03, "12345678Z")
                                       Intro(v.TextBoxExt_00, Eans(0))
+                                      ' Más puntos de los que tiene no se cambian.
+                                      Responder(DialogResult.Yes, CType(Sub(f) Teclear(f, "150"), Action(Of Form)))
+                                      v.btnPuntosEuros.PerformClick()
                                       Responder(DialogResult.Yes, CType(Sub(f) Teclear(f, "50"), Action(Of Form)))
                                       v.btnPuntosEuros.PerformClick()
                                       v.btnCobroEfectivo.PerformClick()
                                       v.btnNoTicket.PerformClick()
                                   End Sub))
-        Assert.Equal({"Marta dispone de 100 puntos. ¿Desea cambiar puntos por Euros?"}, Mensajes)
+        Assert.Equal({"Marta dispone de 100 puntos. ¿Desea cambiar puntos por Euros?", "Marta dispone de 100 puntos. ¿Desea cambiar puntos por Euros?"}, Mensajes)
         Assert.Equal("5.50/7", Valor("SELECT CONCAT(Total, '/', Cliente) FROM tpv_tickets"))
         Assert.Equal(-5.0, CDbl(Valor("SELECT PrecioVenta FROM tpv_tickets_lineas WHERE Descripcion='Puntos por Euros de Marta'")))
         Assert.Equal(55, CInt(Valor("SELECT Puntos FROM tpv_clientes WHERE Codigo=7")))
