@@ -67,7 +67,7 @@ Public Class Configuracion
     Private Sub lblSaldo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSaldo.Click
         Dim sUrl As String
 
-        sUrl = "http://gateway.sitmobile.com/CheckCredits.aspx?IdClient=" & txtCliente.Text & "&IdCuenta=" & txtCuenta.Text & _
+        sUrl = "https://gateway.sitmobile.com/CheckCredits.aspx?IdClient=" & txtCliente.Text & "&IdCuenta=" & txtCuenta.Text & _
         "&Login=" & txtLogin.Text & "&Password=" & txtPass.Text
 
         Process.Start(sUrl)

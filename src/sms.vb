@@ -56,7 +56,7 @@ Public Class sms
             For n = 0 To LvAgenda.Items.Count - 1
                 lwItemActual = LvAgenda.Items(n)
 
-                Dim WRequest As WebRequest = WebRequest.Create("http://gateway.sitconsulting.biz/ExternClients/MT_ClienteExterno.aspx")
+                Dim WRequest As WebRequest = WebRequest.Create("https://gateway.sitconsulting.biz/ExternClients/MT_ClienteExterno.aspx")
                 WRequest.Method = "POST"
 
                 Dim Datos As String = _
