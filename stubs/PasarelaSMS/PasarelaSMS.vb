@@ -42,13 +42,7 @@ Module PasarelaSMS
             If linea.StartsWith("Content-Length:", StringComparison.OrdinalIgnoreCase) Then longitud = CInt(linea.Substring(15).Trim())
             If linea.Equals("Expect: 100-continue", StringComparison.OrdinalIgnoreCase) Then Escribir(red, "HTTP/1.1 100 Continue" & vbCrLf & vbCrLf)
         Next
-        Dim cuerpo(longitud - 1) As Byte
-        Dim leidos = 0
-        While leidos < longitud
-            Dim n = red.Read(cuerpo, leidos, longitud - leidos)
-            If n = 0 Then Throw New IOException("Petición incompleta")
-            leidos += n
-        End While
+        Dim cuerpo = New BinaryReader(red).ReadBytes(longitud)
         Dim partes = cabecera(0).Split(" "c)
         Dim estado = "200 OK", respuesta As String
         If cifrada AndAlso partes(0) = "POST" AndAlso partes(1).EndsWith("/ExternClients/MT_ClienteExterno.aspx", StringComparison.OrdinalIgnoreCase) Then
